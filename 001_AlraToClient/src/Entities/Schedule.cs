@@ -1,0 +1,27 @@
+namespace AlraTo.Client.Entities
+{
+    /// <summary>
+    /// Device is 0, the default value of a Schedule_Type.
+    /// </summary>
+    public enum Schedule_Type
+    {
+        Device,
+        User
+    }
+
+    public enum Schedule_Repeat_Type
+    {
+        /// <summary>
+        /// Weekly is 0, the default value of a Schedule_Repeat_Type.
+        /// </summary>
+        Weekly,
+        Daily
+    }
+
+    public enum Schedule_Operation_Mode
+    {
+        Unlock,
+        Lock,
+        Operation
+    }
+}

@@ -1,0 +1,5 @@
+namespace CModule.Devices
+{
+    public enum Edevice_command { SetUsers, GetUsers, DelUsers }
+
+}

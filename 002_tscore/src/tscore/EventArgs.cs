@@ -1,0 +1,6 @@
+namespace tscore
+{
+    public delegate void EventListHandler<T>(EventListEventArgs<T> e);
+
+
+}

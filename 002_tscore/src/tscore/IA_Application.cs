@@ -1,0 +1,7 @@
+namespace tscore
+{
+    public interface IA_Application
+    {
+        string cod { get; }
+    }
+}

@@ -1,0 +1,8 @@
+namespace tscore
+{
+    public enum QueueActionType
+    {
+        Undefind,
+        InsertUser, UpdateUser, DeleteUser
+    }
+}

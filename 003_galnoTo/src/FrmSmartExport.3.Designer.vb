@@ -1,0 +1,4 @@
+Partial Class FrmSmartExport
+    Inherits System.Windows.Forms.Form
+
+End Class

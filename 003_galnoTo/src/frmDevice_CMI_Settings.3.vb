@@ -1,0 +1,4 @@
+Partial Public Class frmDevice_CMI_Settings
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmDevices
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pDevice_selected As Panel
+    Friend WithEvents Label62 As Label
+    Friend WithEvents cDevice_metodo As ComboBox
+    Friend WithEvents Label61 As Label
+    Friend WithEvents cDevice_modello As ComboBox
+    Friend WithEvents pDevice_connCOM As Panel
+    Friend WithEvents labDevBaudrate As Label
+    Friend WithEvents Label63 As Label
+    Friend WithEvents cDevPortacom As ComboBox
+    Friend WithEvents Label60 As Label
+    Friend WithEvents pDevice_connLAN As Panel
+    Friend WithEvents Label58 As Label
+    Friend WithEvents txDevIndirizzo As TextBox
+    Friend WithEvents Label56 As Label
+    Friend WithEvents labDevice_port As Label
+    Friend WithEvents pPwdHelp As PictureBox
+    Friend WithEvents ckDeviceEnabled As CheckBox
+    Friend WithEvents nDevPassword As NumericUpDown
+    Friend WithEvents Label54 As Label
+    Friend WithEvents txDevNome As TextBox
+    Friend WithEvents nDevNumTerm As NumericUpDown
+    Friend WithEvents Label57 As Label
+    Friend WithEvents Label59 As Label
+    Friend WithEvents device_salva As Button
+    Friend WithEvents device_annulla As Button
+    Friend WithEvents ScaricaDaTutti As Button
+    Friend WithEvents SyncUtenti As Button
+    Friend WithEvents tipDevices As ToolTip
+    Friend WithEvents Cms_devices As ContextMenuStrip
+    Friend WithEvents Tsm_Connect As ToolStripMenuItem
+    Friend WithEvents Tsm_OpenDoor As ToolStripMenuItem
+    Friend WithEvents Cb_Direction As ComboBox
+    Friend WithEvents lb_Direction As Label
+    Friend WithEvents FlowLayoutPanel1 As FlowLayoutPanel
+    Friend WithEvents rb_port_manual As RadioButton
+    Friend WithEvents rb_port_default As RadioButton
+    Friend WithEvents nud_port_manual As NumericUpDown
+    Friend WithEvents la_serial As Label
+    Friend WithEvents tb_serial As TextBox
+    Friend WithEvents sc_terminali As SplitContainer
+    Friend WithEvents tv_aree As TreeView
+    Friend WithEvents Bu_Refresh As Button
+    Friend WithEvents Bu_CreateSubAreas As Button
+    Friend WithEvents Bu_DeleteArea As Button
+    Friend WithEvents FLP_Terminali_Bottoni As FlowLayoutPanel
+    Friend WithEvents deviceNuovo As Button
+    Friend WithEvents tc_terminali As TabControl
+    Friend WithEvents tp_device As TabPage
+    Friend WithEvents deviceConnetti As Button
+    Friend WithEvents tp_area As TabPage
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents Lb_SmartSyncStatus As Label
+    Friend WithEvents Chb_SmartSyncActive As CheckBox
+End Class
