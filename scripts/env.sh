@@ -1,0 +1,28 @@
+# Shared by test.sh and start.sh: the database account, MariaDB start-up and the stand-in services.
+export DB_ADDR=127.0.0.1 DB_PORT=3306 DB_USER=security DB_PASS=security DB_NAME=security
+
+ensure_mariadb() {
+  if ! mysqladmin --protocol=tcp -h127.0.0.1 -P3306 -u"$DB_USER" -p"$DB_PASS" ping >/dev/null 2>&1; then
+    if ! mysqladmin ping >/dev/null 2>&1; then
+      mkdir -p /run/mysqld && chown mysql:mysql /run/mysqld
+      [ -d /var/lib/mysql/mysql ] || mariadb-install-db --user=mysql >/dev/null 2>&1
+      (mysqld_safe --user=mysql --bind-address=127.0.0.1 --port=3306 >/dev/null 2>&1 &)
+      for i in $(seq 1 60); do mysqladmin ping >/dev/null 2>&1 && break; sleep 1; done
+    fi
+    mysql -uroot -e "CREATE USER IF NOT EXISTS '$DB_USER'@'127.0.0.1' IDENTIFIED BY '$DB_PASS';
+      CREATE USER IF NOT EXISTS '$DB_USER'@'localhost' IDENTIFIED BY '$DB_PASS';
+      GRANT ALL ON *.* TO '$DB_USER'@'127.0.0.1' WITH GRANT OPTION;
+      GRANT ALL ON *.* TO '$DB_USER'@'localhost' WITH GRANT OPTION; FLUSH PRIVILEGES;" || return 1
+  fi
+  mysqladmin --protocol=tcp -h127.0.0.1 -P3306 -u"$DB_USER" -p"$DB_PASS" ping >/dev/null
+}
+
+# Runs a command under Xvfb when there is no display.
+run_gui() {
+  if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 1280x1024x24" "$@"; fi
+}
+
+# The stand-in services of stubs/ that the program and the tests reach on 127.0.0.1.
+STANDIN_PIDS=""
+start_standins() { :; }
+stop_standins() { for p in $STANDIN_PIDS; do kill "$p" 2>/dev/null; done; }

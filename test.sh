@@ -1,0 +1,30 @@
+#!/usr/bin/env bash
+# Builds Security.sln, makes sure MariaDB runs on 127.0.0.1:3306, runs every tests/*.Tests assembly
+# with xunit.runner.console under Mono and ends with "N passed, N failed".
+set -u
+cd "$(dirname "$0")"
+export MONO_IOMAP=all
+source ./scripts/env.sh
+
+dotnet build Security.sln -nologo -v:q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
+ensure_mariadb || { echo "0 passed, 1 failed"; exit 1; }
+start_standins
+
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+passed=0; failed=0; rc=0
+for proj in tests/*.Tests; do
+  name=$(basename "$proj")
+  dll="$proj/bin/Debug/net48/$name.dll"
+  [ -f "$dll" ] || continue
+  out=$(mktemp)
+  run_gui mono "$runner" "$dll" -noshadow -parallel none -xml "$out.xml" 2>&1 | tee "$out"
+  [ "${PIPESTATUS[0]}" -eq 0 ] || rc=1
+  t=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1)
+  if [ -z "$t" ]; then failed=$((failed+1)); rc=1; continue; fi
+  n=$(echo "$t" | sed -E 's/Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+)/\1 \2 \3 \4/')
+  set -- $n
+  passed=$((passed + $1 - $3 - $4)); failed=$((failed + $2 + $3))
+done
+stop_standins
+echo "$passed passed, $failed failed"
+[ $rc -eq 0 ] && [ $failed -eq 0 ]
