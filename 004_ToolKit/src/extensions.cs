@@ -1,6 +1,7 @@
 using System;
 using System.Globalization;
 using System.Net;
+using MySql.Data.MySqlClient;
 
 namespace ToolKit
 {
@@ -27,6 +28,12 @@ namespace ToolKit
         {
             if (proxy != null)
                 request.Proxy = proxy;
+        }
+
+        /// <summary>A reader that is there, open, and has rows.</summary>
+        public static bool IsValid(this MySqlDataReader reader)
+        {
+            return reader != null && !reader.IsClosed && reader.HasRows;
         }
     }
 }
