@@ -23,6 +23,17 @@ run_gui() {
 }
 
 # The stand-in services of stubs/ that the program and the tests reach on 127.0.0.1.
+# WebServices (the vendor's web services): the program's settings.ini [WebServices] Url defaults to
+# SECURITY_WEBSERVICES_URL, so the program and the tests reach this stand-in.
+export SECURITY_WS_PORT=${SECURITY_WS_PORT:-8790}
+export SECURITY_WEBSERVICES_URL=http://127.0.0.1:$SECURITY_WS_PORT/
 STANDIN_PIDS=""
-start_standins() { :; }
+start_standins() {
+  local ws=stubs/WebServices/bin/Debug/net48/WebServices.exe
+  [ -f "$ws" ] || dotnet build stubs/WebServices/WebServices.csproj -nologo -v:q -clp:ErrorsOnly >/dev/null || return 1
+  mono "$ws" "$SECURITY_WS_PORT" >"${TMPDIR:-/tmp}/security-webservices.log" 2>&1 &
+  STANDIN_PIDS="$STANDIN_PIDS $!"
+  for i in $(seq 1 20); do (echo >/dev/tcp/127.0.0.1/$SECURITY_WS_PORT) 2>/dev/null && return 0; sleep 0.5; done
+  return 1
+}
 stop_standins() { for p in $STANDIN_PIDS; do kill "$p" 2>/dev/null; done; }
