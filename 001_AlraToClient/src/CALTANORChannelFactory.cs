@@ -35,7 +35,7 @@ namespace AlraTo.Client
                 this._timeout = 30000;
             }
 
-            this._ipAddress += (_port > 0) ? String.Format(":{0}", _port) : ":9980";
+            string hostPort = this._ipAddress + ((_port > 0) ? String.Format(":{0}", _port) : ":9980");
 
             EndpointAddress address;
             WebHttpBinding binding = new WebHttpBinding();
@@ -51,11 +51,11 @@ namespace AlraTo.Client
             {
                 binding.Security.Transport.ClientCredentialType = HttpClientCredentialType.Basic;
                 binding.Security.Mode = WebHttpSecurityMode.Transport;
-                address = new EndpointAddress("https://" + _ipAddress);
+                address = new EndpointAddress("https://" + hostPort);
             }
             else
             {
-                address = new EndpointAddress("http://" + _ipAddress);
+                address = new EndpointAddress("http://" + hostPort);
             }
 
             this._webChannelFactory = new WebChannelFactory<IRestClient>(binding, address.Uri);

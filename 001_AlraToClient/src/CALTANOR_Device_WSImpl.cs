@@ -530,7 +530,7 @@ namespace AlraTo.Client
     /// Parallel arrays of 64 slots. The entries at the same index across seqNo, whichEye, uuid,
     /// score and echo describe one match result.
     /// </summary>
-    internal struct CALTANOR_RESULT_INFO
+    internal struct CMI_RESULT_INFO
     {
         [MarshalAs(UnmanagedType.ByValArray, SizeConst = 64)]
         public long[] seqNo;

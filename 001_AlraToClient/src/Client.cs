@@ -10,24 +10,11 @@ using System.Collections.Generic;
 using System.Runtime.InteropServices;
 using System.Drawing;
 using AlraTo.Client.Entities.Access;
+using AlraTo.Client.Network;
 
 namespace AlraTo.Client
 {
     #region delegate
-    public delegate void CALTANORExceptionEventHandler(Exception e);
-
-    public delegate void CaptureCompletedEventHandler(PreviewData previewData);
-
-    public delegate void CaptureTimedOutEventHandler();
-
-    public delegate void CaptureErrorEventHandler(Exception e);
-
-    public delegate void CardReadCompletedEventHandler(CardData cardData);
-
-    public delegate void CardReadTimedOutEventHandler();
-
-    public delegate void CardReadErrorEventHandler(Exception e);
-
     public delegate void AccessEventLogEventHandler(AccessEventLogEventArgs eventLogEventArgs);
 
     public delegate void DeviceEventLogEventHandler(DeviceEventLogEventArgs eventLogEventArgs);
@@ -49,16 +36,6 @@ namespace AlraTo.Client
     public delegate void FwUploadErrorEventHandler(Exception error);
 
     public delegate void FwUploadStatusEventHandler(int progressStatusEventArgs);
-
-    public delegate void MatchDataEventHandler(string uuid, string name);
-
-    public delegate void MatchLogEventHandler(MatchLogEventArgs matchLogEventArgs);
-
-    public delegate void PreviewImageEventHandler(PreviewData previewData);
-
-    public delegate void PushCaptureDataEventHandler();
-
-    public delegate void MatchResultEventHandler(MatchResultEventArgs matchResultEventArgs);
 
     public delegate void DiscoveryEventHandler(DiscoveryMessage searchData);
     #endregion

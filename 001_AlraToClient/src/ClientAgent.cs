@@ -6,14 +6,9 @@ using System.ServiceModel.Web;
 using AlraTo.Client.Entities;
 using AlraTo.Client.Events;
 using AlraTo.Client.Packets;
-using AlraTo.Client.Enum;
 using System.Net.NetworkInformation;
 using System.Net.Sockets;
 
 namespace AlraTo.Client
 {
-	/// <summary>
-	/// Signature for handlers that receive access event log entries.
-	/// </summary>
-	public delegate void AccessEventLogEventHandler(AccessEventLogEventArgs eventLogEventArgs);
 }

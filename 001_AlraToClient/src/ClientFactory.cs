@@ -8,7 +8,7 @@ namespace AlraTo.Client
         /// </summary>
         public IClient Client(ClientType type)
         {
-            if (type == ClientType.UMXClient)
+            if (type == ClientType.UMX_Native)
                 return new UMXClient();
 
             if ( type == ClientType.UMX_C_Wrapper)

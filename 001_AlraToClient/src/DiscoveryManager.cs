@@ -5,6 +5,7 @@ using System.Net.Sockets;
 using System.Diagnostics;
 using AlraTo.Client.Packets;
 using AlraTo.Client.Entities;
+using AlraTo.Client.Network;
 
 namespace AlraTo.Client
 {

@@ -113,7 +113,7 @@ namespace AlraTo.Client
                 CameraConfigurationData _cameraConfigurationData = _cameraConfigurationOperations.GetCameraConfig();
                 // Card reading is allowed only when the camera is in Slave mode. Any other mode
                 // throws before the device is told to start reading.
-                if (_cameraConfigurationData.CameraMode != Enums.CameraMode.Slave.ToString())
+                if (_cameraConfigurationData.CameraMode != nameof(Enums.CameraMode.Slave))
                 {
                     throw new InvalidCaptureModeException(_cameraConfigurationData.CameraMode);
                 }

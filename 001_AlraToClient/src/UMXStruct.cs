@@ -29,6 +29,8 @@ namespace AlraTo.Client
                 return false;
             }
         }
+
+        public static explicit operator bool(BOOL_DATA b) => b.Value;
     }
 
     /// <summary>

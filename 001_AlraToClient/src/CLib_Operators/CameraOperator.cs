@@ -93,7 +93,7 @@ namespace AlraTo.Client.CLib_Operators
                     CameraConfiguration camConfig = ConvertCameraConfigToClass(configInfo);
                     // Captures may only start when the camera reports Slave mode. Any other mode
                     // throws InvalidCaptureModeException before the camera is touched.
-                    if (camConfig.Mode != CameraMode.Slave.ToString())
+                    if (camConfig.Mode != nameof(CameraMode.Slave))
                     {
                         throw new InvalidCaptureModeException(camConfig.Mode);
                     }
@@ -137,7 +137,7 @@ namespace AlraTo.Client.CLib_Operators
             CameraConfiguration camConfig = ConvertCameraConfigToClass(configInfo);
             // Stopping also requires Slave mode. In any other mode this throws and the camera is
             // left running.
-            if (camConfig.Mode != CameraMode.Slave.ToString())
+            if (camConfig.Mode != nameof(CameraMode.Slave))
             {
                 throw new InvalidCaptureModeException(camConfig.Mode);
             }

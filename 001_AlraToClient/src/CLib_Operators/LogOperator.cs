@@ -385,7 +385,7 @@ namespace AlraTo.Client.CLib_Operators
         {
             CheckLockState();
 
-            int result = UMXPrevLib.umxc_setVacuumService(
+            int result = UMXPrevLib.umxc_setVacuumServiceLog(
                 PrevHandle,
                 IPAddress,
                 LockUID);

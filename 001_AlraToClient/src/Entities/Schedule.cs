@@ -6,7 +6,9 @@ namespace AlraTo.Client.Entities
     public enum Schedule_Type
     {
         Device,
-        User
+        User,
+        Schedule = Device,
+        SpecialDay = User
     }
 
     public enum Schedule_Repeat_Type
@@ -15,7 +17,9 @@ namespace AlraTo.Client.Entities
         /// Weekly is 0, the default value of a Schedule_Repeat_Type.
         /// </summary>
         Weekly,
-        Daily
+        Daily,
+        RepeatedSchedule = Weekly,
+        OneTimeSchedule = Daily
     }
 
     public enum Schedule_Operation_Mode

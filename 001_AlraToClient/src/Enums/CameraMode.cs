@@ -12,6 +12,14 @@ namespace AlraTo.Client.Enums
         Recog,
         Enrol,
         Slave,
-        Unknown
+        Unknown,
+        // The names the devices page uses: the camera idle in the device's own recognition
+        // (NONE, Disabled), the PC streaming in slave mode (Preview, LiveStreaming) and the
+        // device busy enrolling at the terminal (Capture).
+        NONE = Recog,
+        Disabled = Recog,
+        Preview = Slave,
+        LiveStreaming = Slave,
+        Capture = Enrol
     }
 }

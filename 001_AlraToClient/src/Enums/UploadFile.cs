@@ -23,6 +23,7 @@ namespace AlraTo.Client.Enums
         CustomSound,
         RFID_Firmware,
         EFIO_Firmware,
-        Unknown
+        Unknown,
+        TimeZone = TimeSchedule
     }
 }

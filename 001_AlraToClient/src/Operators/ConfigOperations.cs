@@ -31,7 +31,7 @@ namespace AlraTo.Client.Operators
             {
                 CheckConnection();
 
-                ResponseData response = _emaLockingConnection.Client.CurDoorStatus(_emaLockingConnection.LockUID);
+                CurDoorStatusResponseData response = _emaLockingConnection.Client.CurDoorStatus(_emaLockingConnection.LockUID);
 
                 return response.curDoorStatus;
             }

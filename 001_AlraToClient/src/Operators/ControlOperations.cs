@@ -85,7 +85,7 @@ namespace AlraTo.Client.Operators
             {
                 CheckConnection();
 
-                ResponseData response = _emaLockingConnection.Client.GetCardData(_emaLockingConnection.LockUID);
+                CardData response = _emaLockingConnection.Client.GetCardData(_emaLockingConnection.LockUID);
 
                 return response.card;
             }
