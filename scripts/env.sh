@@ -1,14 +1,21 @@
 # Shared by test.sh and start.sh: the database account, MariaDB start-up and the stand-in services.
 export DB_ADDR=127.0.0.1 DB_PORT=3306 DB_USER=security DB_PASS=security DB_NAME=security
 
+# The code's SQL names tables in mixed case (ts_Users, Ts_Records...), so the server folds table
+# names to lower case, as a Windows server does.
 ensure_mariadb() {
+  local cnf=/etc/mysql/mariadb.conf.d/99-security.cnf
+  [ -f "$cnf" ] || printf '[mysqld]\nlower_case_table_names=1\nbind-address=127.0.0.1\nport=3306\n' > "$cnf"
+  if mysqladmin ping >/dev/null 2>&1 && [ "$(mysql -uroot -N -e 'select @@lower_case_table_names')" != "1" ]; then
+    mysqladmin shutdown; for i in $(seq 1 30); do mysqladmin ping >/dev/null 2>&1 || break; sleep 1; done
+  fi
+  if ! mysqladmin ping >/dev/null 2>&1; then
+    mkdir -p /run/mysqld && chown mysql:mysql /run/mysqld
+    [ -d /var/lib/mysql/mysql ] || mariadb-install-db --user=mysql >/dev/null 2>&1
+    (mysqld_safe --user=mysql >/dev/null 2>&1 &)
+    for i in $(seq 1 60); do mysqladmin ping >/dev/null 2>&1 && break; sleep 1; done
+  fi
   if ! mysqladmin --protocol=tcp -h127.0.0.1 -P3306 -u"$DB_USER" -p"$DB_PASS" ping >/dev/null 2>&1; then
-    if ! mysqladmin ping >/dev/null 2>&1; then
-      mkdir -p /run/mysqld && chown mysql:mysql /run/mysqld
-      [ -d /var/lib/mysql/mysql ] || mariadb-install-db --user=mysql >/dev/null 2>&1
-      (mysqld_safe --user=mysql --bind-address=127.0.0.1 --port=3306 >/dev/null 2>&1 &)
-      for i in $(seq 1 60); do mysqladmin ping >/dev/null 2>&1 && break; sleep 1; done
-    fi
     mysql -uroot -e "CREATE USER IF NOT EXISTS '$DB_USER'@'127.0.0.1' IDENTIFIED BY '$DB_PASS';
       CREATE USER IF NOT EXISTS '$DB_USER'@'localhost' IDENTIFIED BY '$DB_PASS';
       GRANT ALL ON *.* TO '$DB_USER'@'127.0.0.1' WITH GRANT OPTION;

@@ -614,7 +614,7 @@ Public Class frmMain
                             ' This PC registers itself before removing the other PCs' stale Action
                             ' 4 rows. The slot is therefore never left empty between the two
                             ' statements.
-                            mysql.Execute(cn, "INSERT INTO ts_loginstatus VALUES (@PCTOKEN, @PROFILE, @VER, Now(), @Action)", APP.Profile.id, APP.PCTOKEN, APP.GetVersion(), 4)
+                            mysql.Execute(cn, "INSERT INTO ts_loginstatus VALUES (@PCTOKEN, @PROFILE, @VER, Now(), @Action)", APP.PCTOKEN, APP.Profile.id, APP.GetVersion(), 4)
                             mysql.Execute(cn, "DELETE FROM ts_loginstatus WHERE id_pc NOT LIKE @PCTOKEN AND Action LIKE @Action", APP.PCTOKEN, 4)
                             session_reistered = True
                         Else
