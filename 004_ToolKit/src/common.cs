@@ -31,7 +31,7 @@ namespace ToolKit
     {
         #region Variables and Classes
 
-        public static string NewLine = Environment.NewLine;
+        public static string NL = Environment.NewLine;
 
         private static Random r = new Random();
 
@@ -466,6 +466,27 @@ namespace ToolKit
             return Obj == DBNull.Value || Obj == null;
         }
 
+        /// <summary>
+        /// True when the database on mysql.ConnectionString answers, so a job that works on it can
+        /// start; otherwise the reason goes to the console and the job is not started.
+        /// </summary>
+        public static bool CheckReadyToRun
+        {
+            get
+            {
+                try
+                {
+                    using (mysql.NewCN())
+                        return true;
+                }
+                catch (Exception ex)
+                {
+                    Console.WriteLine("CheckReadyToRun: " + ex.Message);
+                    return false;
+                }
+            }
+        }
+
         public static int GetControlThreadId(Control control, bool verbose = false)
         {
             int threadId = -1;
@@ -627,7 +648,7 @@ namespace ToolKit
             return resp;
         }
 
-        public static bool ToJson<T>(T value, out string result, JsonSerializerSettings settings = null)
+        public static bool ToJson<T>(T value, out string result, JsonSerializerSettings settings)
         {
             try
             {
