@@ -41,6 +41,7 @@ namespace AlraTo.Client
         void Unlock(string lockUID);
         // 2.4 잠금 암호 변경
 
+        [OperationContract]
         [WebInvoke(Method = "PUT", UriTemplate = "/1.0/lock/chpasswd", RequestFormat = WebMessageFormat.Json)]
         void ChangeLockPassword(LockAccountData data);
         // 2.6 heartbeat 전송
@@ -360,12 +361,15 @@ namespace AlraTo.Client
         [WebInvoke(Method = "PUT", UriTemplate = "/1.0/faces/{id}?lock_uid={lockUID}&subId={subId}", RequestFormat = WebMessageFormat.Json)]
         void UpdateFace(string lockUID, string id, int subId, FaceData faceData);
         // 5.4.6 카드 정보 읽기
+        [OperationContract]
         [WebGet(UriTemplate = "/1.0/cards/{uuid}?lock_uid={lockUID}", ResponseFormat = WebMessageFormat.Json)]
         UserCardDatas GetUserCards(string lockUID, string uuid);
         // 5.4.5 카드 정보 행 추가
+        [OperationContract]
         [WebInvoke(Method = "POST", UriTemplate = "/1.0/cards?lock_uid={lockUID}", RequestFormat = WebMessageFormat.Json, ResponseFormat = WebMessageFormat.Json)]
         void AddUserCards(string lockUID, UserCardDatas data);
         // 5.4.6 카드 정보 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/cards/{uuid}?lock_uid={lockUID}")]
         void DeleteUserCards(string lockUID, string uuid);
 
@@ -426,6 +430,7 @@ namespace AlraTo.Client
         /// DELETE with the uuid in the path and no body. It uses the same uuid form as the
         /// user-info calls.
         /// </summary>
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/user/{uuid}?lock_uid={lockUID}")]
         void DeleteUser(string lockUID, string uuid);
         // 5.6.1 서비스 로그 row
@@ -563,12 +568,15 @@ namespace AlraTo.Client
         [WebInvoke(Method = "PUT", UriTemplate = "/1.0/schedule/type-info?lock_uid={lockUID}", RequestFormat = WebMessageFormat.Json)]
         void UpdateScheduleType(string lockUID, ScheduleTypeData data);
         // 7.1.3 스케줄 유형 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/type-info?lock_uid={lockUID}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleTypes(string lockUID);
         // 7.1.7 스케줄 유형 정보 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/type-info?lock_uid={lockUID}&st_idx={st_idx}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleTypeByID(string lockUID, int st_idx);
         // 7.1.8 스케줄 유형 하위 정보 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/type-info?lock_uid={lockUID}&st_idx={st_idx}&sti_idx={sti_idx}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleTypeByIdx(string lockUID, int st_idx, int sti_idx);
 
@@ -593,12 +601,15 @@ namespace AlraTo.Client
         [WebInvoke(Method = "PUT", UriTemplate = "/1.0/schedule/schedule-info?lock_uid={lockUID}", RequestFormat = WebMessageFormat.Json)]
         void UpdateScheduleInfo(string lockUID, ScheduleInfoData data);
         // 7.2.3 스케줄 정보 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/schedule-info?lock_uid={lockUID}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleInfos(string lockUID);
         // 7.2.7 스케줄 정보의 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/schedule-info?lock_uid={lockUID}&sc_idx={sc_idx}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleInfoByID(string lockUID, int sc_idx);
         // 7.2.8 스케줄 하위 정보 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/schedule-info?lock_uid={lockUID}&sc_idx={sc_idx}&si_idx={si_idx}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleInfoByIdx(string lockUID, int sc_idx, int si_idx);
 
@@ -645,12 +656,15 @@ namespace AlraTo.Client
         [WebInvoke(Method = "GET", UriTemplate = "/1.0/schedule/type-info?lock_uid={lockUID}&sti_idx={sti_idx}", RequestFormat = WebMessageFormat.Json, ResponseFormat = WebMessageFormat.Json)]
         CommonCollectionResponseData<ScheduleTypeData> GetScheduleType_Demo(string lockUID, int sti_idx);
         // 8.1 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/type-info?lock_uid={lockUID}&sti_idx={sti_idx}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleType_Demo(string lockUID, int sti_idx);
         // 8.2 스케줄의 제거
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/schedule-info?lock_uid={lockUID}&sc_idx={sc_idx}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleInfo_Demo(string lockUID, int sc_idx);
         // 8.3 스케줄 하위 정보 삭제
+        [OperationContract]
         [WebInvoke(Method = "DELETE", UriTemplate = "/1.0/schedule/schedule-info?lock_uid={lockUID}&sc_idx={sc_idx}&si_idx={si_idx}", RequestFormat = WebMessageFormat.Json)]
         void DeleteScheduleInfoByIdx_Demo(string lockUID, int sc_idx, int si_idx);
 

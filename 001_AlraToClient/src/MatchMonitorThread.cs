@@ -136,8 +136,8 @@ namespace AlraTo.Client
                 device.SubjectUID = log.SubjectUID;
                 device.Info = log.Info;
                 device.ResultInfo = log.AdditionalData;
-                LogEventType type;
-                device.Type = log.EventType != null && Enum.TryParse(log.EventType, false, out type) && type != LogEventType.Recognition ? type : LogEventType.Unknown;
+                device.Type = log.EventType != null && log.EventType != "Recognition" && Enum.IsDefined(typeof(LogEventType), log.EventType)
+                    ? (LogEventType)Enum.Parse(typeof(LogEventType), log.EventType) : LogEventType.Unknown;
                 DeviceEventLog?.Invoke(device);
             }
         }
