@@ -35,7 +35,6 @@ namespace AlraTo.Client
         private FirmwareUploadThread _firmwareUploadThread;
         private DatabaseUploadThread _databaseUploadThread;
         private DiscoveryManager _discoveryManager;
-        private bool _disconnecting;
 
         #region Events
 
@@ -167,16 +166,23 @@ namespace AlraTo.Client
                 _emaLockingConnection = connection;
                 IPAddress = ipAddress;
 
-                CameraConfigurationData config = new CameraConfigurationOperations(connection).GetCameraConfig();
-                string deviceSerial = config != null ? config.SerialNumber : null;
+                string deviceSerial;
+                try
+                {
+                    CameraConfigurationData config = new CameraConfigurationOperations(connection).GetCameraConfig();
+                    deviceSerial = config != null ? config.SerialNumber : null;
+                }
+                catch
+                {
+                    Disconnect();
+                    throw;
+                }
                 if (checkSNEnabled && !string.Equals(deviceSerial, serialNumber, StringComparison.OrdinalIgnoreCase))
                 {
                     Disconnect();
                     throw new InvalidSerialNumberException(serialNumber, deviceSerial);
                 }
                 SerialNumber = deviceSerial ?? serialNumber;
-
-                _disconnecting = false;
 
                 if (heartBeat)
                 {
@@ -202,6 +208,12 @@ namespace AlraTo.Client
                     _matchMonitorThread.MatchLog += e => Raise(onMatchLog, e);
                     _matchMonitorThread.AccessEventLog += e => Raise(onAccessEventLog, e);
                     _matchMonitorThread.DeviceEventLog += e => Raise(onDeviceEventLog, e);
+                    _matchMonitorThread.Error += ex =>
+                    {
+                        CALTANORExceptionEventHandler handler = onCALTANORException;
+                        if (handler != null)
+                            handler(new CALTANORExceptionEventArgs() { IPAddress = IPAddress, SerialNumber = SerialNumber, Message = ex.Message });
+                    };
                     _matchMonitorThread.RunWorkerAsync();
                 }
 
@@ -223,7 +235,6 @@ namespace AlraTo.Client
         {
             lock (thisLock)
             {
-                _disconnecting = true;
                 StopWorker(_heartBeatThread);
                 StopWorker(_doorStatusMonitorThread);
                 StopWorker(_matchMonitorThread);
@@ -285,7 +296,8 @@ namespace AlraTo.Client
 
         private void _heartBeatThread_RunWorkerCompleted(object sender, RunWorkerCompletedEventArgs e)
         {
-            if (_disconnecting)
+            // A worker stopped by Disconnect is no longer the client's heartbeat.
+            if (sender != _heartBeatThread)
                 return;
 
             OnDeviceStatus("Disconnected");

@@ -23,6 +23,7 @@ namespace AlraTo.Client
         internal event Action<MatchLogEventArgs> MatchLog;
         internal event Action<AccessEventLogEventArgs> AccessEventLog;
         internal event Action<DeviceEventLogEventArgs> DeviceEventLog;
+        internal event Action<Exception> Error;
 
         private MatchOperations _matchOperations;
         private LogOperations _logOperations;
@@ -77,8 +78,9 @@ namespace AlraTo.Client
                     e.Cancel = true;
                     return;
                 }
-                catch
+                catch (Exception ex)
                 {
+                    Error?.Invoke(ex);
                     Thread.Sleep(5000);
                 }
             }
