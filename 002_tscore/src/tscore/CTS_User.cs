@@ -736,19 +736,6 @@ namespace tscore
             }
         }
 
-        public enum UserSaveResult
-        {
-            undefined = -1,
-            success_edited = 0,
-            success_created = 1,
-
-            invalid_user_number = 95,
-            creation_failed_badnumber_identnominative = 96,
-            creation_failed_alredy_exist = 97,
-            save_failed_not_initialized = 98,
-            generic_error = 99,
-        }
-
 #pragma warning disable CRR0005
         public CTS_User Clone()
 #pragma warning restore CRR0005

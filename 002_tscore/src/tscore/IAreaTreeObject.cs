@@ -3,7 +3,8 @@ namespace tscore
     public enum AreaTreeObjectType
     {
         area,
-        device
+        device,
+        terminal = device
     }
     public interface IAreaTreeObject
     {

@@ -27,7 +27,9 @@ namespace tscore
         GetExits = 2,
         GetPresence = 3,
         GetOpenDoor = 4,
-        GetAllRecords = 7
+        GetAllRecords = 7,
+        Entrata = GetEntrance, Uscita = GetExits, ApriPorta = GetOpenDoor,
+        Both = GetPresence, IN_and_OUT = GetPresence, AllDirections = GetAllRecords
     }
     [Flags]
     public enum RecordExtraInformation
@@ -35,7 +37,10 @@ namespace tscore
         None = 1,
         GetGeo = 2,
         GetExtra = 4,
-        GetInvalid = 8
+        GetInvalid = 8,
+        Full = GetGeo | GetExtra | GetInvalid,
+        AbsenceInputImage = GetExtra,
+        Corrections = None
     }
     [Flags]
     public enum RecordCorrectionAction

@@ -15,7 +15,9 @@ namespace tscore
         Mixed = 5,
         Cloud = 6,
         Iris = 7,
-        Virtual = 8
+        Virtual = 8,
+        /// <summary>A clocking still waiting in ts_records_pending.</summary>
+        Pending = 9
     }
 
     public enum ts_directions
@@ -26,7 +28,12 @@ namespace tscore
         /// Unlisted values take the next number, so Entrance is 0 and Exit is 1; OpenDoor is pinned
         /// to 4, leaving 2 and 3 unused.
         /// </summary>
-        OpenDoor = 4
+        OpenDoor = 4,
+        IN = Entrance, Ingresso = Entrance, ts_sensor_in = Entrance,
+        OUT = Exit, Uscita = Exit, ts_sensor_out = Exit,
+        Acces = OpenDoor, ts_sensor_generic = OpenDoor,
+        /// <summary>Unknown direction: stored as an open-door punch, as the logAction getter reads it.</summary>
+        ND = OpenDoor
     }
 
 
@@ -36,12 +43,18 @@ namespace tscore
     /// </summary>
     public enum UserSaveResult
     {
-        undefined,
-        success_created,
-        success_edited,
-        creation_failed_alredy_exist,
-        generic_error,
-        invalid_user_number
+        undefined = -1,
+        success_edited = 0,
+        success_created = 1,
+
+        invalid_user_number = 95,
+        creation_failed_badnumber_identnominative = 96,
+        creation_failed_alredy_exist = 97,
+        save_failed_not_initialized = 98,
+        generic_error = 99,
+
+        OK_INSERT = success_created,
+        OK_UPDATE = success_edited
     }
 
     public enum User_IdMode
@@ -71,7 +84,9 @@ namespace tscore
     public enum UserDeptType
     {
         Dept,
-        User
+        User,
+        Department = Dept, deptType = Dept, Reparto = Dept, atDepartment = Dept, _0_Dept = Dept,
+        Users = User, userType = User, Utente = User, Lavoratore = User, atUser = User, Turni = User
     }
 
     public enum bioType
@@ -86,7 +101,8 @@ namespace tscore
         ZK_Face,
         CMI_Face,
         CMI_Iris,
-        AVCOM_FP
+        AVCOM_FP,
+        FingerPrint = AV_FP, face = ZK_Face, face_CMI = CMI_Face, iris = CMI_Iris, FP_AVCom = AVCOM_FP
     }
 
 
