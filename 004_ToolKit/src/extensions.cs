@@ -185,7 +185,7 @@ namespace ToolKit
                 var tv = (TreeView)c;
                 return new Point(0, tv.TopNode == null ? 0 : VisibleNodes(tv.Nodes).TakeWhile(n => n != tv.TopNode).Count());
             }
-            if (c is ListView)
+            if (c is ListView && HasTopItem((ListView)c))
             {
                 var lv = (ListView)c;
                 return new Point(0, lv.TopItem == null ? 0 : lv.TopItem.Index);
@@ -209,11 +209,17 @@ namespace ToolKit
             else if (c is ListView)
             {
                 var lv = (ListView)c;
-                if (pos.Y < lv.Items.Count)
+                if (HasTopItem(lv) && pos.Y < lv.Items.Count)
                     lv.TopItem = lv.Items[pos.Y];
             }
             else if (c is ScrollableControl)
                 ((ScrollableControl)c).AutoScrollPosition = pos;
+        }
+
+        // Only the Details and List views have a top item.
+        private static bool HasTopItem(ListView lv)
+        {
+            return lv.View == View.Details || lv.View == View.List;
         }
 
         private static IEnumerable<TreeNode> VisibleNodes(TreeNodeCollection nodes)

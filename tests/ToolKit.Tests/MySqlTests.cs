@@ -2,35 +2,26 @@ using System;
 using System.Collections.Generic;
 using System.Data;
 using MySql.Data.MySqlClient;
+using TestSupport;
 using ToolKit;
 using Xunit;
 
 namespace ToolKit.Tests
 {
-    // One database of its own for the class, dropped at the end.
+    // A database of its own (dropped at the end), with one plain table for the binding rules.
     public class MySqlDb : IDisposable
     {
-        public readonly string Name = "tk_test_" + Guid.NewGuid().ToString("N").Substring(0, 12);
-        const string Server = "server=127.0.0.1;port=3306;user id=security;password=security;SslMode=None;";
+        public readonly TestDatabase Db = new TestDatabase();
 
         public MySqlDb()
         {
-            using (var cn = new MySqlConnection(Server))
-            {
-                cn.Open();
-                new MySqlCommand("CREATE DATABASE " + Name, cn).ExecuteNonQuery();
-            }
-            mysql.ConnectionString = Server + "database=" + Name;
+            mysql.ConnectionString = Db.ConnectionString;
             mysql.Execute("CREATE TABLE t (id INT AUTO_INCREMENT PRIMARY KEY, n INT, s VARCHAR(50), d DATETIME NULL)");
         }
 
         public void Dispose()
         {
-            using (var cn = new MySqlConnection(Server))
-            {
-                cn.Open();
-                new MySqlCommand("DROP DATABASE " + Name, cn).ExecuteNonQuery();
-            }
+            Db.Dispose();
         }
     }
 
@@ -104,6 +95,22 @@ namespace ToolKit.Tests
                 Assert.Null(mysql.Reader("SELECT n FROM nosuchtable", cn));
                 // The connection stays usable after a failure.
                 Assert.True(mysql.Execute(cn, "INSERT INTO t (n) VALUES (@n)", 300));
+            }
+        }
+
+        [Fact]
+        public void CheckReadyToRun_needs_a_database_that_answers()
+        {
+            string good = mysql.ConnectionString;
+            Assert.True(common.CheckReadyToRun);
+            mysql.ConnectionString = "server=127.0.0.1;port=1;user id=x;password=x;SslMode=None";
+            try
+            {
+                Assert.False(common.CheckReadyToRun);
+            }
+            finally
+            {
+                mysql.ConnectionString = good;
             }
         }
     }

@@ -136,9 +136,10 @@ namespace ToolKit.Controls
 		void sub_new(TimeUpDownMode DisplayMode, Int32 IncMinutes)
 		{
 			// Controls[1] is taken to be the inner edit box. The cast throws if it is not a
-			// TextBox, and the full type name check rejects any other TextBox.
+			// TextBox, and the full type name check rejects any other TextBox (Mono names it
+			// UpDownTextBox).
 			textBox = (TextBox)Controls[1];
-			if (textBox == null || textBox.GetType().FullName != "System.Windows.Forms.UpDownBase+UpDownEdit")
+			if (textBox == null || textBox.GetType().FullName != "System.Windows.Forms.UpDownBase+UpDownEdit" && textBox.GetType().FullName != "System.Windows.Forms.UpDownBase+UpDownTextBox")
 			{
 				throw new ArgumentNullException(GetType().FullName + ": Can't get a reference to internal TextBox field.");
 			}
