@@ -16,6 +16,7 @@ namespace tscore
         private MySqlConnection cn;
         private int _HighestVisibileDepartment;
         private readonly Dictionary<Tuple<UserDeptType, int>, List<UserSchedulesEx_Record>> Absences = new Dictionary<Tuple<UserDeptType, int>, List<UserSchedulesEx_Record>>();
+        private Dictionary<Tuple<UserDeptType, int>, TS_Rule> Rules;
 
         /// <param name="Fill">true fills the whole tree at once</param>
         public DepartmentTree(bool Fill)
@@ -47,6 +48,7 @@ namespace tscore
         {
             TopNodes.Clear();
             Absences.Clear();
+            Rules = null;
             OnConnection(c =>
             {
                 var depts = new Dictionary<int, TS_Department>();
@@ -138,6 +140,56 @@ namespace tscore
                 dept.RecurseDown(d => { users.AddRange(d.Users.Where(u => ShowInactive || u.enabled)); });
             return users;
         }
+
+        #region Rules
+
+        /// <summary>Loads the rounding rules (ts_rules) of every user and department.</summary>
+        public void FillRules()
+        {
+            Rules = new Dictionary<Tuple<UserDeptType, int>, TS_Rule>();
+            var dt = OnConnection(c => ToolKit.mysql.FillDT(c, "SELECT * FROM ts_rules WHERE rls_code = @code", (int)mdlTS.TS_Rules_Codes.TS_Rounding));
+            if (dt == null)
+                return;
+            foreach (DataRow dr in dt.Rows)
+            {
+                var r = new TS_Rule(dr);
+                Rules[Tuple.Create(r.SubjectType, r.SubjectId)] = r;
+            }
+        }
+
+        /// <summary>Loads the rules; the subject's own and inherited ones come with them.</summary>
+        public void FillRules(IUserDept Subject)
+        {
+            FillRules();
+        }
+
+        /// <summary>
+        /// The rounding rule that applies to the subject: its own, else the nearest department
+        /// above it that has one; when none has, a rule that does not exist (the global settings
+        /// apply).
+        /// </summary>
+        public TS_Rule GetRules(IUserDept Subject)
+        {
+            if (Rules == null)
+                FillRules();
+            if (TopNodes.Count == 0)
+                FillTree();
+            TS_Rule found;
+            if (Rules.TryGetValue(Tuple.Create(Subject.type, Subject.id), out found))
+                return found;
+            int deptId = Subject.type == UserDeptType.User ? Subject.parent_id : Subject.id;
+            var dept = Find(d => d.IdDept == deptId);
+            if (dept != null)
+            {
+                if (Subject.type == UserDeptType.Dept)
+                    dept = dept.Parent;
+                if (dept != null)
+                    dept.RecurseUp(d => Rules.TryGetValue(Tuple.Create(UserDeptType.Dept, d.IdDept), out found));
+            }
+            return found ?? new TS_Rule { Code = mdlTS.TS_Rules_Codes.TS_Rounding, SubjectId = Subject.id, SubjectType = Subject.type };
+        }
+
+        #endregion
 
         #region Absences
 
