@@ -17,13 +17,13 @@ namespace tscore
         private const int cod_clocksync = 6;
 
         /// <summary>Users met on a device and missing from the database are created.</summary>
-        public bool Users_AutoCreate = false;
+        public bool Users_AutoCreate { get; set; } = false;
         /// <summary>Biometric data (personal information) may be stored and sent to devices.</summary>
-        public bool PersonalInfo_use = false;
+        public bool PersonalInfo_use { get; set; } = false;
         /// <summary>Tell the operator about personal information while its use is off.</summary>
-        public bool PersonalInfo_notify = true;
+        public bool PersonalInfo_notify { get; set; } = true;
         /// <summary>Set the devices' clock on connection.</summary>
-        public bool ClockSync = true;
+        public bool ClockSync { get; set; } = true;
 
         public void Load(MySqlConnection cn = null)
         {
