@@ -17,6 +17,8 @@ namespace tscore
         private int _HighestVisibileDepartment;
         private readonly Dictionary<Tuple<UserDeptType, int>, List<UserSchedulesEx_Record>> Absences = new Dictionary<Tuple<UserDeptType, int>, List<UserSchedulesEx_Record>>();
         private Dictionary<Tuple<UserDeptType, int>, TS_Rule> Rules;
+        private readonly Dictionary<Tuple<UserDeptType, int>, List<TS_Calendar>> Calendars = new Dictionary<Tuple<UserDeptType, int>, List<TS_Calendar>>();
+        private DateTime CalendarsStart, CalendarsEnd;
 
         /// <param name="Fill">true fills the whole tree at once</param>
         public DepartmentTree(bool Fill)
@@ -48,6 +50,7 @@ namespace tscore
         {
             TopNodes.Clear();
             Absences.Clear();
+            Calendars.Clear();
             Rules = null;
             OnConnection(c =>
             {
@@ -187,6 +190,56 @@ namespace tscore
                     dept.RecurseUp(d => Rules.TryGetValue(Tuple.Create(UserDeptType.Dept, d.IdDept), out found));
             }
             return found ?? new TS_Rule { Code = mdlTS.TS_Rules_Codes.TS_Rounding, SubjectId = Subject.id, SubjectType = Subject.type };
+        }
+
+        #endregion
+
+        #region Calendars
+
+        /// <summary>Loads, for every user of the tree, the plans (own and inherited) that touch the period.</summary>
+        public void FillCalendars(DateTime StartDate, DateTime EndDate)
+        {
+            if (TopNodes.Count == 0)
+                FillTree();
+            Calendars.Clear();
+            CalendarsStart = StartDate;
+            CalendarsEnd = EndDate;
+            foreach (var u in GetUsers(true))
+                GetCalendars(u, StartDate, EndDate);
+        }
+
+        /// <summary>Loads the plans of the subject (own and inherited) that touch the period.</summary>
+        public void FillCalendars(IUserDept Subject, DateTime StartDate, DateTime EndDate)
+        {
+            Calendars.Clear();
+            CalendarsStart = StartDate;
+            CalendarsEnd = EndDate;
+            GetCalendars(Subject, StartDate, EndDate);
+        }
+
+        public List<TS_Calendar> GetCalendars(TS_User User, DateTime StartDate, DateTime EndDate)
+        {
+            return GetCalendars((IUserDept)User, StartDate, EndDate);
+        }
+
+        public List<TS_Calendar> GetCalendars(TS_Department Department, DateTime StartDate, DateTime EndDate)
+        {
+            return GetCalendars((IUserDept)Department, StartDate, EndDate);
+        }
+
+        /// <summary>
+        /// The plans that touch the period for the subject: its own, then those of the departments
+        /// above it (for a user only when he uses the department's plans).
+        /// </summary>
+        private List<TS_Calendar> GetCalendars(IUserDept Subject, DateTime StartDate, DateTime EndDate)
+        {
+            if (StartDate < CalendarsStart || EndDate > CalendarsEnd)
+                return OnConnection(c => TS_Calendar.Load(Subject, StartDate, EndDate, c));
+            var key = Tuple.Create(Subject.type, Subject.id);
+            List<TS_Calendar> cals;
+            if (!Calendars.TryGetValue(key, out cals))
+                Calendars[key] = cals = OnConnection(c => TS_Calendar.Load(Subject, CalendarsStart, CalendarsEnd, c));
+            return cals.Where(c => c.StartDate <= EndDate && c.EndDate >= StartDate.Date).ToList();
         }
 
         #endregion

@@ -20,8 +20,8 @@ namespace tscore
             public IUserDept selected_UserDept;
             public IUserDept UserDept;
             public string selected_name;
-            public System.Collections.IList Calendars;
-            /// <summary>True when a plan was laid on the cell (Calendars, the TS_Calendar list, is set with it).</summary>
+            public List<TS_Calendar> Calendars;
+            /// <summary>True when a plan was laid on the cell (Calendars is set with it).</summary>
             public bool conitains_calendar { get { return Calendars != null; } }
         }
 
