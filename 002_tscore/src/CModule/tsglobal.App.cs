@@ -1,10 +1,14 @@
 using System;
 using System.Collections.Concurrent;
+using System.Collections.Generic;
 using System.ComponentModel;
 using System.IO;
+using System.Linq;
 using System.Text;
 using System.Threading;
 using System.Threading.Tasks;
+using CModule.Devices;
+using MySql.Data.MySqlClient;
 using tscore;
 
 namespace CModule
@@ -28,6 +32,21 @@ namespace CModule
         public static Task bgDownload_WriteRecords;
         public static Thread ThDlRecords;
         #endregion
+
+        /// <summary>
+        /// The devices of ts_devices; the SDKs of the device families among them are started
+        /// (devices_shared.init_devices_sockets), each once.
+        /// </summary>
+        public static List<IA_Device> GetGlobalDevices(MySqlConnection cn = null)
+        {
+            List<IA_Device> devices = cn == null ? GetDevices(false) : GetDevices(cn);
+            bool zk = devices_shared.ZK == null && devices_shared.thZK == null && devices.Any(d => devices_shared.devList_ZK.Contains(d.devType));
+            bool av = devices_shared.AV_New == null && devices.Any(d => devices_shared.devList_AV.Contains(d.devType) || devices_shared.devList_AVCom.Contains(d.devType));
+            bool cv = devices_shared.CV == null && devices.Any(d => devices_shared.devList_CV.Contains(d.devType));
+            if (zk || av || cv)
+                devices_shared.init_devices_sockets(zk, av, cv);
+            return devices;
+        }
 
         /// <summary>LogSleep listed in async_logs while it sleeps.</summary>
         public static void LogTSleep(int ms, string where, string name, string stack, string tag, bool verbose)
