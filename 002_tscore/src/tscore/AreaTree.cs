@@ -156,7 +156,7 @@ namespace tscore
                 return false;
             }
 
-            Parent = ATree.ListAllNodes.FirstOrDefault(n => n.object_type == AreaTreeObjectType.Area && n.id == parent_id);
+            Parent = ATree.ListAllNodes.FirstOrDefault(n => n.object_type == AreaTreeObjectType.area && n.id == parent_id);
 
             return (Parent != null);
         }

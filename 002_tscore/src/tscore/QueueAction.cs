@@ -93,14 +93,14 @@ namespace tscore
         #region instance methods
 
         /// <summary>
-        /// AddUser and ModifyUser both upsert the row; other action types do nothing.
+        /// InsertUser and UpdateUser both upsert the row; other action types do nothing.
         /// </summary>
         public void Save(MySqlConnection cn, CTS_User u)
         {
             switch (Action)
             {
-                case QueueActionType.AddUser:
-                case QueueActionType.ModifyUser:
+                case QueueActionType.InsertUser:
+                case QueueActionType.UpdateUser:
                     Update(cn, u, idDevice);
                     break;
                 case QueueActionType.DeleteUser:

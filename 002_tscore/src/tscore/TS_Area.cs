@@ -1,3 +1,4 @@
+using Devices = CModule.Devices;
 using MySql.Data.MySqlClient;
 using System.Collections.Generic;
 using System.Data;

@@ -67,7 +67,7 @@ namespace CModule.Devices
             ret = -1;
 
             int conntype = 0;
-            EReportStatus(DeviceStatusReport.Connecting, null);
+            EReportStatus(DeviceStatusReport.Connecting, (string)null);
 
             bool Device_is_connected = false;
             try {
@@ -128,7 +128,7 @@ namespace CModule.Devices
                 Console.WriteLine("CV->Connect: [" + addr + "] connessione fallita");
                 Disconnect(DeviceStatusReport.ConnFailed);
             } else {
-                EReportStatus(DeviceStatusReport.Connected, null);
+                EReportStatus(DeviceStatusReport.Connected, (string)null);
             }
 
             return Device_is_connected;
@@ -140,8 +140,8 @@ namespace CModule.Devices
                 ret = -1;
                 CV.CVClosePort(out ret);
 
-                if (EventToRaise != DeviceStatusReport.NotSet) {
-                    EReportStatus(EventToRaise, null);
+                if (EventToRaise != DeviceStatusReport.Undefinded) {
+                    EReportStatus(EventToRaise, (string)null);
                 }
             } catch { }
         }
@@ -291,7 +291,7 @@ namespace CModule.Devices
                     // leggo da 1 a NumRecords per prendermi tutti i log (partono da 1, non da 0)
                     for (UInt32 i = 1; i <= NumRecords; i++) {
                         if (tsglobal.STOP_ALL  || bgw.CancellationPending) {
-                            EReportStatus(DeviceStatusReport.Canceling, null);
+                            EReportStatus(DeviceStatusReport.Canceling, (string)null);
                             break;
                         }
                         sbyte rtype = 5;
@@ -392,7 +392,7 @@ namespace CModule.Devices
                     if (records != null && records.Count > 0) {
                         foreach (TS_Record tmpRS in records) {
                             if (tsglobal.STOP_ALL || bgw.CancellationPending) {
-                                EReportStatus(DeviceStatusReport.Canceling, null);
+                                EReportStatus(DeviceStatusReport.Canceling, (string)null);
                                 break;
                             }
                             CTUSERINFO_VP ut;
@@ -430,7 +430,7 @@ namespace CModule.Devices
                                 }
                             }
 
-                            EReportStatus(DeviceStatusReport.GetRecordsStep, null);
+                            EReportStatus(DeviceStatusReport.GetRecordsStep, (string)null);
                         }
                     }
 
@@ -448,7 +448,7 @@ namespace CModule.Devices
                 }
 
                 if (!bgw.CancellationPending) {
-                    EReportStatus(DeviceStatusReport.Completed, null);
+                    EReportStatus(DeviceStatusReport.Completed, (string)null);
                 }
 
             } catch (Exception Ex) {
@@ -534,7 +534,7 @@ namespace CModule.Devices
                 for (int i = 1; i <= MaxUsers; i++) {
 
                     if (Cancel) {
-                        EReportStatus(DeviceStatusReport.Canceling, null);
+                        EReportStatus(DeviceStatusReport.Canceling, (string)null);
                         return null;
                     }
 
@@ -603,7 +603,7 @@ namespace CModule.Devices
                     foreach (CVUser u in CVUserList) {
 
                         if (Cancel) {
-                            EReportStatus(DeviceStatusReport.Canceling, null);
+                            EReportStatus(DeviceStatusReport.Canceling, (string)null);
                             return null;
                         }
 

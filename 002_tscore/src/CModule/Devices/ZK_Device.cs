@@ -107,7 +107,7 @@ namespace CModule.Devices
                 // Any earlier session on the shared component is closed before a new connection is
                 // opened.
                 ZK.Disconnect();
-                EReportStatus(DeviceStatusReport.Connecting, null);
+                EReportStatus(DeviceStatusReport.Connecting, (string)null);
 
                 ZK.SetCommPassword(devKey.ToInt());
 
@@ -211,7 +211,7 @@ namespace CModule.Devices
             }
             else
             {
-                EReportStatus(DeviceStatusReport.Connected, null);
+                EReportStatus(DeviceStatusReport.Connected, (string)null);
             }
 
             return Ret;
@@ -226,7 +226,7 @@ namespace CModule.Devices
                 // Disconnected itself is never reported. Only other events passed in are raised.
                 if (EventToRaise != DeviceStatusReport.Disconnected)
                 {
-                    EReportStatus(EventToRaise, null);
+                    EReportStatus(EventToRaise, (string)null);
                 }
             }
             catch { }
@@ -443,7 +443,7 @@ namespace CModule.Devices
 
                             if (tsglobal.STOP_ALL || MyBackgroundWorker.CancellationPending)
                             {
-                                EReportStatus(DeviceStatusReport.Canceling, null);
+                                EReportStatus(DeviceStatusReport.Canceling, (string)null);
                                 break;
                             }
 
@@ -552,7 +552,7 @@ namespace CModule.Devices
 
                 if (!MyBackgroundWorker.CancellationPending)
                 {
-                    EReportStatus(DeviceStatusReport.Completed, null);
+                    EReportStatus(DeviceStatusReport.Completed, (string)null);
                 }
             }
             catch (AccessViolationException ex)
@@ -710,7 +710,7 @@ namespace CModule.Devices
                         // when cancelling is dropped.
                         if (Cancel)
                         {
-                            EReportStatus(DeviceStatusReport.Canceling, null);
+                            EReportStatus(DeviceStatusReport.Canceling, (string)null);
                             break;
                         }
 
@@ -764,7 +764,7 @@ namespace CModule.Devices
                 #region bw behavior [completion status]
                 if (!Cancel)
                 {
-                    EReportStatus(DeviceStatusReport.Completed, null);
+                    EReportStatus(DeviceStatusReport.Completed, (string)null);
                 }
 
                 #endregion
