@@ -110,6 +110,7 @@ namespace tscore.Tests
                 read.md5psw = mdlComune.CryptProfPwdMD5(p.id, "segreta");
                 Assert.True(read.Save(cn));
                 Assert.Equal(mdlComune.CryptProfPwdMD5(p.id, "segreta"), new TS_Profile(p.id).md5psw);
+                Assert.Equal(new[] { "0 Amministratore", p.id + " Capo" }, mdlTS.GetAllProfiles(cn, false).Select(x => x.id + " " + x.name));
 
                 mdlComune.APP = new TS_Application { Profile = read };
                 Assert.True(mdlComune.CheckPrivilegi(profile_level.Privilegiato, false));

@@ -54,15 +54,8 @@ namespace tscore
         {
             get
             {
-                switch (plevel)
-                {
-                    case 6: return "Amministratore";
-                    case 4:
-                    case 5: return "General manager";
-                    case 3: return "Capo ufficio";
-                    case 2: return "Operatore";
-                    default: return "Utente";
-                }
+                var names = mdlTS.profile_names(mdlComune.APP?.Lang);
+                return plevel >= 0 && plevel < names.Length ? names[plevel] : plevel.ToString();
             }
         }
 
