@@ -289,16 +289,19 @@ CREATE TABLE ts_records_history (
 CREATE TABLE ts_workcodes (
   id INT NOT NULL AUTO_INCREMENT,
   WorkCode_Number INT NOT NULL DEFAULT 0,
-  WorkCode_Desc VARCHAR(100) NOT NULL DEFAULT '',
+  WorkCode_Title VARCHAR(100) NOT NULL DEFAULT '',
+  WorkCode_Desc VARCHAR(255) NOT NULL DEFAULT '',
   WorkCode_ValidForService TINYINT(1) NOT NULL DEFAULT 1,
+  WorkCode_WriteMessages TINYINT(1) NOT NULL DEFAULT 0,
+  WorkCode_NotDeletable TINYINT(1) NOT NULL DEFAULT 0,
   WorkCode_Functions TEXT,
   PRIMARY KEY (id),
-  KEY ix_workcodes_num (WorkCode_Number)
+  UNIQUE KEY ux_workcodes_num (WorkCode_Number)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
 CREATE TABLE ts_projects (
   prj_project_id INT NOT NULL AUTO_INCREMENT,
-  prj_parent_id INT NOT NULL DEFAULT 0,
+  prj_parent_id INT NOT NULL DEFAULT -1,
   prj_name VARCHAR(100) NOT NULL DEFAULT '',
   prj_shortname VARCHAR(20) NOT NULL DEFAULT '',
   prj_description TEXT,
@@ -349,16 +352,25 @@ CREATE TABLE ts_export_logs (
 
 CREATE TABLE ts_qrcards (
   id INT NOT NULL AUTO_INCREMENT,
+  code VARCHAR(32) NOT NULL DEFAULT '',
   note VARCHAR(100) DEFAULT '',
   email_note TEXT,
-  mailTo VARCHAR(255) DEFAULT '',
+  mailTo TEXT,
+  devices TEXT,
+  content TEXT,
   date_validation_start DATETIME DEFAULT NULL,
   validation_length INT NOT NULL DEFAULT 0,
   validation_times INT NOT NULL DEFAULT 0,
+  demo TINYINT(1) NOT NULL DEFAULT 0,
   created DATETIME NOT NULL DEFAULT CURRENT_TIMESTAMP,
-  PRIMARY KEY (id)
+  PRIMARY KEY (id),
+  UNIQUE KEY ux_qrcards_code (code)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
 INSERT INTO ts_updates (Ver, Extra) VALUES (100, 0);
 
 INSERT INTO ts_settings (Cod, Val1, Val2, Val3, ValData) VALUES (7, '0', '', '', '');
+
+INSERT INTO ts_workcodes (WorkCode_Number, WorkCode_Title, WorkCode_Desc, WorkCode_ValidForService, WorkCode_NotDeletable) VALUES (0, 'Nessun codice', 'Marcatura senza codice lavoro', 1, 1);
+
+INSERT INTO ts_projects (prj_project_id, prj_parent_id, prj_name, prj_shortname, prj_description) VALUES (1, -1, 'Progetto principale', 'PRINC', 'Progetto principale: i suoi codici lavoro valgono per tutti i progetti');
