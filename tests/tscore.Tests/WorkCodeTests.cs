@@ -1,13 +1,18 @@
 using System;
+using System.Drawing;
+using System.IO;
 using System.Linq;
+using CModule;
+using CModule.Devices;
 using MySql.Data.MySqlClient;
 using TestSupport;
 using tscore;
 using Xunit;
+using ZXing;
 
 namespace tscore.Tests
 {
-    /// <summary>Work codes and projects on the real schema (which holds code 0 and the main project 1).</summary>
+    /// <summary>Work codes, projects and QR-Cards on the real schema (which holds code 0 and the main project 1).</summary>
     public class WorkCodeTests : IDisposable
     {
         private readonly TestDatabase db = new TestDatabase();
@@ -103,6 +108,39 @@ namespace tscore.Tests
 
             Assert.True(back.Delete());
             Assert.False(back.Revert());
+        }
+    
+        [Fact]
+        public void QR_card_content_reads_back_from_its_image_and_its_pdf_has_one_page()
+        {
+            mdlComune.qrcard_font = File.ReadAllBytes(Path.Combine(Path.GetDirectoryName(TestDatabase.SchemaPath()), "DejaVuSans-Bold.ttf"));
+            mdlComune.qr_tmpFolder = Path.GetTempPath();
+            // 10:25 to 10:24 of the next day: 24 hours
+            var qr = new QR_Card(new DateTime(2027, 3, 1, 10, 25, 40), new DateTime(2027, 3, 2, 10, 24, 0), 3) { note = "Visitatori" };
+            qr.add_device("QV0001", ts_devices.QVisio);
+            qr.add_device("QV0002", ts_devices.QVisioPro);
+            Assert.Equal(24, qr.validation_length);
+
+            string read = new BarcodeReader().Decode(qr.create_qr()).Text;
+            Assert.Equal(qr.content, read);
+            Assert.Contains(";from=202703011025;h=24;n=3;dev=QV0001,QV0002", read);
+            Assert.Equal(read, new BarcodeReader().Decode(qr.create_card()).Text);
+
+            Assert.True(qr.create_pdf(make: false));
+            try
+            {
+                Assert.Equal(1, PdfSharp.Pdf.IO.PdfReader.Open(qr.pdf_file, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount);
+                using (MySqlConnection cn = db.Open())
+                using (var cmd = new MySqlCommand("SELECT CONCAT(note, '|', validation_length, '|', validation_times, '|', devices) FROM ts_qrcards WHERE code = @c", cn))
+                {
+                    cmd.Parameters.AddWithValue("@c", qr.code);
+                    Assert.Equal("Visitatori|24|3|QV0001,QV0002", cmd.ExecuteScalar());
+                }
+            }
+            finally
+            {
+                File.Delete(qr.pdf_file);
+            }
         }
     }
 }
