@@ -167,9 +167,14 @@ namespace tscore.Tests
                 }
             Func<string, int, int> count = (table, num) => Convert.ToInt32(mysql.Scalar("SELECT COUNT(*) FROM " + table + " WHERE idUser = @u", num));
 
+            var tree = new DepartmentTree(true);
+            DateTime feb = new DateTime(2024, 2, 1), mar = new DateTime(2024, 3, 1).AddSeconds(-1);
+            Assert.Equal(new[] { 2, 2 }, tree.GetRecordsDividedByUser(feb, mar, RecordDirections.Both, RecordExtraInformation.Full).Values.Select(l => l.Count));
+            Assert.Empty(tree.GetRecordsDividedByUser(a, feb, mar, RecordDirections.Uscita, RecordExtraInformation.None));
+
             var cleaned = new List<int>();
-            var c = new TS_RecordCleaner { CommandType = clear_command.clean_range, StartDate = new DateTime(2024, 2, 1), EndDate = new DateTime(2024, 3, 1).AddSeconds(-1) };
-            c.UsersToClear = new DepartmentTree(true).GetUsers(a, false);
+            var c = new TS_RecordCleaner { CommandType = clear_command.clean_range, StartDate = feb, EndDate = mar };
+            c.UsersToClear = tree.GetUsers(a, false);
             c.UserDeleted += ev => cleaned.Add(ev.User.idUser);
             c.Clean();
             Assert.Equal(new[] { 1 }, cleaned);
