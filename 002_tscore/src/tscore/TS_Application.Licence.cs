@@ -27,10 +27,14 @@ namespace tscore
             get { return mdlCloud.WebPage("help"); }
         }
 
-        /// <summary>The main window's title: program and version, and the trial when running on it.</summary>
+        /// <summary>The main window's title: program and version, the trial when running on it, the profile in use.</summary>
         public string updated_app_name
         {
-            get { return Application.ProductName + " " + GetVersion(false) + (Demo ? " - versione dimostrativa" : ""); }
+            get
+            {
+                return Application.ProductName + " " + GetVersion(false) + (Demo ? " - versione dimostrativa" : "")
+                    + (string.IsNullOrEmpty(Profile?.name) ? "" : " - " + Profile.name);
+            }
         }
 
         /// <summary>
