@@ -27,6 +27,7 @@ namespace tscore
         public TS_Database Database = new TS_Database();
         public TS_Advanced Advanced = new TS_Advanced();
         public TS_DayNight DayNight { get; set; } = new TS_DayNight();
+        public TS_TimeSettings TimeSettings = new TS_TimeSettings();
         public ts_proxy ProxyConf = new ts_proxy();
 
         /// <summary>The image list of the chosen theme (mdlComune.il_main_black or il_main_blue).</summary>
@@ -129,6 +130,7 @@ namespace tscore
             {
                 Advanced.Load(cn);
                 DayNight.Load(cn);
+                TimeSettings.Load(cn);
                 Password = mdlComune.ToSecure(mysql.Scalar(cn, "SELECT Val1 FROM ts_settings WHERE Cod = @Cod", TS_Advanced.cod_password)?.ToString() ?? "");
             }
         }
