@@ -30,12 +30,14 @@ namespace CModule
     {
         off = 0,
         ie = 1,
-        manual = 2
+        manual = 2,
+        proxy_off = off, proxy_ie = ie, proxy_on = manual
     }
     public enum ts_proxy_credentials
     {
         off = 0,
         load_default = 1,
         manual = 2,
+        proxy_cred_off = off, proxy_cred_ad = load_default, proxy_cred_manual = manual
     }
 }

@@ -48,7 +48,17 @@ namespace CModule.Devices
         SendRecordsCount,
         SendUsersCount,
         DeviceOccupied,
-        Waiting
+        Waiting,
+        /// <summary>Start of the writing of the synchronised users' state on the PC (data: the count).</summary>
+        SyncData_User,
+
+        QueueInfo = Waiting, ReSync = Connecting, Init = Connected, ConnectionError = ConnFailed,
+        GetData_RecordStart = GetRecordsStart, GetData_Users = GetRecordsStep, GetData_RecordCompleted = WriteRecordsStart,
+        SetData_Record = WriteRecordsStep, GetData_UserStart = GetUsersStart, GetData_UsersNext = GetUsersStep,
+        SetData_RecordStart = SetUsersStart, SetData_User = SetUsersStep, DeleteData_Start = DelUsersStart,
+        DeleteData_User = DelUsersStep, Disconnected_Device = Disconnected, ActionCompleted = Completed,
+        WaitingForCancellation = Canceling, UserCancelled = Canceled, Report_Error = Error,
+        SFTP_LowTransfer_Error = DeviceOccupied
     }
     /// <summary>
     /// Kind of content carried by a device message
@@ -104,7 +114,11 @@ namespace CModule.Devices
         /// <summary>
         /// User exists on the device and need to be downloaded on background
         /// </summary>
-        BackgroundDownload = 8
+        BackgroundDownload = 8,
+
+        DownloadData = Download, DownloadRecords = Download, UploadData = Upload, UploadUsers = Upload,
+        /// <summary>SmartSync's background actions: clockings downloaded, users uploaded.</summary>
+        ClockData = BackgroundDownload, UserData = BackgroundUpload
     }
     /// <summary>
     /// Represents the device communication status
@@ -127,7 +141,11 @@ namespace CModule.Devices
         /// <summary>
         /// Smart synchronization is running and active and actively trying to open a connection
         /// </summary>
-        running = 4
+        running = 4,
+        /// <summary>
+        /// Smart synchronization runs on this PC (it holds the one-PC-at-a-time lock)
+        /// </summary>
+        Initialized = 8
     }
     /// <summary>
     /// Enumerator of all available device and application mode
@@ -158,7 +176,12 @@ namespace CModule.Devices
         /// USB drive communication
         /// </summary>
         usb_drive,
-        offline
+        offline,
+        CloudConnect,
+        Locale,
+
+        LAN_Ethernet_Wifi = lan, TCP = lan, UDP = lan, USB_Disk_Pendrive = usb_drive, Serial_Rs232 = rs232, COM = rs232,
+        Serial_Rs485 = rs485, Off_Line = offline
     }
     public enum ts_connection_protocol
     {
@@ -188,7 +211,22 @@ namespace CModule.Devices
         QVisioPro,
         M4XP,
         M6XP,
-        M8P
+        M8P,
+        DGUARD,
+        faceStation2,
+        faceLite,
+        iDrive,
+        iDrive_REST,
+        SensorNet,
+        iClock,
+        SRDEXT485,
+        SRD485,
+        MP_1201,
+        TS_IO8C,
+
+        ZK_i980 = i980, ZK_i985 = i985, ZK_xFace_380 = xFace380, ZK_xFace_103 = xFace103, ZK_MF_M8 = M8P,
+        AV_i910 = i910, AV_i955 = i955, AV_M6 = M6, AV_M3_PRO = M3P, AV_M6_PRO = M6P, AV_M4_PRO = M4P,
+        AV_M4_XP = M4XP, AV_M6_XP = M6XP, CV_M3 = M3, CMI_iRis_170 = iRIS170
     }
     #endregion
 
@@ -225,6 +263,8 @@ namespace CModule.Devices
         bool Enabled { get; set; }
         int Port { get; set; }
         bool isBiometric { get; }
+        /// <summary>The device's id as an area-tree object (idDevice)</summary>
+        int id { get; }
         #endregion
 
         #region methods

@@ -480,6 +480,9 @@ namespace CModule.Devices
 
 
         public int idDevice { get; set; }
+
+        /// <summary>IA_Device.id: the device's id in the area tree.</summary>
+        public int id { get { return idDevice; } }
         
         public int idArea { get; set; }
         
