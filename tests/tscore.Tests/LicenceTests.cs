@@ -15,6 +15,9 @@ namespace tscore.Tests
     public class LicenceTests : IDisposable
     {
         private readonly string root = Path.Combine(Path.GetTempPath(), "lic_" + Guid.NewGuid().ToString("N"));
+        private readonly TS_Folders old_folder = tsglobal.Folder;
+        private readonly string old_ini = IniCommands.iniPath, old_identity = mdlComune.IdentityFolder;
+        private readonly TS_Application old_app = mdlComune.APP;
 
         public LicenceTests()
         {
@@ -27,6 +30,10 @@ namespace tscore.Tests
         public void Dispose()
         {
             Directory.Delete(root, true);
+            tsglobal.Folder = old_folder;
+            IniCommands.iniPath = old_ini;
+            mdlComune.IdentityFolder = old_identity;
+            mdlComune.APP = old_app;
         }
 
         private static void WriteTrialStart(DateTime start)
