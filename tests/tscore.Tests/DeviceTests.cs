@@ -37,6 +37,13 @@ namespace tscore.Tests
         public void Dispose()
         {
             db.Dispose();
+            foreach (string v in new[] { "ZK_STANDIN_RECORDS", "AV_STANDIN_RECORDS" })
+            {
+                string path = Environment.GetEnvironmentVariable(v);
+                if (path != null)
+                    File.Delete(path);
+                Environment.SetEnvironmentVariable(v, null);
+            }
         }
 
         /// <summary>A ts_devices row on 127.0.0.1 with a port no other test used (a new terminal).</summary>
@@ -47,12 +54,12 @@ namespace tscore.Tests
             return TS_Device.FromID(id);
         }
 
-        private static string Clockings(string variable, params string[] lines)
+        /// <summary>The clockings file the stand-in named by variable loads when a terminal is first connected.</summary>
+        private static void Clockings(string variable, params string[] lines)
         {
             string path = Path.GetTempFileName();
             File.WriteAllLines(path, lines);
             Environment.SetEnvironmentVariable(variable, path);
-            return path;
         }
 
         private static List<object[]> Records()
