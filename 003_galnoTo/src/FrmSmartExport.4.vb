@@ -549,7 +549,7 @@ Partial Public Class FrmSmartExport
         ' Popola_TabSchedule and popola_lv_schedule enable them again.
         bu_schedule_new.Enabled = False
         lv_schedule.Enabled = False
-        popola_schedule(Nothing)
+        popola_schedule(sched:=Nothing)
         tb_schedule_name.SelectAll()
         tb_schedule_name.Focus()
     End Sub

@@ -68,7 +68,7 @@ Public Class TS_ReportCalanderApriPorta
     ''' <param name="Date1">Data iniziale del Periodo.</param>
     ''' <param name="Date2">Data finale del Periodo.</param>
     ''' <param name="SerializePeriod">Definisce se deve essere considerato un "Report Periodico"</param>
-    Sub GenRecords(UserDeptSelection As IUserDept, Date1 As Date, Date2 As Date, RecordSelection As RecordDirections, Optional ByVal SerializePeriod As Boolean = False)
+    Overloads Sub GenRecords(UserDeptSelection As IUserDept, Date1 As Date, Date2 As Date, RecordSelection As RecordDirections, Optional ByVal SerializePeriod As Boolean = False)
 
         If STOP_ALL Then Return
 

@@ -8,7 +8,6 @@ Partial Public Class UC_TimeSegment
     ''' Determines whether or not the segment can be deleted (or has already been deleted)
     ''' </summary>
     Private _DeleteEnabled As Boolean = True
-    Private _Segment As New tscore.TS_TimeSegment
     Private UC_ready As Boolean = False
     Private _DisplayedErrorMessage As String = ""
 

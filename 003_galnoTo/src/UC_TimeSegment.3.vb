@@ -53,7 +53,7 @@ Partial Public Class UC_TimeSegment
         End Set
     End Property
 
-    Public ReadOnly Property Segment As TS_TimeSegment
+    Public ReadOnly Property Segment As TS_TimeSegment = New TS_TimeSegment
 
 
     Private Sub update_allineamento_in_label()

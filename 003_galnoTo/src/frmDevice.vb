@@ -662,7 +662,7 @@ Public Class frmDevice
         Using cn = mysql.NewCN(False)
           ' All entries are saved on one connection. Only entries whose Save returns True are
           ' counted, by type, and other bio types are saved but not counted.
-          For Each x In list
+          For Each x As bioInfo In list
             If x.Save(cn) Then
               Select Case x.bioType
                 Case bioType.fingerprint

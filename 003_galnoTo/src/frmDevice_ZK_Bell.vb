@@ -299,7 +299,7 @@ Public Class frmDevice_ZK_Bell
         If CModule.Devices.devices_shared.ZK.GetBellSchDataEx(1, bellID, index, bellStato, bellHour, bellMIn, bellSound, bellType, bellCicalino, bellRele) Then
 
             If Not canUpdate Then
-                MessageBox.Show($"La memoria delle programmazioni eccede il massimo consentito ({MaxSchedules}){tscore.mdlComune.NL}{tscore.mdlComune.NL}Eliminare le programmazioni in eccesso direttamente dal dispositivo hardware e riprovare", "Limite raggiunto", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                MessageBox.Show($"La memoria delle programmazioni eccede il massimo consentito ({MaxSchedules}){common.NL}{common.NL}Eliminare le programmazioni in eccesso direttamente dal dispositivo hardware e riprovare", "Limite raggiunto", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Return (-3)
             End If
             ' This marks that the index already exists. A successful write adds 1 more, so the
@@ -335,7 +335,7 @@ Public Class frmDevice_ZK_Bell
             ' reported, so the message shown is the communication failure one.
             CModule.Devices.devices_shared.ZK.GetLastError(result)
             If result <> 0 Then
-                MessageBox.Show($"Programmazione fallita restituendo il seguente codice errore:{tscore.mdlComune.NL}{tscore.mdlComune.NL}{result.ToString()}")
+                MessageBox.Show($"Programmazione fallita restituendo il seguente codice errore:{common.NL}{common.NL}{result.ToString()}")
             Else
                 MessageBox.Show("Comunicazione con il dispositivo fallita")
             End If

@@ -363,7 +363,7 @@ Partial Public Class frmDevices
 
             Console.WriteLine(String.Format("Exception popolaDevice[idDevice=[{0}]: ", If(Device Is Nothing, "0", Device.idDevice)) & ex.Message)
             ' On error the tree is reloaded with no selection.
-            LoadAreasTreeView(Nothing)
+            LoadAreasTreeView(SelectedNode:=Nothing)
 
         End Try
 
@@ -397,7 +397,7 @@ Partial Public Class frmDevices
             End If
 
             ' Reload
-            LoadAreasTreeView(Nothing)
+            LoadAreasTreeView(SelectedNode:=Nothing)
         End Using
 
     End Sub

@@ -361,7 +361,7 @@ Partial Public Class frmDevices
 				thPool.Clear()
 				Delay = 3000
 				forceDrawDevices = False
-				LoadAreasTreeView(Nothing)
+				LoadAreasTreeView(SelectedNode:=Nothing)
 			End If
 
 			' Delay drops by 100 for each 100 ms sleep, so a full check runs about every 10 s

@@ -446,9 +446,9 @@ startagain:
             Return _SelWorkCode
         End Get
         Set(value As TS_WorkCode)
-            If _SelWorkCode IsNot Nothing Then RemoveHandler _SelWorkCode.PropertyChanged, AddressOf EnableButtons
+            If _SelWorkCode IsNot Nothing Then RemoveHandler _SelWorkCode.PropertyChanged, EnableButtons
             _SelWorkCode = value
-            If _SelWorkCode IsNot Nothing Then AddHandler SelWorkCode.PropertyChanged, AddressOf EnableButtons
+            If _SelWorkCode IsNot Nothing Then AddHandler SelWorkCode.PropertyChanged, EnableButtons
         End Set
     End Property
 

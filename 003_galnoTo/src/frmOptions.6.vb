@@ -8,7 +8,7 @@ Partial Public Class frmOptions
 
 #Region "WorkCode"
 
-    Private WithEvents SelWorkCode As TS_WorkCode
+    Private _SelWorkCode As TS_WorkCode
 
     ''' <summary>
     ''' Gestisce la visibilità o meno delle componenti di dettaglio workcode
@@ -74,9 +74,10 @@ Partial Public Class frmOptions
     ''' <summary>
     ''' Ricarica la listview contente i codici lavoro
     ''' </summary>
-    ''' <param name="RetainSelection">Se TRUE tenta di mantenere la stessa selezione precedente</param>
-    ''' <param name="NewWorkCode">Selezione un nuovo workcode se esiste</param>
-    Public Sub RefreshWorkCodeListView(ByVal RetainSelection As Boolean, ByVal NewWorkCode As Boolean)
+    ''' <param name="refreshProjects">Se TRUE tenta di mantenere la stessa selezione precedente</param>
+    ''' <param name="fromNewButton">Selezione un nuovo workcode se esiste</param>
+    Public Sub RefreshWorkCodeListView(Optional ByVal refreshProjects As Boolean = False, Optional ByVal fromNewButton As Boolean = False)
+        Dim RetainSelection As Boolean = refreshProjects, NewWorkCode As Boolean = fromNewButton
         ' The prompt appears only for a modified code that is already in the database.
         ' RefreshFromDB runs whatever the answer, so on No the edits are replaced by database
         ' values.

@@ -22,7 +22,7 @@ Partial Public Class frmUserDept
 
 #Region "TimedPresenze"
 
-    Private Sub StartTimedPresenze(ExportXls As Boolean)
+    Private Sub TimedPresenze_Tick(ExportXls As Boolean)
         Try
             ' Invoke runs Report_Prepare on the UI thread and blocks this thread until it returns.
             Me.Invoke(Sub() Report_Prepare(SelectedRptButton, ExportXls))

@@ -331,9 +331,7 @@ Partial Public Class frmUserDept
                                                              ' so it hands over to the UI thread.
                                                              ' SelectedRptButton is read when the timer fires, so
                                                              ' the last button chosen wins.
-                                                             Me.Invoke(New Action(Sub()
-                                                                                      Report_Prepare(SelectedRptButton, Seralize)
-                                                                                  End Sub))
+                                                             TimedPresenze_Tick(Seralize)
                                                          End Sub, Nothing, DefTimeOut, Threading.Timeout.Infinite)
         End If
     End Sub

@@ -63,11 +63,6 @@ Partial Public Class frmUserDept
     ''' </summary>
     Dim thTimedPresenze As Threading.Timer
 
-    ''' <summary>
-    ''' Unlike the designer fields above, this list view is created in code. Its Handles-based
-    ''' handlers start working only once an instance is assigned to this field.
-    ''' </summary>
-    Dim WithEvents lPresenze As ListView
     Dim command_panel_for_lw As Panel
 
     Dim FLP_RptOptions As FlowLayoutPanel

@@ -116,8 +116,8 @@ Public Class frm_AV_Scanner
             If MessageBox.Show(
                 String.Format("Esiste già l'impronta {0} memorizzata per questo utente.{1}{2}Sovrascrivere?",
                     bInfo.bioIndex,
-                    mdlComune.NL,
-                    mdlComune.NL),
+                    common.NL,
+                    common.NL),
                 "Attenzione!",
                 MessageBoxButtons.YesNo,
                 MessageBoxIcon.Exclamation) = DialogResult.No Then Exit Sub
