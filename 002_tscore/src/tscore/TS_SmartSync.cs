@@ -379,6 +379,9 @@ namespace tscore
                             workers.ForEach(w => { if (!w.CancellationPending) w.CancelAsync(); });
                     }
                 }
+                // the workers are done: a driver used outside SmartSync finds none of them
+                foreach (IA_Device d in devices)
+                    SetWorker(WorkerName(d), null);
             }
             finally
             {
@@ -403,7 +406,8 @@ namespace tscore
                 {
                     WaitResource(device);
                     device.OccupyResource();
-                    if (!device.Connect(mdlDeviceConnections.ClockSync))
+                    // no ping first: the connection itself tells an unreachable device
+                    if (!device.Connect(mdlDeviceConnections.ClockSync, false))
                     {
                         Log(device.devicename_for_log + ": non raggiungibile");
                         return result;
@@ -511,7 +515,8 @@ namespace tscore
                 {
                     WaitResource(device);
                     device.OccupyResource();
-                    if (!device.Connect(mdlDeviceConnections.ClockSync))
+                    // no ping first: the connection itself tells an unreachable device
+                    if (!device.Connect(mdlDeviceConnections.ClockSync, false))
                     {
                         Log(device.devicename_for_log + ": non raggiungibile");
                         return;

@@ -24,22 +24,22 @@ namespace CModule.Devices
 
         private const int queue_refresh_ms = 20000;
 
-        /// <summary>Connects bgConnect to the device; max_latency is the time its ping may take (ms).</summary>
-        public static void Conn_Avvia(IA_Device device, int max_latency)
+        /// <summary>Connects bgConnect to the device after delay milliseconds (the window shows its state meanwhile).</summary>
+        public static void Conn_Avvia(IA_Device device, int delay)
         {
             myDevice = device;
             if (bgConnect == null || bgConnect.IsBusy)
                 return;
             bgConnect.WorkerReportsProgress = true;
             bgConnect.WorkerSupportsCancellation = true;
-            bgConnect.RunWorkerAsync(max_latency);
+            bgConnect.RunWorkerAsync(delay);
         }
 
         public static void bgConnect_DoWork(object sender, DoWorkEventArgs e)
         {
             var bgw = (BackgroundWorker)sender;
             IA_Device device = myDevice;
-            int max_latency = e.Argument is int ? (int)e.Argument : 750;
+            int delay = e.Argument is int ? (int)e.Argument : 0;
             if (device == null)
                 return;
 
@@ -58,7 +58,10 @@ namespace CModule.Devices
                 device.OccupyResource();
                 taken = true;
 
-                if (!device.Connect(ClockSync, true, max_latency))
+                for (int waited = 0; waited < delay && !bgw.CancellationPending; waited += 100)
+                    tsglobal.LogSleep(100, "bgConnect_DoWork", device.devName, "", "delay", false);
+                // no ping first: the connection itself tells an unreachable device
+                if (bgw.CancellationPending || !device.Connect(ClockSync, false))
                 {
                     bgw.ReportProgress(0);
                     return;
