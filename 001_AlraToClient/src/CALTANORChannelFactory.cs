@@ -109,6 +109,11 @@ namespace AlraTo.Client
 
                 if (_umxClient == null)
                 {
+                    // Mono's WCF web client cannot write JSON request bodies: there the calls go
+                    // through RestChannel.
+                    if (Type.GetType("Mono.Runtime") != null)
+                        return _umxClient = (IRestClient)new RestChannel(_webChannelFactory.Endpoint.Address.Uri, _timeout).GetTransparentProxy();
+
                     return _umxClient = _webChannelFactory.CreateChannel();
                 }
                 else

@@ -204,16 +204,11 @@ namespace AlraTo.Client
                 {
                     _matchMonitorThread = new MatchMonitorThread(new MatchOperations(connection), new LogOperations(connection), matchMonitorInterval);
                     _matchMonitorThread.WorkerSupportsCancellation = true;
-                    _matchMonitorThread.MatchData += e => Raise(onMatchData, e);
-                    _matchMonitorThread.MatchLog += e => Raise(onMatchLog, e);
-                    _matchMonitorThread.AccessEventLog += e => Raise(onAccessEventLog, e);
-                    _matchMonitorThread.DeviceEventLog += e => Raise(onDeviceEventLog, e);
-                    _matchMonitorThread.Error += ex =>
-                    {
-                        CALTANORExceptionEventHandler handler = onCALTANORException;
-                        if (handler != null)
-                            handler(new CALTANORExceptionEventArgs() { IPAddress = IPAddress, SerialNumber = SerialNumber, Message = ex.Message });
-                    };
+                    _matchMonitorThread.MatchData += e => onMatchData?.Invoke(Stamp(e));
+                    _matchMonitorThread.MatchLog += e => onMatchLog?.Invoke(Stamp(e));
+                    _matchMonitorThread.AccessEventLog += e => onAccessEventLog?.Invoke(Stamp(e));
+                    _matchMonitorThread.DeviceEventLog += e => onDeviceEventLog?.Invoke(Stamp(e));
+                    _matchMonitorThread.Error += ex => onCALTANORException?.Invoke(Stamp(new CALTANORExceptionEventArgs() { Message = ex.Message }));
                     _matchMonitorThread.RunWorkerAsync();
                 }
 
@@ -301,39 +296,28 @@ namespace AlraTo.Client
                 return;
 
             OnDeviceStatus("Disconnected");
-            DisconnectedEventHandler handler = onDisconnected;
-            if (handler != null)
-                handler(new DisconnectedEventArgs() { IPAddress = IPAddress, SerialNumber = SerialNumber, Reason = e.Error != null ? e.Error.Message : "The lock on the device was lost." });
+            onDisconnected?.Invoke(Stamp(new DisconnectedEventArgs() { Reason = e.Error != null ? e.Error.Message : "The lock on the device was lost." }));
         }
 
         private void _doorStatusMonitorThread_CurDoorStatus(DoorStatusEventArgs doorStatusEventArgs)
         {
-            doorStatusEventArgs.IPAddress = IPAddress;
-            doorStatusEventArgs.SerialNumber = SerialNumber;
-            Raise(onDoorStatus, doorStatusEventArgs);
+            onDoorStatus?.Invoke(Stamp(doorStatusEventArgs));
         }
 
         private void OnDeviceStatus(string status)
         {
-            DeviceStatusEventHandler handler = onDeviceStatus;
-            if (handler != null)
-                handler(new DeviceStatusEventArgs() { IPAddress = IPAddress, SerialNumber = SerialNumber, Status = status });
+            onDeviceStatus?.Invoke(Stamp(new DeviceStatusEventArgs() { Status = status }));
         }
 
-        private void Raise<T>(Action<T> handler, T args) where T : ClientInfo
+        /// <summary>
+        /// Event arguments name the terminal they come from.
+        /// </summary>
+        private T Stamp<T>(T args) where T : ClientInfo
         {
-            if (handler == null)
-                return;
             args.IPAddress = IPAddress;
             args.SerialNumber = args.SerialNumber ?? SerialNumber;
-            handler(args);
+            return args;
         }
-
-        private void Raise(MatchDataEventHandler handler, MatchDataEventArgs e) { if (handler != null) Raise<MatchDataEventArgs>(a => handler(a), e); }
-        private void Raise(MatchLogEventHandler handler, MatchLogEventArgs e) { if (handler != null) Raise<MatchLogEventArgs>(a => handler(a), e); }
-        private void Raise(AccessEventLogEventHandler handler, AccessEventLogEventArgs e) { if (handler != null) Raise<AccessEventLogEventArgs>(a => handler(a), e); }
-        private void Raise(DeviceEventLogEventHandler handler, DeviceEventLogEventArgs e) { if (handler != null) Raise<DeviceEventLogEventArgs>(a => handler(a), e); }
-        private void Raise(DoorStatusEventHandler handler, DoorStatusEventArgs e) { if (handler != null) handler(e); }
 
         #endregion
 
@@ -755,11 +739,7 @@ namespace AlraTo.Client
 
         private void _captureThread_PreviewImageEvent(PreviewImageEventArgs previewImageEventArgs)
         {
-            previewImageEventArgs.IPAddress = IPAddress;
-            previewImageEventArgs.SerialNumber = SerialNumber;
-            PreviewImageEventHandler handler = onPreviewImage;
-            if (handler != null)
-                handler(previewImageEventArgs);
+            onPreviewImage?.Invoke(Stamp(previewImageEventArgs));
         }
 
         private void _captureThread_TimeOutEvent()

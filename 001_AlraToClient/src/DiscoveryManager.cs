@@ -76,6 +76,13 @@ namespace AlraTo.Client
                 {
                     System.Net.IPEndPoint ip = new System.Net.IPEndPoint(System.Net.IPAddress.Any, CALTANOR_RECV_PORT);
                     byte[] bytes = udp.EndReceive(ar, ref ip);
+                    // Only a whole DISCOVERY_MSG is a reply; anything else is skipped and the
+                    // listening goes on.
+                    if (bytes.Length != System.Runtime.InteropServices.Marshal.SizeOf(typeof(DISCOVERY_MSG)))
+                    {
+                        StartListening();
+                        return;
+                    }
 
                     DISCOVERY_MSG recvMsg = new DISCOVERY_MSG();
                     recvMsg = (DISCOVERY_MSG)UMXUtil.ByteToStructure(bytes, typeof(DISCOVERY_MSG));
