@@ -22,6 +22,7 @@ namespace tscore.Tests
         private readonly TestDatabase db = new TestDatabase();
         private readonly string root = Path.Combine(Path.GetTempPath(), "ss_" + Guid.NewGuid().ToString("N"));
         private static int port = 42000;
+        private readonly List<string> variables = new List<string>();
 
         public SmartSyncTests()
         {
@@ -42,6 +43,11 @@ namespace tscore.Tests
         {
             db.Dispose();
             Directory.Delete(root, true);
+            foreach (string v in variables)
+            {
+                File.Delete(Environment.GetEnvironmentVariable(v));
+                Environment.SetEnvironmentVariable(v, null);
+            }
         }
 
         private static IA_Device AddDevice(ts_devices model, int devNum, ts_connection_mode conn = ts_connection_mode.lan, int workMode = 0)
@@ -51,8 +57,9 @@ namespace tscore.Tests
             return TS_Device.FromID(id);
         }
 
-        private static void Clockings(string variable, params string[] lines)
+        private void Clockings(string variable, params string[] lines)
         {
+            variables.Add(variable);
             string path = Path.GetTempFileName();
             File.WriteAllLines(path, lines);
             Environment.SetEnvironmentVariable(variable, path);
@@ -155,6 +162,21 @@ namespace tscore.Tests
             Assert.Equal(new[] { 7, 8 }, zk.GetUsers(ref stop).Select(u => u.idUser).OrderBy(i => i));
             zk.Disconnect();
             Assert.Null(mysql.Scalar("SELECT idDevice FROM ts_devices_queue"));
+        }
+
+        [Fact]
+        public void A_USB_disk_import_creates_the_unknown_users_and_skips_stored_clockings()
+        {
+            mdlComune.APP.Advanced.Users_AutoCreate = true;
+            Func<int, TS_Record> rec = h => new TS_Record { idUser = 55, logTime = new DateTime(2026, 12, 4, h, 0, 0), deviceNum = 3 };
+            var list = new List<TS_Record> { rec(8), rec(12), rec(8) };
+
+            RecordResult first = mdlComune.APP.Services.SmartSync.ScriviRecord(list, null, true, null);
+            RecordResult again = mdlComune.APP.Services.SmartSync.ScriviRecord(list, null, true, null);
+
+            Assert.Equal(new[] { 2, 1, 0, 0 }, new[] { first.newRecords, first.newUsers, again.newRecords, again.newUsers });
+            Assert.True(CTS_User.CheckUserExists(55));
+            Assert.True(mdlComune.APP.Services.SmartSync.ScriviRecord(null, null, false, null).command_failed);
         }
 
         [Fact]
