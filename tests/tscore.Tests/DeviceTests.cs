@@ -27,6 +27,8 @@ namespace tscore.Tests
         {
             mysql.ConnectionString = db.ConnectionString;
             tsglobal.Iapp = app;
+            // no worker left by an earlier SmartSync run: these downloads run on their own
+            tsglobal.bgDownload_ZK = tsglobal.bgDownload_AV = tsglobal.bgDownload_AV_old = null;
             if (devices_shared.ZK == null)
             {
                 devices_shared.init_devices_sockets();
