@@ -39,7 +39,7 @@ Partial Public Class FrmSmartExport
         Pa_ObjectSelection.Controls.Add(NewTabControl)
         NewTabControl.Dock = DockStyle.Fill
         ' Paired with ResumeDrawing at the end, so the whole rebuild is painted once.
-        SuspendDrawing(NewTabControl)
+        ToolKit.extensions.SuspendDrawing(NewTabControl)
 
         Dim RuleTab As New TabPage
         RuleTab.Controls.Add(Pa_RuleSelection)
@@ -183,7 +183,7 @@ Partial Public Class FrmSmartExport
             End If
         End If
 
-        ResumeDrawing(NewTabControl)
+        ToolKit.extensions.ResumeDrawing(NewTabControl)
 
     End Sub
 
@@ -333,7 +333,7 @@ Partial Public Class FrmSmartExport
         End If
 
 
-        SuspendDrawing(Pa_ObjectSelection)
+        ToolKit.extensions.SuspendDrawing(Pa_ObjectSelection)
 
 
         If Not IsNothing(Tv_SEObjectView.SelectedNode.Tag) AndAlso Not TypeOf Tv_SEObjectView.SelectedNode.Tag Is Boolean Then
@@ -386,7 +386,7 @@ Partial Public Class FrmSmartExport
             BuildTabPage()
         End If
 
-        ResumeDrawing(Pa_ObjectSelection)
+        ToolKit.extensions.ResumeDrawing(Pa_ObjectSelection)
 
     End Sub
 

@@ -134,13 +134,13 @@ Public Class InheritanceTreeView
     ''' through a TreeView-typed reference runs the base method and never sets DrawingSuspended.
     ''' </summary>
     Public Sub BeginUpdate()
-        SuspendDrawing(Me)
+        ToolKit.extensions.SuspendDrawing(Me)
         DrawingSuspended = True
     End Sub
 
     Public Sub EndUpdate()
         ' Invalidate redraws every row that was skipped while drawing was suspended.
-        ResumeDrawing(Me)
+        ToolKit.extensions.ResumeDrawing(Me)
         DrawingSuspended = False
         Me.Invalidate()
     End Sub

@@ -143,7 +143,7 @@ Public Class TS_ReportCalanderApriPorta
             Dim RepLength As Integer
             ' Whole days between the two dates, e.g. Date1 on the 1st and Date2 on the 31st gives
             ' 30.
-            RepLength = ToInt(Span.TotalDays)
+            RepLength = ToolKit.extensions.ToInt(Span.TotalDays)
 
             ' Holds RepLength + 1 slots, one per day including both ends, and is shared by all
             ' device rows of this user to feed the "Totali" row.

@@ -47,7 +47,7 @@ Public Class dlgSelUser
 
         ' Drawing stays suspended until ResumeDrawing at the end, which must run for the list to
         ' repaint.
-        SuspendDrawing(Me.lwUtenti)
+        ToolKit.extensions.SuspendDrawing(Me.lwUtenti)
 
         Dim sql As String = "SELECT idUser, CONCAT_WS(' ', name_last, name_first) AS fullname, username, Pwd FROM ts_users WHERE Enabled = True"
         ' The one search text is matched against full name, username and the id as text. Empty
@@ -85,7 +85,7 @@ Public Class dlgSelUser
         If Not IsNothing(lstviews) Then
             lwUtenti.Items.AddRange(lstviews)
         End If
-        ResumeDrawing(Me.lwUtenti)
+        ToolKit.extensions.ResumeDrawing(Me.lwUtenti)
     End Sub
 
     Private Sub lwUtenti_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lwUtenti.SelectedIndexChanged

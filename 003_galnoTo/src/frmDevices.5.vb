@@ -30,7 +30,7 @@ Partial Public Class frmDevices
         Dim expanded_nodes = tsglobal.SaveTreeState(Tv_AreaUserDepartments)
         ' Expanded nodes and scroll position are taken before the tree is cleared and rebuilt,
         ' which would lose them.
-        Dim currentscroll = GetControlScrollPos(Tv_AreaUserDepartments)
+        Dim currentscroll = ToolKit.extensions.GetControlScrollPos(Tv_AreaUserDepartments)
 
 
         '' rimuove gli eventi associati con l'altra area
@@ -71,7 +71,7 @@ Partial Public Class frmDevices
             tsglobal.RestoreTreeState(Tv_AreaUserDepartments, expanded_nodes)
         End If
 
-        SetControlScrollPos(Tv_AreaUserDepartments, currentscroll)
+        ToolKit.extensions.SetControlScrollPos(Tv_AreaUserDepartments, currentscroll)
         Tv_AreaUserDepartments.EndUpdate()
 
     End Sub

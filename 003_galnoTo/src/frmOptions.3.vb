@@ -20,8 +20,8 @@ Partial Public Class frmOptions
     Private Sub frmOptions_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         DoubleBuffered = True
 
-        DoubleBuffering(tabSettings, True)
-        DoubleBuffering(Flp_WorkCodeFunctions, True)
+        ToolKit.extensions.DoubleBuffering(tabSettings, True)
+        ToolKit.extensions.DoubleBuffering(Flp_WorkCodeFunctions, True)
 
         applica_privilegi()
 

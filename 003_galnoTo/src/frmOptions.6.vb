@@ -565,16 +565,16 @@ Jmp:
         If NodeTag.type = UserDeptType.Department Then
             ' Checking a department authorizes it and drops any exclusion for the same id, so an
             ' id is never both authorized and excluded.
-            If Not SelectedProject.AuthDepartments.Contains(ToInt(Node.Name)) And
+            If Not SelectedProject.AuthDepartments.Contains(ToolKit.extensions.ToInt(Node.Name)) And
                Node.Checked Then
-                SelectedProject.AuthDepartments.Add(ToInt(Node.Name))
+                SelectedProject.AuthDepartments.Add(ToolKit.extensions.ToInt(Node.Name))
 
-                If SelectedProject.ExclDepartments.Contains(ToInt(Node.Name)) Then
-                    SelectedProject.ExclDepartments.Remove(ToInt(Node.Name))
+                If SelectedProject.ExclDepartments.Contains(ToolKit.extensions.ToInt(Node.Name)) Then
+                    SelectedProject.ExclDepartments.Remove(ToolKit.extensions.ToInt(Node.Name))
                 End If
-            ElseIf SelectedProject.AuthDepartments.Contains(ToInt(Node.Name)) And
+            ElseIf SelectedProject.AuthDepartments.Contains(ToolKit.extensions.ToInt(Node.Name)) And
                     Not Node.Checked Then
-                SelectedProject.AuthDepartments.Remove(ToInt(Node.Name))
+                SelectedProject.AuthDepartments.Remove(ToolKit.extensions.ToInt(Node.Name))
 
                 ' Unchecking an authorized department also clears the exclusions beneath it.
                 For Each Nd As TreeNode In Node.Nodes
@@ -584,14 +584,14 @@ Jmp:
         ElseIf NodeTag.type = UserDeptType.User Then
             If Not SelectedProject.AuthUsers.Contains(Node.Name) And
                Node.Checked Then
-                SelectedProject.AuthUsers.Add(ToInt(Node.Name))
+                SelectedProject.AuthUsers.Add(ToolKit.extensions.ToInt(Node.Name))
 
-                If SelectedProject.ExclUsers.Contains(ToInt(Node.Name)) Then
-                    SelectedProject.ExclUsers.Remove(ToInt(Node.Name))
+                If SelectedProject.ExclUsers.Contains(ToolKit.extensions.ToInt(Node.Name)) Then
+                    SelectedProject.ExclUsers.Remove(ToolKit.extensions.ToInt(Node.Name))
                 End If
             ElseIf SelectedProject.AuthUsers.Contains(Node.Name) And
                     Not Node.Checked Then
-                SelectedProject.AuthUsers.Remove(ToInt(Node.Name))
+                SelectedProject.AuthUsers.Remove(ToolKit.extensions.ToInt(Node.Name))
             End If
         End If
 
@@ -601,9 +601,9 @@ Jmp:
             NodeTag.CanInherit = False
 
             If NodeTag.type = UserDeptType.Department Then
-                SelectedProject.ExclDepartments.Add(ToInt(Node.Name))
+                SelectedProject.ExclDepartments.Add(ToolKit.extensions.ToInt(Node.Name))
             ElseIf NodeTag.type = UserDeptType.User Then
-                SelectedProject.ExclUsers.Add(ToInt(Node.Name))
+                SelectedProject.ExclUsers.Add(ToolKit.extensions.ToInt(Node.Name))
             End If
         End If
 
@@ -635,16 +635,16 @@ Jmp:
         NodeTag = Node.Tag
 
         If NodeTag.type = UserDeptType.Department _
-            And (SelectedProject.ExclDepartments.Contains(ToInt(Node.Name)) Or NodeTag.CanInherit) Then
-            If SelectedProject.ExclDepartments.Contains(ToInt(Node.Name)) Then _
-                SelectedProject.ExclDepartments.Remove(ToInt(Node.Name))
+            And (SelectedProject.ExclDepartments.Contains(ToolKit.extensions.ToInt(Node.Name)) Or NodeTag.CanInherit) Then
+            If SelectedProject.ExclDepartments.Contains(ToolKit.extensions.ToInt(Node.Name)) Then _
+                SelectedProject.ExclDepartments.Remove(ToolKit.extensions.ToInt(Node.Name))
 
             For Each Nd As TreeNode In Node.Nodes
                 RecUncheckExcludedUsers(Nd)
             Next
         ElseIf NodeTag.type = UserDeptType.User Then
-            If SelectedProject.ExclUsers.Contains(ToInt(Node.Name)) Then _
-                SelectedProject.ExclUsers.Remove(ToInt(Node.Name))
+            If SelectedProject.ExclUsers.Contains(ToolKit.extensions.ToInt(Node.Name)) Then _
+                SelectedProject.ExclUsers.Remove(ToolKit.extensions.ToInt(Node.Name))
         End If
     End Sub
 

@@ -48,7 +48,7 @@ Partial Public Class frmUserDept
         command_panel_for_lw = pan_comandi_lPresenze
 
         lPresenze.SmallImageList = frmMain.imgAzioni
-        DoubleBuffering(lPresenze, True)
+        ToolKit.extensions.DoubleBuffering(lPresenze, True)
 
         lwBio.SmallImageList = frmMain.imgBioIcons
 
@@ -123,7 +123,7 @@ Partial Public Class frmUserDept
             sc_userdept.Panel1.Controls.Add(La_WhosSelected)
         End If
         Wh = Nothing
-        DoubleBuffering(lPlan, True)
+        ToolKit.extensions.DoubleBuffering(lPlan, True)
     End Sub
 
     Public Sub UpdatePeriodSelectionUI()

@@ -390,7 +390,7 @@ Partial Public Class frmUserDept
             p_lPresenze_actions.Visible = False
             If CheckForAbort(Mode) = False Then Exit Sub
             pan_comandi_lPresenze.Refresh()
-            SuspendDrawing(panPresenze)
+            ToolKit.extensions.SuspendDrawing(panPresenze)
             labPresenze_Wait.Visible = True
             Cursor.Current = Cursors.WaitCursor
 

@@ -124,7 +124,7 @@ Partial Public Class frmUserDept
         Try
             ' The scroll position is read before Clear and restored after refilling, so a reload
             ' keeps the view where it was.
-            Dim scrollPos = GetControlScrollPos(lPlan)
+            Dim scrollPos = ToolKit.extensions.GetControlScrollPos(lPlan)
 
             ' A year of 0 or 3000 and above falls back to the current year.
             If anno = 0 Or anno >= 3000 Then anno = Today.Year
@@ -185,7 +185,7 @@ Partial Public Class frmUserDept
             used_TTcolors_pool.Clear()
 
             popolaMesi(lPlan, anno, Cals, ExDays)
-            SetControlScrollPos(lPlan, scrollPos)
+            ToolKit.extensions.SetControlScrollPos(lPlan, scrollPos)
             lPlan.EndUpdate()
             Return True
         Catch ex As Exception
