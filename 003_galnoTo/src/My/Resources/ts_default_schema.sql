@@ -338,14 +338,22 @@ CREATE TABLE ts_export_schedules (
   exs_when_specific DATETIME DEFAULT NULL,
   exs_when_specific_dow INT NOT NULL DEFAULT 0,
   exs_last_execution DATETIME DEFAULT NULL,
+  exs_created DATETIME DEFAULT NULL,
   PRIMARY KEY (exs_id)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
 
 CREATE TABLE ts_export_logs (
   exl_id INT NOT NULL AUTO_INCREMENT,
   exl_schedule_id INT NOT NULL DEFAULT 0,
+  exl_schedule VARCHAR(100) NOT NULL DEFAULT '',
+  exl_template VARCHAR(100) NOT NULL DEFAULT '',
+  exl_subject VARCHAR(100) NOT NULL DEFAULT '',
+  exl_period_start DATE DEFAULT NULL,
+  exl_period_end DATE DEFAULT NULL,
   exl_start_time DATETIME DEFAULT NULL,
   exl_end_time DATETIME DEFAULT NULL,
+  exl_file VARCHAR(500) NOT NULL DEFAULT '',
+  exl_lines INT NOT NULL DEFAULT 0,
   exl_result VARCHAR(255) DEFAULT '',
   PRIMARY KEY (exl_id)
 ) ENGINE=InnoDB DEFAULT CHARSET=utf8mb4;
