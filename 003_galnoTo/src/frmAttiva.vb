@@ -219,7 +219,7 @@ Public Class frmAttiva
 
                             Dim DROP As String = "Drop Table "
 
-                            If IsValid(rd) Then
+                            If ToolKit.extensions.IsValid(rd) Then
                                 While rd.Read
                                     Me.BillyDrop(DROP & rd("TABLE_NAME").ToString)
                                 End While
