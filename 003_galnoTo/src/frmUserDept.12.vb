@@ -86,7 +86,7 @@ Partial Public Class frmUserDept
                 If Not Devices.ContainsKey(DevNum) Then Devices.Add(DevNum, DevDR("devName").ToString)
             Next
             Dim WorkCodes As New Dictionary(Of String, String)
-            For Each wc In TS_ProjectsManager.GetManager(True).GetWorkcodes
+            For Each wc In TS_ProjectsManager.GetManager().GetWorkcodes
                 If Not WorkCodes.ContainsKey(wc.Number) Then WorkCodes.Add(wc.Number, wc.OutputFullTitle)
             Next
 
