@@ -34,13 +34,22 @@ run_gui() {
 # SECURITY_WEBSERVICES_URL, so the program and the tests reach this stand-in.
 export SECURITY_WS_PORT=${SECURITY_WS_PORT:-8790}
 export SECURITY_WEBSERVICES_URL=http://127.0.0.1:$SECURITY_WS_PORT/
+# CMITerminal (the iris/face terminal): HTTP on 127.0.0.1:$CMI_TERMINAL_PORT, discovery on UDP
+# 127.0.0.1:9900; the devices page reaches it at address 127.0.0.1 (port 9980 by default). What a
+# tester wants on it (logs, faces...) goes in the JSON file named by CMI_TERMINAL_DATA.
+export CMI_TERMINAL_PORT=${CMI_TERMINAL_PORT:-9980}
 STANDIN_PIDS=""
 start_standins() {
-  local ws=stubs/WebServices/bin/Debug/net48/WebServices.exe
+  local ws=stubs/WebServices/bin/Debug/net48/WebServices.exe cmi=stubs/CMITerminal/bin/Debug/net48/CMITerminal.exe
   [ -f "$ws" ] || dotnet build stubs/WebServices/WebServices.csproj -nologo -v:q -clp:ErrorsOnly >/dev/null || return 1
+  [ -f "$cmi" ] || dotnet build stubs/CMITerminal/CMITerminal.csproj -nologo -v:q -clp:ErrorsOnly >/dev/null || return 1
   mono "$ws" "$SECURITY_WS_PORT" >"${TMPDIR:-/tmp}/security-webservices.log" 2>&1 &
   STANDIN_PIDS="$STANDIN_PIDS $!"
-  for i in $(seq 1 20); do (echo >/dev/tcp/127.0.0.1/$SECURITY_WS_PORT) 2>/dev/null && return 0; sleep 0.5; done
-  return 1
+  mono "$cmi" "$CMI_TERMINAL_PORT" >"${TMPDIR:-/tmp}/security-cmiterminal.log" 2>&1 &
+  STANDIN_PIDS="$STANDIN_PIDS $!"
+  local port
+  for port in $SECURITY_WS_PORT $CMI_TERMINAL_PORT; do
+    for i in $(seq 1 21); do (echo >/dev/tcp/127.0.0.1/$port) 2>/dev/null && break; [ $i = 21 ] && return 1; sleep 0.5; done
+  done
 }
 stop_standins() { for p in $STANDIN_PIDS; do kill "$p" 2>/dev/null; done; }

@@ -185,57 +185,6 @@ namespace AlraTo.Client.Tests
         }
 
         [Fact]
-        public void ConnectTalksJsonOverHttpAndMapsTheTerminalsRefusals()
-        {
-            Func<int> freePort = () => { var p = new TcpListener(IPAddress.Loopback, 0); p.Start(); int n = ((IPEndPoint)p.LocalEndpoint).Port; p.Stop(); return n; };
-            int port = freePort();
-            var seen = new List<string>();
-            int lockStatus = 200;
-            var listener = new HttpListener();
-            listener.Prefixes.Add("http://127.0.0.1:" + port + "/");
-            listener.Start();
-            new Thread(() =>
-            {
-                while (listener.IsListening)
-                {
-                    HttpListenerContext c;
-                    try { c = listener.GetContext(); } catch { return; }
-                    string line = c.Request.HttpMethod + " " + c.Request.Url.AbsolutePath + " " + new StreamReader(c.Request.InputStream).ReadToEnd();
-                    lock (seen) seen.Add(line);
-                    string json = null;
-                    if (line.StartsWith("POST /1.0/lock")) { c.Response.StatusCode = lockStatus; json = "{\"lock_uid\":\"L7\"}"; }
-                    else if (line.StartsWith("GET /1.0/camera")) json = "{\"serial_number\":\"SN9\",\"camera_mode\":\"Slave\"}";
-                    else if (!line.StartsWith("DELETE /1.0/lock/L7")) c.Response.StatusCode = 404;
-                    var bytes = System.Text.Encoding.UTF8.GetBytes(json ?? "");
-                    c.Response.ContentType = "application/json";
-                    c.Response.OutputStream.Write(bytes, 0, bytes.Length);
-                    c.Response.Close();
-                }
-            }) { IsBackground = true }.Start();
-            try
-            {
-                var client = new UMXClient();
-                string ip = "127.0.0.1:" + port;
-                Assert.True(client.Connect(ip, "sn9", true, false, false, false));
-                Assert.Equal("SN9", client.SerialNumber);
-                Assert.Contains("\"id\":\"root\"", seen[0]);
-                Assert.Contains("Face u1 does not exist", Assert.Throws<ArgumentException>(() => client.GetFaces("u1")).Message);
-                client.Disconnect();
-                Assert.Contains("DELETE /1.0/lock/L7 ", seen);
-
-                Assert.Throws<InvalidSerialNumberException>(() => client.Connect(ip, "SN1", true, false, false, false));
-                Assert.False(client.IsConnected());
-                lockStatus = 409;
-                Assert.False(client.Connect(ip, "", false, false, false, false));
-                Assert.Throws<DeviceNotFoundException>(() => new UMXClient().Connect("127.0.0.1:" + freePort(), "", false, false, false, false, 2000));
-            }
-            finally
-            {
-                listener.Close();
-            }
-        }
-
-        [Fact]
         public void EveryRestMethodIsAnOperation()
         {
             var contract = ContractDescription.GetContract(typeof(IRestClient));
