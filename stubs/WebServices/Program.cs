@@ -13,6 +13,7 @@
 //               POST JSON get_account -> the account as sent, with no company code and no id
 //               POST JSON check_device_binding and anything else -> 0
 //   /ads        -> [] (no ads)
+//   /cloud      POST JSON: the cloud of SmartAccess (Cloud.cs)
 //   anything else GET -> a plain page naming the path (pages the program opens in a browser).
 using System;
 using System.IO;
@@ -111,6 +112,9 @@ namespace WebServices
 
                 case "ads":
                     return "[]";
+
+                case "cloud":
+                    return Cloud.Answer(request, json, command);
 
                 default:
                     return "<html><body>" + WebUtility.HtmlEncode(path) + "</body></html>";

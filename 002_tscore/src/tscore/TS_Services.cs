@@ -4,6 +4,7 @@ namespace tscore
     public class TS_Services
     {
         public TS_SmartSync SmartSync = new TS_SmartSync();
+        public TS_SmartAccess SmartAccess = new TS_SmartAccess();
     }
 
     public partial class TS_Application

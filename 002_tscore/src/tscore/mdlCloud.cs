@@ -121,7 +121,7 @@ namespace tscore
         }
 
         /// <summary>A command to the cloud (SmartAccess).</summary>
-        public class TS_WebCall
+        public partial class TS_WebCall
         {
             public string ts_command = "";
             public string ts_request_token = "";
