@@ -111,7 +111,7 @@ namespace tscore.Tests
         }
     
         [Fact]
-        public void QR_card_content_reads_back_from_its_image_and_its_pdf_has_one_page()
+        public void QR_card_content_reads_back_from_its_image_its_pdf_has_one_page_and_it_is_mailed()
         {
             mdlComune.qrcard_font = File.ReadAllBytes(Path.Combine(Path.GetDirectoryName(TestDatabase.SchemaPath()), "DejaVuSans-Bold.ttf"));
             mdlComune.qr_tmpFolder = Path.GetTempPath();
@@ -127,14 +127,17 @@ namespace tscore.Tests
             Assert.Equal(read, new BarcodeReader().Decode(qr.create_card()).Text);
 
             Assert.True(qr.create_pdf(make: false));
+            // the mail goes through the web-services stand-in (test.sh starts it)
+            qr.mailTo.Add(new mail_address("ospite@example.com", ""));
+            Assert.True(qr.send_mail());
             try
             {
                 Assert.Equal(1, PdfSharp.Pdf.IO.PdfReader.Open(qr.pdf_file, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import).PageCount);
                 using (MySqlConnection cn = db.Open())
-                using (var cmd = new MySqlCommand("SELECT CONCAT(note, '|', validation_length, '|', validation_times, '|', devices) FROM ts_qrcards WHERE code = @c", cn))
+                using (var cmd = new MySqlCommand("SELECT CONCAT(note, '|', validation_length, '|', validation_times, '|', devices, '|', mailTo) FROM ts_qrcards WHERE code = @c", cn))
                 {
                     cmd.Parameters.AddWithValue("@c", qr.code);
-                    Assert.Equal("Visitatori|24|3|QV0001,QV0002", cmd.ExecuteScalar());
+                    Assert.Equal("Visitatori|24|3|QV0001,QV0002|ospite@example.com", cmd.ExecuteScalar());
                 }
             }
             finally

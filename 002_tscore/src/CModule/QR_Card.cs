@@ -46,6 +46,8 @@ namespace CModule
         public int validation_length;
         /// <summary>Accesses allowed; 0 = unlimited.</summary>
         public int validation_times;
+        /// <summary>Who send_mail sends the card to.</summary>
+        public List<mail_address> mailTo = new List<mail_address>();
 
         /// <summary>The card's own code (unique in ts_qrcards).</summary>
         public readonly string code;
@@ -282,6 +284,66 @@ namespace CModule
                 }
                 doc.Save(path);
             }
+        }
+
+        /// <summary>
+        /// Mails the card to mailTo through the program's mail service: the mail text
+        /// (qrcard_email_text) with the title, the validity, the mail note and the card itself as
+        /// an image. The recipients are recorded with the card.
+        /// </summary>
+        public bool send_mail()
+        {
+            if (mailTo == null || mailTo.Count == 0)
+            {
+                return false;
+            }
+            try
+            {
+                if (db_id <= 0)
+                {
+                    save();
+                }
+                var mail = new mdlCloud.ts_web_send_mail();
+                mail.MailTo.AddRange(mailTo);
+                mail.MailFrom = new mail_address("qrcard@cloudservices.example", "QR-Card");
+                mail.MailSubject = string.IsNullOrEmpty(note) ? "QR-Card" : "QR-Card - " + note;
+                mail.MailBody = mail_body();
+                if (!mail.Send())
+                {
+                    return false;
+                }
+                ToolKit.mysql.Execute("UPDATE ts_qrcards SET mailTo = @to, email_note = @note WHERE id = @id", string.Join(";", mailTo.Select(m => m.address)), email_note ?? "", db_id);
+                return true;
+            }
+            catch (Exception ex)
+            {
+                tsglobal.WriteLog("[QR_Card] send_mail: " + ex.Message);
+                return false;
+            }
+        }
+
+        /// <summary>The mail text with the title, the validity, the mail note and the card (PNG) before its end.</summary>
+        private string mail_body()
+        {
+            string body = mdlComune.qrcard_email_text ?? "<html><body></body></html>";
+            var sb = new StringBuilder();
+            if (!string.IsNullOrEmpty(note))
+            {
+                sb.Append("<p><b>").Append(WebUtility.HtmlEncode(note)).Append("</b></p>");
+            }
+            sb.Append("<p>").Append(string.Join("<br/>", validity_lines().Select(WebUtility.HtmlEncode))).Append("</p>");
+            if (!string.IsNullOrEmpty(email_note))
+            {
+                sb.Append("<p>").Append(WebUtility.HtmlEncode(email_note)).Append("</p>");
+            }
+            using (Bitmap card = create_card())
+            using (var ms = new MemoryStream())
+            {
+                card.Save(ms, ImageFormat.Png);
+                sb.Append("<p><img alt=\"QR-Card\" src=\"data:image/png;base64,").Append(Convert.ToBase64String(ms.ToArray())).Append("\"/></p>");
+            }
+            int end = body.LastIndexOf("</body>", StringComparison.OrdinalIgnoreCase);
+            return end < 0 ? body + sb : body.Insert(end, sb.ToString());
         }
 
         /// <summary>Records the card in ts_qrcards (once; a second call updates the row).</summary>
