@@ -2,7 +2,8 @@ namespace tscore
 {
     /// <summary>
     /// The kinds of data of a SmartExport schema: each is a tab of objects (its fields) and, for
-    /// Users, Days and Records, a container that repeats its content. The editors use -1, -2 and -3
+    /// Users, Days and Records, a container that repeats its content (Conditional is the container
+    /// of a conditional flow). The editors use -1, -2 and -3
     /// as their own markers (fixed text, this object, loop), so the values stay at 0 and above.
     /// </summary>
     public enum LoopType
@@ -16,6 +17,8 @@ namespace tscore
         /// <summary>The days of the period.</summary>
         Days = 3,
         /// <summary>The presences (entrance and exit) of the day, or of the period outside a day.</summary>
-        Records = 4
+        Records = 4,
+        /// <summary>The container that writes one branch or the other by its condition (SE_Conditional_Flow).</summary>
+        Conditional = 5
     }
 }

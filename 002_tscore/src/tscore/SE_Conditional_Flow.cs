@@ -18,7 +18,7 @@ namespace tscore
         public SE_Conditional_Flow()
         {
             Rules.Clear();
-            DataType = LoopType.Generic;
+            DataType = LoopType.Conditional;
             Name = "Condizione";
         }
 

@@ -6,8 +6,8 @@ namespace tscore
     /// <summary>
     /// A container of a SmartExport schema that writes its items once for each user of the subject,
     /// each day of the period or each presence (DataType). A turn whose condition fails is left
-    /// out; the turns are joined by the Separator rule and each ends with a new line by the
-    /// NewLine rule (on for a new loop). As an operand of a condition it stands for the counter of
+    /// out; the turns are joined by the Separator rule and each ends on a new line by the NewLine
+    /// rule (on for a new loop; none is added to a turn that already ends with one). As an operand of a condition it stands for the counter of
     /// the loop of its DataType (the turn, from 1).
     /// </summary>
     public class SE_Loop : ISERepeatable, ISERepeatableContainer

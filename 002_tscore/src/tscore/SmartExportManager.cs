@@ -18,8 +18,8 @@ namespace tscore
     /// </summary>
     public class SmartExportManager
     {
-        /// <summary>The containers the editor offers.</summary>
-        public List<LoopType> LoopSelection = new List<LoopType> { LoopType.Users, LoopType.Days, LoopType.Records };
+        /// <summary>The containers the editor offers (Conditional: a conditional flow).</summary>
+        public List<LoopType> LoopSelection = new List<LoopType> { LoopType.Users, LoopType.Days, LoopType.Records, LoopType.Conditional };
         /// <summary>One object of each field of the catalogue.</summary>
         public List<SE_Object> InternalObject_List;
         /// <summary>The catalogue by tab, one tab per kind of data.</summary>
@@ -38,8 +38,14 @@ namespace tscore
         public DateTime DateStart = DateTime.Today;
         public DateTime DateEnd = DateTime.Today;
         public IUserDept Subject;
+        private volatile bool _ThInterrupt;
+
         /// <summary>Set to stop an export that is running.</summary>
-        public volatile bool ThInterrupt;
+        public bool ThInterrupt
+        {
+            get { return _ThInterrupt; }
+            set { _ThInterrupt = value; }
+        }
 
         /// <summary>What a template holds.</summary>
         private class TemplateData

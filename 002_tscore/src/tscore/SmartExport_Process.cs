@@ -280,7 +280,7 @@ namespace tscore
                 if (!Test(g, v, ctx))
                     return null;
                 string s = Convert.ToString(v, CultureInfo.InvariantCulture) ?? "";
-                return SE_Rule.Find(g.Rules, SE_Rule.RuleKind.NewLine) != null && s.Length > 0 ? s + NewLine : s;
+                return SE_Rule.Find(g.Rules, SE_Rule.RuleKind.NewLine) != null && s.Length > 0 && !s.EndsWith(NewLine) ? s + NewLine : s;
             }
             return null;
         }
@@ -334,7 +334,7 @@ namespace tscore
                         continue;
                     string s = Join(Loop.Items, ctx, "");
                     if (s.Length > 0)
-                        parts.Add(newLine ? s + NewLine : s);
+                        parts.Add(newLine && !s.EndsWith(NewLine) ? s + NewLine : s);
                 }
                 finally
                 {

@@ -12,7 +12,8 @@ namespace tscore
             { LoopType.Users, "Utenti" },
             { LoopType.Period, "Periodo" },
             { LoopType.Days, "Giorni" },
-            { LoopType.Records, "Timbrature" }
+            { LoopType.Records, "Timbrature" },
+            { LoopType.Conditional, "Condizione" }
         };
 
         /// <summary>The caption of a kind of SmartExport data (the name of its tab and of its container).</summary>
