@@ -15,7 +15,11 @@ using System.ServiceModel.Web;
 namespace AlraTo.Client
 {
     /// <summary>
-    /// The IRestClient channel used where WCF's web client cannot send JSON bodies (Mono): each
+    /// The IRestClient channel used where WCF's web client cannot send JSON bodies (Mono 6.8: its
+    /// web client formatter writes every non-GET body with the XML DataContractSerializer into the
+    /// JSON writer, "JSON namespace is specified as 'http://schemas.datacontract.org/2004/07/...'
+    /// but it must be empty"; it labels bodies application/xml whatever the format, cannot write a
+    /// Stream body raw, and reports 400/409 as a bare WebException, not a ProtocolException): each
     /// call is made from its method's WebGet/WebInvoke attribute with HttpWebRequest, the body and
     /// the reply in JSON, a Stream body as raw bytes, and failures thrown as the WCF channel
     /// throws them (404 as EndpointNotFoundException, other HTTP errors as ProtocolException
