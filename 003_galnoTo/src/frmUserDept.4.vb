@@ -33,7 +33,7 @@ Partial Public Class frmUserDept
             End If
 
             Dim myTimer As Threading.Timer
-            Dim myState As String = Nothing
+            Dim myState As Dictionary(Of String, Boolean) = Nothing
             Dim myPosState As System.Drawing.Point
 
             tUtenti.Enabled = False

@@ -424,9 +424,9 @@ namespace ToolKit
                 var respStream = request.GetRequestStream();
                 respStream.Write(data, 0, data.Length);
                 respStream.Close();
-                StreamReader sr = new StreamReader(request.GetResponse().GetResponseStream());
-
-                returnValue = sr.ReadToEnd();
+                using (var response = request.GetResponse())
+                using (StreamReader sr = new StreamReader(response.GetResponseStream()))
+                    returnValue = sr.ReadToEnd();
 
             }
             catch (Exception e)

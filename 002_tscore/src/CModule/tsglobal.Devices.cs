@@ -50,29 +50,35 @@ namespace CModule
             return dt;
         }
 
-        /// <summary>The full paths of the tree's expanded nodes.</summary>
-        public static List<string> SaveTreeState(TreeView tree)
+        /// <summary>Each node's full path with whether it is expanded.</summary>
+        public static Dictionary<string, bool> SaveTreeState(TreeView tree)
         {
-            var expanded = new List<string>();
+            var state = new Dictionary<string, bool>();
             foreach (TreeNode n in AllNodes(tree.Nodes))
-            {
-                if (n.IsExpanded)
-                    expanded.Add(n.FullPath);
-            }
-            return expanded;
+                state[n.FullPath] = n.IsExpanded;
+            return state;
         }
 
-        /// <summary>Expands the nodes whose full path SaveTreeState kept, collapses the others.</summary>
-        public static void RestoreTreeState(TreeView tree, List<string> expanded)
+        /// <summary>Expands the nodes that SaveTreeState found expanded, collapses the others.</summary>
+        public static void RestoreTreeState(TreeView tree, Dictionary<string, bool> state)
         {
-            var set = new HashSet<string>(expanded ?? new List<string>());
             foreach (TreeNode n in AllNodes(tree.Nodes))
             {
-                if (set.Contains(n.FullPath))
+                bool expanded;
+                if (state != null && state.TryGetValue(n.FullPath, out expanded) && expanded)
                     n.Expand();
                 else if (n.IsExpanded)
                     n.Collapse(true);
             }
+        }
+
+        /// <summary>The image of a base64 text (as ts_settings keeps the QR-Card logo); null when empty.</summary>
+        public static System.Drawing.Image Base64ToImage(string base64)
+        {
+            if (string.IsNullOrEmpty(base64))
+                return null;
+            using (var ms = new System.IO.MemoryStream(System.Convert.FromBase64String(base64)))
+                return new System.Drawing.Bitmap(System.Drawing.Image.FromStream(ms));
         }
 
         private static IEnumerable<TreeNode> AllNodes(TreeNodeCollection nodes)

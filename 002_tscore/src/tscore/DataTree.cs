@@ -7,7 +7,7 @@ namespace tscore
     public abstract class DataTree<T>
     where T : TS_TreeNode<T>
     {
-        public List<T> TopNodes = new List<T>();
+        public List<T> TopNodes { get; set; } = new List<T>();
 
         /// <summary>
         /// Visits each top node's subtree in list order and stops as soon as F returns true

@@ -64,12 +64,6 @@ namespace CModule.Devices
             return data;
         }
 
-        /// <summary>The image file of a face: SubId 1 to 4 are the far/near, off/on shots.</summary>
-        private static AlraTo.Client.Enums.UploadFile FaceFile(int subId)
-        {
-            return (AlraTo.Client.Enums.UploadFile)((int)AlraTo.Client.Enums.UploadFile.FarOffFace + subId - (int)CMIFaceToFile.Faroff);
-        }
-
         #endregion
 
         #region [public]
@@ -499,7 +493,7 @@ namespace CModule.Devices
                 foreach (Face face in faces)
                 {
                     F.sData1 += devices_shared.EncodeCMIString(face) + "|" + Hex(face.EnrolFaceFeature?.FaceFeature) + "|"
-                        + Hex(CMI.LoadFileFromDevice(FaceFile(face.SubId), uuid)) + ":";
+                        + Hex(CMI.LoadFileFromDevice(devices_shared.CMIConvertCLientEnumToImageEnum(face.SubId), uuid)) + ":";
                 }
                 _d.Add(F);
             }
@@ -571,7 +565,7 @@ namespace CModule.Devices
                         CMI.AddFace(face);
                         if (part.Length > 2 && part[2].Length > 0)
                         {
-                            CMI.SaveFileToDevice(FaceFile(face.SubId), FromHex(part[2]), uuid);
+                            CMI.SaveFileToDevice(devices_shared.CMIConvertCLientEnumToImageEnum(face.SubId), FromHex(part[2]), uuid);
                         }
                     }
                     break;

@@ -138,6 +138,12 @@ namespace CModule.Devices
         public static Dictionary<int, TS_RecordMode> CV_logMode = new Dictionary<int, TS_RecordMode>();
         public static Dictionary<int, TS_RecordMode> CMI_logMode = new Dictionary<int, TS_RecordMode>();
 
+        /// <summary>The image file of a face: SubId 1 to 4 are the far/near, off/on shots.</summary>
+        public static AlraTo.Client.Enums.UploadFile CMIConvertCLientEnumToImageEnum(int subId)
+        {
+            return (AlraTo.Client.Enums.UploadFile)((int)AlraTo.Client.Enums.UploadFile.FarOffFace + subId - (int)CMIFaceToFile.Faroff);
+        }
+
         public static string EncodeCMIString(AlraTo.Client.Entities.Face Face)
         {
             // Fields are joined with ';' in this fixed order; anything parsing the string must use
