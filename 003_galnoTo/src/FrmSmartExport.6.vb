@@ -195,7 +195,7 @@ Partial Public Class FrmSmartExport
 #Region "Albero dello schema"
 
     Private Sub AddNewLoop(Lo As LoopType)
-        AddNewItem(If(Lo = LoopType.Generic, New SE_Conditional_Flow, New SE_Loop(Lo)))
+        AddNewItem(If(Lo = LoopType.Conditional, New SE_Conditional_Flow, New SE_Loop(Lo)))
     End Sub
 
     Private Sub AddNewGroup(Name As String)
