@@ -87,6 +87,15 @@ namespace tscore.Tests
             Assert.Equal(prod, tree.GetRules(a).SubjectId);
             Assert.False(tree.GetRules(tree.Find(d => d.IdDept == office)).exist);
 
+            // Around a selection: a user comes alone with the departments above him; a department
+            // with all below it, those above only reachable for what they pass on.
+            var around = new DepartmentTree(false);
+            around.FillTree(a, FillDirection.UP, true);
+            Assert.Equal(new[] { 1, prod, line }, around.ListAllNodes.Select(d => d.IdDept));
+            Assert.Equal(new[] { "Alfa" }, around.GetUsers(true).Select(u => u.Cognome));
+            around.FillTree(tree.Find(d => d.IdDept == line), FillDirection.DOWN, true);
+            Assert.Equal(new object[] { line, 2, prod }, new object[] { around.TopNodes.Single().IdDept, around.GetUsers(true).Count, around.GetRules(a).SubjectId });
+
             tree.HighestVisibileDepartment = prod;
             Assert.Equal(new[] { prod, line }, tree.ListAllNodes.Where(d => d.IsVisibile).Select(d => d.IdDept));
             TreeNode node = mdlComune.PopulateUserTreeView(tree.TopNodes[0], null, true, 0, false);

@@ -91,6 +91,57 @@ namespace tscore
         }
 
         /// <summary>
+        /// The tree around a selection. DOWN from a department: that department with everything
+        /// below it and their users (the departments above stay reachable as Parent, for what
+        /// they pass on, but are not listed). UP: the chain of departments from the top down to
+        /// the department of the selection, with only the selected user, or only the selected
+        /// department's own users. Both: the chain, then everything below the department. A user
+        /// always comes alone with his chain. Without WithUsers the departments carry no users.
+        /// </summary>
+        public void FillTree(IUserDept Subject, FillDirection Direction, bool WithUsers)
+        {
+            FillTree();
+            bool isUser = Subject.type == UserDeptType.User;
+            int deptId = isUser ? Subject.parent_id : Subject.id;
+            var start = Find(d => d.IdDept == deptId) ?? (isUser ? Find(d => d.IdDept == 1) : null);
+            if (start == null)
+            {
+                TopNodes.Clear();
+                return;
+            }
+            bool down = !isUser && Direction != FillDirection.UP;
+            bool up = isUser || Direction != FillDirection.DOWN;
+
+            var below = new HashSet<TS_Department>();
+            if (down)
+                start.RecurseDown(d => { below.Add(d); });
+            foreach (var d in ListAllNodes)
+            {
+                if (!WithUsers)
+                    d.Users.Clear();
+                else if (isUser)
+                    d.Users.RemoveAll(u => u.idUser_db != Subject.id);
+                else if (d != start && !below.Contains(d))
+                    d.Users.Clear();
+            }
+            if (!down)
+                start.SubNodes.Clear();
+
+            var top = start;
+            if (up)
+            {
+                while (top.Parent != null)
+                {
+                    top.Parent.SubNodes.Clear();
+                    top.Parent.SubNodes.Add(top);
+                    top = top.Parent;
+                }
+            }
+            TopNodes.Clear();
+            TopNodes.Add(top);
+        }
+
+        /// <summary>
         /// The department a profile may see (with everything below it). 0 or 1 shows the whole
         /// tree; an id that is not in the tree shows nothing.
         /// </summary>
