@@ -579,7 +579,7 @@ Partial Public Class frmUserDept
             mysql.Execute("DELETE FROM ts_schedules WHERE idDeptUser = @idDeptUser AND typeDeptUser = @typeDeptUser", cn, idRep, UserDeptType.dept)
             mysql.Execute("DELETE FROM ts_schedules_ex WHERE idDeptUser = @idDeptUser AND typeDeptUser = @typeDeptUser", cn, idRep, UserDeptType.dept)
             mysql.Execute("DELETE FROM ts_rules WHERE rls_subj_id = @idDept AND rls_subj_type = @type", cn, idRep, UserDeptType.dept)
-            mysql.Execute("DELETE FROM ts_projects_associations WHERE pja_type = @udtype AND pja_target_id = @dept_id", cn, UserDeptType.dept, idRep)
+            mysql.Execute("DELETE FROM ts_projects_associations WHERE pja_type = @udtype AND pja_target_id = @dept_id", cn, AssociationType.Department, idRep)
 
             ' The parent is read before anything is moved. Users, sub-departments and profiles
             ' then move to it, each step only if the previous one succeeded. The department row is
