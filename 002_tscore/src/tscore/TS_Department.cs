@@ -27,6 +27,17 @@ namespace tscore
             this.IdUpDept = IdUpDept;
         }
         public TS_Department(DataRow dr) : this(System.Convert.ToInt32(dr["idDept"]), dr["deptName"].ToString(), System.Convert.ToInt32(dr["idUpDept"])) { }
+        /// <summary>The department of ts_depts with that id, read on cn (its own connection when null).</summary>
+        public TS_Department(string IdDept, MySql.Data.MySqlClient.MySqlConnection cn) : this()
+        {
+            this.IdDept = System.Convert.ToInt32(IdDept);
+            DataRow dr = ToolKit.mysql.FillDR(cn, "SELECT deptName, idUpDept FROM ts_depts WHERE idDept = @id", this.IdDept);
+            if (dr != null)
+            {
+                DeptName = dr["deptName"].ToString();
+                IdUpDept = System.Convert.ToInt32(dr["idUpDept"]);
+            }
+        }
 
         public int id
         {
