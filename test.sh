@@ -6,6 +6,7 @@ cd "$(dirname "$0")"
 export MONO_IOMAP=all
 source ./scripts/env.sh
 
+bash stubs/umxnative/build.sh || { echo "0 passed, 1 failed"; exit 1; }
 dotnet build Security.sln -nologo -v:q -clp:ErrorsOnly || { echo "0 passed, 1 failed"; exit 1; }
 ensure_mariadb || { echo "0 passed, 1 failed"; exit 1; }
 start_standins
