@@ -16,6 +16,10 @@ Partial Public Class UC_TimeSegment
         Else
             CopyChunk(_CopyDay_Selected.ServiceChunk, Day.ServiceChunk)
             CopyChunk(_CopyDay_Selected.BreakChunk, Day.BreakChunk)
+            ' The day's boxes read the new values back (Mono's bindings don't follow the chunks' changes).
+            For Each TSB In FindByType(Of TimeSpanBox)(flp_times).Where(Function(t) CInt(t.Tag) = Day.DayType)
+                TSB.DataBindings(0).ReadValue()
+            Next
         End If
         For Each Bu In FindByType(Of Button)(Pa_Azioni)
             If _CopyDay_Selected Is Nothing Then

@@ -1,0 +1,53 @@
+Imports CModule
+Imports tscore
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' What frmMain.MainStartSub sets up before any form opens, at its least: the folders (under a temporary
+''' root), settings.ini, APP with an administrator profile, and a database of the tests' own.
+''' </summary>
+Public Class AppFixture
+    Implements IDisposable
+
+    Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "galnoto_" & Guid.NewGuid().ToString("N"))
+    Public ReadOnly Db As New TestDb
+
+    Public Sub New()
+        tsglobal.Folder = New TS_Folders(Root)
+        IniCommands.iniPath = tsglobal.Folder.App & "settings.ini"
+        ToolKit.mysql.ConnectionString = Db.ConnectionString
+        mdlComune.APP = New TS_Application With {.PCTOKEN = "galnototest"}
+        mdlComune.APP.Profile = New TS_Profile(0)
+    End Sub
+
+    ''' <summary>Raises a control's event as the user's input would, through its protected On... method.</summary>
+    Public Shared Sub Raise(ctl As Control, method As String, e As EventArgs)
+        GetType(Control).GetMethod(method, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {e.GetType()}, Nothing).Invoke(ctl, {e})
+    End Sub
+
+    ''' <summary>A form's control by name (the designer's fields are Friend to galnoTo).</summary>
+    Public Shared Function Find(Of T As Control)(parent As Control, name As String) As T
+        Return parent.Controls.Find(name, True).OfType(Of T).Single()
+    End Function
+
+    ''' <summary>A non-control member of a form (a tooltip, a field) by name.</summary>
+    Public Shared Function Member(obj As Object, name As String) As Object
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+        Dim p = obj.GetType().GetProperty(name, flags)
+        Return If(p IsNot Nothing, p.GetValue(obj), obj.GetType().GetField(name, flags).GetValue(obj))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Db.Dispose()
+        Try
+            Directory.Delete(Root, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+End Class
+
+<CollectionDefinition("App")>
+Public Class AppCollection
+    Implements ICollectionFixture(Of AppFixture)
+End Class
