@@ -104,7 +104,9 @@ Public Class frmTimeTable
         End Get
         Set(value As Integer)
             ' Dereferences selected_TT, so this may only run while a timetable is selected. An
-            ' unchecked flag stores -1.
+            ' unchecked flag stores -1. (Mono's binding writes back the value it has just shown,
+            ' also in Load before any timetable is chosen.)
+            If selected_TT Is Nothing Then Return
             selected_TT.MaxOvertime_week = If(Use_MaxOT_Week, value, -1)
             If Use_MaxOT_Week Then _MaxOvertime_week_value = value
             ScriviMaxStraordinari()
@@ -121,6 +123,7 @@ Public Class frmTimeTable
         End Get
         Set(value As Integer)
             ' Dereferences selected_TT. An unchecked flag stores -1.
+            If selected_TT Is Nothing Then Return
             selected_TT.MaxOvertime_day = If(Use_MaxOT_Day, value, -1)
             If Use_MaxOT_Day Then _MaxOvertime_day_value = value
             ScriviMaxStraordinari()

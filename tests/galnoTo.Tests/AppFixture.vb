@@ -38,6 +38,31 @@ Public Class AppFixture
         Return If(p IsNot Nothing, p.GetValue(obj), obj.GetType().GetField(name, flags).GetValue(obj))
     End Function
 
+    ''' <summary>Sets a private field of a form (what its start-up would have set).</summary>
+    Public Shared Sub SetField(obj As Object, name As String, value As Object)
+        obj.GetType().GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(obj, value)
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a button that opens a modal dialog of type T; once it shows, look reads it and it is
+    ''' closed. Returns what look returned (Nothing when no such dialog opened).
+    ''' </summary>
+    Public Shared Function OnDialog(Of T As Form)(button As Control, look As Func(Of T, Object)) As Object
+        Dim seen As Object = Nothing
+        Using tm As New Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    Dim dlg = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                    If dlg Is Nothing OrElse Not dlg.Visible Then Return
+                                    tm.Stop()
+                                    seen = look(dlg)
+                                    dlg.Close()
+                                End Sub
+            tm.Start()
+            Raise(button, "OnClick", EventArgs.Empty)
+        End Using
+        Return seen
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Db.Dispose()
         Try
