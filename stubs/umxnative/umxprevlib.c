@@ -43,7 +43,7 @@ typedef struct { char title[256], type[256], str[256]; int i; float f; unsigned 
 typedef struct { int index; char uuid[64]; char *file; } stored_file;
 
 typedef struct {
-    pthread_t thread; int running;
+    pthread_t thread; int running, free_on_exit;
     event_cb callback;
     int door_on, door_interval, heartbeat_on, heartbeat_interval, match_on, preview_on, tcp_preview, ssl, mode;
     char lock_uid[64]; char address[24];
@@ -116,6 +116,8 @@ static void *monitor(void *arg)
             }
         }
     }
+    if (h->free_on_exit)
+        free(h);
     return NULL;
 }
 
@@ -138,11 +140,15 @@ EXPORT int umxc_destroyUMXCPrev(handle_t *h)
 {
     if (!h)
         return 0;
-    h->running = 0;
-    if (pthread_equal(pthread_self(), h->thread))
+    /* Destroyed from its own callback: the monitor thread ends after it and frees the handle. */
+    if (pthread_equal(pthread_self(), h->thread)) {
+        h->free_on_exit = 1;
+        h->running = 0;
         pthread_detach(h->thread);
-    else
-        pthread_join(h->thread, NULL);
+        return 1;
+    }
+    h->running = 0;
+    pthread_join(h->thread, NULL);
     free(h);
     return 1;
 }
