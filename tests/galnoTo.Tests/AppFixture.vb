@@ -38,7 +38,11 @@ Public Class AppFixture
         Return If(p IsNot Nothing, p.GetValue(obj), obj.GetType().GetField(name, flags).GetValue(obj))
     End Function
 
-    ''' <summary>Sets a private field of a form (what its start-up would have set).</summary>
+    ''' <summary>Sets a private field of a form / calls a private method of it (what its start-up would do).</summary>
+    Public Shared Sub CallPrivate(obj As Object, name As String)
+        obj.GetType().GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(obj, Nothing)
+    End Sub
+
     Public Shared Sub SetField(obj As Object, name As String, value As Object)
         obj.GetType().GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(obj, value)
     End Sub

@@ -22,22 +22,22 @@ Public NotInheritable Class TestDb
         ConnectionString = b.ConnectionString
         Run(ServerConnectionString, {"CREATE DATABASE `" & Name & "` CHARACTER SET utf8mb4"})
         Try
-            Run(ConnectionString, SplitStatements(File.ReadAllText(SchemaPath())))
+            Run(ConnectionString, SplitStatements(File.ReadAllText(RepoFile("003_galnoTo/src/My/Resources/ts_default_schema.sql"))))
         Catch
             Dispose()
             Throw
         End Try
     End Sub
 
-    ''' <summary>The schema file, found by walking up from the test assembly to the repository root.</summary>
-    Private Shared Function SchemaPath() As String
+    ''' <summary>A file of the repository, found by walking up from the test assembly to the repository root.</summary>
+    Public Shared Function RepoFile(relative As String) As String
         Dim dir As New DirectoryInfo(Path.GetDirectoryName(GetType(TestDb).Assembly.Location))
         Do While dir IsNot Nothing
-            Dim p = Path.Combine(dir.FullName, "003_galnoTo/src/My/Resources/ts_default_schema.sql")
+            Dim p = Path.Combine(dir.FullName, relative)
             If File.Exists(p) Then Return p
             dir = dir.Parent
         Loop
-        Throw New FileNotFoundException("Schema not found above the test assembly")
+        Throw New FileNotFoundException("Not found above the test assembly", relative)
     End Function
 
     ''' <summary>"--" comment lines are dropped and a statement ends at a line ending with ";".</summary>

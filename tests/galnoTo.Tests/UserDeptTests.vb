@@ -35,7 +35,7 @@ Public Class UserDeptTests
         Dim Shown = Function() String.Join(",", list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         year.Text = "2024"
         Assert.Equal("", Shown())
-        GetType(galnoTo.frmUserDept).GetMethod("Prepara_TabCal_Assenze", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+        AppFixture.CallPrivate(f, "Prepara_TabCal_Assenze")
         Assert.Equal("Ferie 2024", Shown())
 
         AppFixture.Raise(AppFixture.Find(Of Button)(f, "Bu_Abs_next"), "OnClick", EventArgs.Empty)
@@ -58,6 +58,29 @@ Public Class UserDeptTests
         Dim seen = AppFixture.OnDialog(Of galnoTo.frmTimeTable)(AppFixture.Find(Of Button)(f, "Bu_ManageTimeTables"),
                                                          Function(d) {d.Subject, AppFixture.Find(Of ComboBox)(d, "Cb_SelectedTimetable").Items.Cast(Of TS_TimeTable).Any(Function(t) t.id = tt.id)})
         Assert.Equal({User, True}, seen)
+    End Sub
+
+    <Fact>
+    Public Sub Serialize_button_reloads_the_personal_report_saving_the_calculated_period()
+        ' What the main window's start writes into the report folder.
+        File.Copy(TestDb.RepoFile("003_galnoTo/src/My/Resources/RptUser.rpt"), CModule.tsglobal.Folder.Report & "RptUser.rpt", True)
+        Dim saved = Path.Combine(CModule.tsglobal.Folder.App, "SerializedReports", "report_before.json")
+        If File.Exists(saved) Then File.Delete(saved)
+        mdlComune.APP.UILastPeriodStartSelected = New Date(2025, 3, 1)
+        mdlComune.APP.UILastPeriodLastSelected = New Date(2025, 3, 31)
+        f.SelectedRptButton = galnoTo.frmUserDept.RptType.Personal
+        AppFixture.CallPrivate(f, "init_Reports") ' the report part of the form's Load
+        Dim h = f.Handle ' the load reaches the form through its Invoke
+
+        AppFixture.Raise(AppFixture.Find(Of Button)(f, "Bu_serialize_report"), "OnClick", EventArgs.Empty)
+        Dim until = Now.AddSeconds(30)
+        Dim Loading = Function() CType(AppFixture.Member(f, "thPresenze"), Threading.Thread)
+        Do Until Loading() IsNot Nothing AndAlso Not Loading().IsAlive OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Loop
+        Assert.NotNull(AppFixture.Member(f, "crv").ReportSource)
+        Assert.Contains("2025-03-31", File.ReadAllText(saved))
     End Sub
 
     <Fact>
