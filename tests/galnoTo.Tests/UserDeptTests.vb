@@ -29,7 +29,7 @@ Public Class UserDeptTests
     Public Sub Absence_year_buttons_show_the_absences_of_the_year_between_2000_and_3000()
         For Each y In {2024, 2025}
             Dim r As New mdlData.UserSchedulesEx_Record With {.subject = User, .exWhy = $"Ferie {y}", .exCode = "FER", .dayStart = New Date(y, 8, 1), .exLen_days = 5}
-            r.Save(ToolKit.mysql.NewCN(False))
+            r.Save()
         Next
         Dim year = AppFixture.Find(Of Label)(f, "La_abs_year"), list = AppFixture.Find(Of ListView)(f, "lAssenze")
         Dim Shown = Function() String.Join(",", list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
@@ -54,7 +54,7 @@ Public Class UserDeptTests
     <Fact>
     Public Sub Timetable_button_opens_the_timetables_of_the_selected_subject()
         Dim tt As New TS_TimeTable With {.Name = "Ufficio"}
-        tt.Save(ToolKit.mysql.NewCN(False))
+        tt.Save()
         Dim seen = AppFixture.OnDialog(Of galnoTo.frmTimeTable)(AppFixture.Find(Of Button)(f, "Bu_ManageTimeTables"),
                                                          Function(d) {d.Subject, AppFixture.Find(Of ComboBox)(d, "Cb_SelectedTimetable").Items.Cast(Of TS_TimeTable).Any(Function(t) t.id = tt.id)})
         Assert.Equal({User, True}, seen)
