@@ -27,7 +27,7 @@ Public Class frmDevice_ZK_TZ
     End Sub
 
     Private Sub nudGruppo_ValueChanged(sender As Object, e As EventArgs) Handles nudGruppo.ValueChanged
-        LeggiGruppo()
+        If Visible Then LeggiGruppo()
     End Sub
 
     Private Sub bu_leggi_Click(sender As Object, e As EventArgs) Handles bu_leggi.Click
@@ -38,6 +38,10 @@ Public Class frmDevice_ZK_TZ
     ''' <summary>The time zones of the chosen group.</summary>
     Private Sub LeggiGruppo()
         Dim tz1, tz2, tz3, holiday, verify As Integer
+        If ZK Is Nothing Then
+            labStato.Text = "Terminale non connesso"
+            Exit Sub
+        End If
         If ZK.SSR_GetGroupTZ(Machine, CInt(nudGruppo.Value), tz1, tz2, tz3, holiday, verify) Then
             nudTZ1.Value = Limita(nudTZ1, tz1)
             nudTZ2.Value = Limita(nudTZ2, tz2)
@@ -61,6 +65,7 @@ Public Class frmDevice_ZK_TZ
 
     ''' <summary>The device's users with their group.</summary>
     Private Sub LeggiUtenti()
+        If ZK Is Nothing OrElse device Is Nothing Then Exit Sub
         Cursor = Cursors.WaitCursor
         lvUtenti.BeginUpdate()
         lvUtenti.Items.Clear()
@@ -86,6 +91,7 @@ Public Class frmDevice_ZK_TZ
     End Sub
 
     Private Sub bu_salva_Click(sender As Object, e As EventArgs) Handles bu_salva.Click
+        If ZK Is Nothing Then Exit Sub
         ZK.EnableDevice(Machine, False)
         Dim ok As Boolean = ZK.SSR_SetGroupTZ(Machine, CInt(nudGruppo.Value), CInt(nudTZ1.Value), CInt(nudTZ2.Value), CInt(nudTZ3.Value), If(ckFestivi.Checked, 1, 0), CInt(nudVerifica.Value))
         If ok Then ZK.RefreshData(Machine)
@@ -94,7 +100,7 @@ Public Class frmDevice_ZK_TZ
     End Sub
 
     Private Sub bu_assegna_Click(sender As Object, e As EventArgs) Handles bu_assegna.Click
-        If lvUtenti.SelectedItems.Count = 0 Then Exit Sub
+        If lvUtenti.SelectedItems.Count = 0 OrElse ZK Is Nothing Then Exit Sub
         Dim group As Integer = CInt(nudUtenteGruppo.Value)
         Dim done As Integer = 0
         ZK.EnableDevice(Machine, False)
