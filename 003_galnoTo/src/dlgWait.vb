@@ -20,7 +20,8 @@ Public Class dlgWait
     Private Sub DlgWait_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If started Then
             If Not force_close Then
-                If e.CloseReason = CloseReason.UserClosing Then
+                ' Mono reports a close by DialogResult as UserClosing too; the program closes with OK.
+                If e.CloseReason = CloseReason.UserClosing AndAlso MyBase.DialogResult <> DialogResult.OK Then
                     e.Cancel = True
                     Exit Sub
                 End If

@@ -1239,19 +1239,21 @@ Public Class frmMain
             dlg_wait.description = "Preparazione ..."
             Dim th_token As New Thread(Sub()
                                            Try
-                                               Invoke(Sub() dlg_wait.ShowDialog())
                                                set_token()
                                                pc_token = token
                                            Catch ex As Exception
                                            Finally
                                                Try
-                                                   dlg_wait.DialogResult = Windows.Forms.DialogResult.OK
+                                                   dlg_wait.Invoke(Sub() dlg_wait.DialogResult = Windows.Forms.DialogResult.OK)
                                                Catch ex As Exception
                                                    Application.Exit()
                                                End Try
                                            End Try
                                        End Sub)
-            th_token.Start()
+            ' The thread starts once the wait dialog is up (dlgWait starts its Task on Load) and
+            ' closes it when the token is written.
+            dlg_wait.Task = New Task(AddressOf th_token.Start)
+            dlg_wait.ShowDialog()
             If pc_token = Nothing OrElse pc_token.Length < 6 Then
                 MessageBox.Show($"Il software non è riuscito a registrare le chiavi necessarie all'esecuzione.{common.NL}{common.NL}Riavviare l'applicativo come amministratore e ritentare", "Avvio fallito", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End
