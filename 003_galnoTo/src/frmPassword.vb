@@ -36,7 +36,8 @@ Public Class frmPassword
             labPassword.Text = "Password"
             labConferma.Visible = False
             txConferma.Visible = False
-            labTentativo.Text = If(numTry > 1, $"Tentativo {numTry} di {MaxTry}", "")
+            ' frmMain shows a new dialog after each wrong password: from the second one it says so.
+            labTentativo.Text = If(numTry > 1, $"Password errata - tentativo {numTry} di {MaxTry}", "")
         End If
         txPassword.Focus()
     End Sub
@@ -68,14 +69,13 @@ Public Class frmPassword
             MessageBox.Show("Password errata. Numero massimo di tentativi raggiunto.", "Accesso negato", MessageBoxButtons.OK, MessageBoxIcon.Error)
             DialogResult = DialogResult.Cancel
         Else
-            MessageBox.Show("Password errata, riprovare.", "Password errata", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             DialogResult = DialogResult.Retry
         End If
     End Sub
 
     Private Sub SetPassword()
         If txPassword.Text <> txConferma.Text Then
-            MessageBox.Show("Le due password non coincidono", "Password", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            labTentativo.Text = "Le due password non coincidono"
             txConferma.Text = ""
             txConferma.Focus()
             Exit Sub
