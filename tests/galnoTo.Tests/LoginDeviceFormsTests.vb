@@ -144,6 +144,34 @@ Public Class LoginDeviceFormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub SmartExport_dialog_runs_the_export_and_shows_the_file_written()
+        Dim dir = Path.Combine(Path.GetTempPath(), "se_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Try
+            Dim dept = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_depts (deptName, idUpDept) VALUES ('Export', 1)")
+            Dim se As New SmartExportManager With {.Subject = mdlComune.NewIUserDept(UserDeptType.dept, dept, 0), .DateStart = #3/1/2024#, .DateEnd = #3/31/2024#}
+            se.ExportFileSettings.FileFolder = dir
+            Using f As New galnoTo.frmSmartExport_Dialog
+                f.SE_Proc = New SmartExport_Process(se, SmartExport_Process.SE_mode.Normal, f)
+                f.Show()
+                Dim stato = AppFixture.Find(Of Label)(f, "labStato")
+                Dim t = Stopwatch.StartNew()
+                Do Until stato.Text.StartsWith("Esportazione: ") OrElse t.ElapsedMilliseconds > 20000
+                    Application.DoEvents()
+                    Threading.Thread.Sleep(20)
+                Loop
+                Assert.Equal("Esportazione: Completata", stato.Text)
+                Assert.True(File.Exists(f.SE_Proc.OutputFile))
+                Assert.StartsWith(f.SE_Proc.OutputFile, AppFixture.Find(Of Label)(f, "labFile").Text)
+                AppFixture.Find(Of Button)(f, "bu_interrompi").PerformClick()
+                Assert.Equal(DialogResult.OK, f.DialogResult)
+            End Using
+        Finally
+            Directory.Delete(dir, True)
+        End Try
+    End Sub
+
     ''' <summary>A ZK terminal on the stand-in.</summary>
     Private Shared Function ZkDevice() As IA_Device
         tsglobal.Iapp = mdlComune.APP
