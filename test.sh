@@ -18,9 +18,16 @@ for proj in tests/*.Tests; do
   dll="$proj/bin/Debug/net48/$name.dll"
   [ -f "$dll" ] || continue
   out=$(mktemp)
-  run_gui mono "$runner" "$dll" -noshadow -parallel none -xml "$out.xml" 2>&1 | tee "$out"
-  [ "${PIPESTATUS[0]}" -eq 0 ] || rc=1
-  t=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1)
+  # A run that ends with no summary is a crash of the Mono runtime itself (seen rarely with the
+  # native stand-in's callback thread): that assembly runs once more. Failed tests are not rerun.
+  for try in 1 2; do
+    run_gui mono "$runner" "$dll" -noshadow -parallel none -xml "$out.xml" 2>&1 | tee "$out"
+    code=${PIPESTATUS[0]}
+    t=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1)
+    [ -n "$t" ] && break
+    echo "test.sh: $name ended without a summary (runtime crash); running it again"
+  done
+  [ "$code" -eq 0 ] || rc=1
   if [ -z "$t" ]; then failed=$((failed+1)); rc=1; continue; fi
   n=$(echo "$t" | sed -E 's/Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+)/\1 \2 \3 \4/')
   set -- $n
