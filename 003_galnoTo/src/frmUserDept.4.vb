@@ -54,14 +54,16 @@ Partial Public Class frmUserDept
                 FrmUserDeptDepartmentTree = New DepartmentTree(False)
             End If
 
+            Dim Tree = FrmUserDeptDepartmentTree
             PopulateTreeViewTask = Threading.Tasks.Task.Run(Sub()
-
+                                                                Tree.FillTree()
                                                             End Sub)
 
             ' One-shot timer: it fires once after 400 ms, because a period of Timeout.Infinite
             ' disables repeats.
             myTimer = New Threading.Timer(Sub()
-
+                                              ' A slow load shows the loading label over the tree.
+                                              If Not PopulateTreeViewTask.IsCompleted AndAlso Not IsDisposed Then Me.BeginInvoke(Sub() loadPB.BringToFront())
                                           End Sub, Nothing, 400, Timeout.Infinite)
 
 
@@ -71,6 +73,25 @@ Partial Public Class frmUserDept
                                          LogWait(PopulateTreeViewTask, "popola_tUtenti", Me.Name, Environment.StackTrace, "Waiting PopulateTreeViewTask", True)
 
                                          Me.Invoke(Sub()
+                                                       For Each tTop In Tree.TopNodes
+                                                           Dim n = DeptNode(tTop)
+                                                           If n IsNot Nothing Then tUtenti.Nodes.Add(n)
+                                                       Next
+                                                       If myState Is Nothing Then
+                                                           If tUtenti.Nodes.Count > 0 Then tUtenti.Nodes(0).Expand()
+                                                       Else
+                                                           RestoreTreeState(tUtenti, myState)
+                                                       End If
+                                                       tUtenti.EndUpdate()
+                                                       tUtenti.SetControlScrollPos(myPosState)
+                                                       tUtenti.Enabled = True
+                                                       If ISel IsNot Nothing Then
+                                                           Dim dn = tUtenti.Nodes.Find("d" & ISel.id, True)
+                                                           For Each tTop As TreeNode In tUtenti.Nodes
+                                                               If ISel.type = UserDeptType.userType AndAlso selNodo(ISel, tTop) Then Exit For
+                                                           Next
+                                                           If ISel.type <> UserDeptType.userType AndAlso dn.Length > 0 Then tUtenti.SelectedNode = dn(0)
+                                                       End If
                                                        If Not IsNothing(loadPB) Then
                                                            loadPB.SendToBack()
                                                        End If
@@ -86,6 +107,23 @@ Partial Public Class frmUserDept
         ' Reached after a normal pass or after an exception, but not after an early Exit Sub.
         refreshStato = True
     End Sub
+
+    ''' <summary>A visible department's node (Name "d"+id) with its users (Name = their database id) and sub-departments.</summary>
+    Private Function DeptNode(d As TS_Department) As TreeNode
+        If Not d.IsVisibile Then Return Nothing
+        Dim tNode As New TreeNode(d.DeptName) With {.Name = "d" & d.IdDept, .Tag = d, .ImageIndex = 0, .SelectedImageIndex = 0}
+        For Each u In d.Users
+            Dim img = If(u.sex IsNot Nothing AndAlso u.sex.ToLower = "f", 2, 1)
+            Dim T As New TreeNode(u.GetFullNameWithID) With {.Name = u.idUser_db, .Tag = u, .ImageIndex = img, .SelectedImageIndex = img}
+            If u.isAdmin Then T.NodeFont = New Font(tUtenti.Font, FontStyle.Bold)
+            tNode.Nodes.Add(T)
+        Next
+        For Each s In d.SubNodes
+            Dim n = DeptNode(s)
+            If n IsNot Nothing Then tNode.Nodes.Add(n)
+        Next
+        Return tNode
+    End Function
 
     '/ utenti
     Private Sub Utenti_nuovo_Click(sender As Object, e As EventArgs) Handles Utenti_nuovo.Click
