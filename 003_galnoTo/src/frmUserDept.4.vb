@@ -86,7 +86,7 @@ Partial Public Class frmUserDept
                                                        tUtenti.SetControlScrollPos(myPosState)
                                                        tUtenti.Enabled = True
                                                        If ISel IsNot Nothing Then
-                                                           Dim dn = tUtenti.Nodes.Find("d" & ISel.id, True)
+                                                           Dim dn = tUtenti.Nodes.Find(ISel.id, True).Where(Function(n) TypeOf n.Tag Is TS_Department).ToArray()
                                                            For Each tTop As TreeNode In tUtenti.Nodes
                                                                If ISel.type = UserDeptType.userType AndAlso selNodo(ISel, tTop) Then Exit For
                                                            Next
@@ -108,10 +108,10 @@ Partial Public Class frmUserDept
         refreshStato = True
     End Sub
 
-    ''' <summary>A visible department's node (Name "d"+id) with its users (Name = their database id) and sub-departments.</summary>
+    ''' <summary>A visible department's node (Name = its id) with its users (Name = their database id) and sub-departments.</summary>
     Private Function DeptNode(d As TS_Department) As TreeNode
         If Not d.IsVisibile Then Return Nothing
-        Dim tNode As New TreeNode(d.DeptName) With {.Name = "d" & d.IdDept, .Tag = d, .ImageIndex = 0, .SelectedImageIndex = 0}
+        Dim tNode As New TreeNode(d.DeptName) With {.Name = d.IdDept, .Tag = d, .ImageIndex = 0, .SelectedImageIndex = 0}
         For Each u In d.Users
             Dim img = If(u.sex IsNot Nothing AndAlso u.sex.ToLower = "f", 2, 1)
             Dim T As New TreeNode(u.GetFullNameWithID) With {.Name = u.idUser_db, .Tag = u, .ImageIndex = img, .SelectedImageIndex = img}
