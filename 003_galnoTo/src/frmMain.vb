@@ -1354,7 +1354,8 @@ Public Class frmMain
                     frm_datalink.Titolo = "Database non trovato"
                     frm_datalink.Avviso = $"Connessione al database MySQL fallita{common.NL}"
                     frm_datalink.Avviso &= $"{common.NL}• Verificare i parametri inseriti e riprovare"
-                    If APP.Database.Addr = "localhost" Or APP.Database.Addr = "127.0.0.1" Then
+                    ' The service hint reads the Windows Service Control Manager (Mono has none: GetServices throws).
+                    If (APP.Database.Addr = "localhost" Or APP.Database.Addr = "127.0.0.1") AndAlso Environment.OSVersion.Platform = PlatformID.Win32NT Then
                         Dim mysql_service As ServiceController = ServiceController.GetServices().FirstOrDefault(Function(x) x.ServiceName = "lanneVexMySQL")
                         If mysql_service IsNot Nothing Then
                             If mysql_service.Status <> ServiceControllerStatus.Running Then
