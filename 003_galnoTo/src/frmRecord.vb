@@ -246,10 +246,11 @@ Public Class frmRecord
     End Sub
 
     ''' <summary>
-    ''' A close started by the user is reported as No, like the cancel button.
+    ''' A close started by the user is reported as No, like the cancel button. (Mono reports the
+    ''' close by a saved DialogResult as UserClosing too: an OK stays.)
     ''' </summary>
     Private Sub frmRecord_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        If e.CloseReason = CloseReason.UserClosing Then
+        If e.CloseReason = CloseReason.UserClosing AndAlso DialogResult <> DialogResult.OK Then
             DialogResult = DialogResult.No
         End If
 
