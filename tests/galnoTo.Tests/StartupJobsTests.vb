@@ -1,0 +1,135 @@
+Imports System.Reflection
+Imports CModule
+Imports MySql.Data.MySqlClient
+Imports tscore
+
+''' <summary>
+''' The start-up path (jobs J01-J11, J14, J20) through frmMain itself, as the program starts it: the
+''' main form's default instance is shown and its dialogs are answered as a user would.
+''' </summary>
+<Collection("App")>
+Public Class StartupJobsTests
+    Private ReadOnly App As AppFixture
+    Private Const Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.Public Or BindingFlags.NonPublic
+
+    Public Sub New(app As AppFixture)
+        Me.App = app
+    End Sub
+
+    ''' <summary>My.Forms (the program's forms reach frmMain through its default instance).</summary>
+    Private Shared ReadOnly Property MyForms As Object
+        Get
+            Return GetType(frmMain).Assembly.GetType("galnoTo.My.MyProject").GetProperty("Forms", Flags).GetValue(Nothing)
+        End Get
+    End Property
+
+    Private Shared Function Page(name As String) As Form
+        Return GetType(frmMain).Assembly.GetType("galnoTo.mdlCommon").GetField(name, Flags).GetValue(Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Shows frmMain as My.Application does and answers each start-up dialog once with answer;
+    ''' returns the dialogs seen, by type name, once the users page shows.
+    ''' </summary>
+    Private Shared Function StartProgram(answer As Action(Of Form)) As List(Of String)
+        Dim seen As New List(Of String), handled As New HashSet(Of Form)
+        Using tm As New Timer With {.Interval = 150}
+            AddHandler tm.Tick, Sub()
+                                    For Each f In Application.OpenForms.Cast(Of Form).ToList()
+                                        If f.Visible AndAlso Not TypeOf f Is frmMain AndAlso handled.Add(f) Then seen.Add(f.GetType().Name) : answer(f)
+                                    Next
+                                End Sub
+            tm.Start()
+            Dim main As Form = MyForms.GetType().GetProperty("frmMain").GetValue(MyForms)
+            main.Show()
+            Dim until = Now.AddSeconds(90)
+            Do Until (Page("frmUserDept1") IsNot Nothing AndAlso Page("frmUserDept1").Visible) OrElse Now > until
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+        End Using
+        Return seen
+    End Function
+
+    Private Shared Sub Answer(f As Form, psw As String)
+        Select Case f.GetType().Name
+            Case "frmAttiva"
+                AppFixture.Raise(AppFixture.Find(Of Button)(f, "trial_start"), "OnClick", EventArgs.Empty)
+            Case "frmDatalink"
+                AppFixture.Find(Of TextBox)(f, "txPsw").Text = psw
+                AppFixture.Raise(AppFixture.Find(Of Button)(f, "CheckConn"), "OnClick", EventArgs.Empty)
+                AppFixture.Raise(AppFixture.Find(Of Button)(f, "Connect"), "OnClick", EventArgs.Empty)
+            Case "frmAzienda"
+                AppFixture.Find(Of TextBox)(f, "txAzienda").Text = "Ditta di prova"
+                AppFixture.Raise(AppFixture.Find(Of Button)(f, "ok"), "OnClick", EventArgs.Empty)
+        End Select
+    End Sub
+
+    Private Shared Sub CloseProgram()
+        Dim main As Form = MyForms.GetType().GetProperty("frmMain").GetValue(MyForms)
+        main.Close()
+        MyForms.GetType().GetProperty("frmMain").SetValue(MyForms, Nothing)
+        ' what a new process starts with
+        tsglobal.STOP_ALL = False
+        mdlComune.chiusura_finito = False
+    End Sub
+
+    <Fact>
+    Public Sub First_start_on_an_empty_database_then_a_second_start_after_a_wrong_password()
+        Dim root = Path.Combine(App.Root, "startup")
+        Dim b As New MySqlConnectionStringBuilder(App.Db.ConnectionString) With {.Database = App.Db.Name & "_empty"}
+        Dim psw = b.Password
+        Dim saved = (tsglobal.Folder, IniCommands.iniPath, mdlComune.APP)
+        Using cn As New MySqlConnection(App.Db.ConnectionString)
+            cn.Open()
+            Call New MySqlCommand($"CREATE DATABASE `{b.Database}`", cn).ExecuteNonQuery()
+        End Using
+        Try
+            ' the database settings as frmDatalink saves them (settings.ini [Database])
+            TS_Folders.BasePath = root
+            IniCommands.iniPath = New TS_Folders(root).App & "settings.ini"
+            Dim db As New TS_Database With {.Addr = "127.0.0.1", .Port = 3306, .Name = b.Database, .User = b.UserID, .Psw = psw}
+            db.Save()
+
+            ' first start: token, start-up check, free trial, schema import, company, main window with its six pages
+            Dim seen = StartProgram(Sub(f) Answer(f, psw))
+            Assert.Equal({"frmAttiva", "frmAzienda"}, seen.Where(Function(n) n <> "dlgWait" AndAlso n <> "frmAvvio"))
+            Assert.True(mdlComune.APP.Demo)
+            Assert.True(File.Exists(Path.Combine(root, "t005.tsd")))
+            For Each p In {"frmUserDept1", "frmDevices1", "frmProfiles1", "frmOptions1", "frmSupport1", "frmInfo1"}
+                Assert.NotNull(Page(p))
+            Next
+            Assert.True(Page("frmUserDept1").Visible)
+            Dim q = Function(sql As String) ToolKit.mysql.Scalar(sql)
+            Assert.Equal("Ditta di prova", q("SELECT deptName FROM ts_depts WHERE idDept = 1"))
+            Assert.Equal(CInt(mdlComune.APP.GetVersion(True)), CInt(q("SELECT MAX(Ver) FROM ts_updates WHERE Extra = 0")))
+            Assert.Equal(1, CInt(q("SELECT COUNT(*) FROM ts_loginstatus WHERE Action = 1")))
+            CloseProgram()
+            ' the orderly shutdown removes this PC's heartbeat
+            Assert.Equal(0, CInt(q("SELECT COUNT(*) FROM ts_loginstatus")))
+
+            ' second start with a wrong password saved: the connection dialog, then the trial goes on
+            db.Psw = "wrong"
+            db.Save()
+            seen = StartProgram(Sub(f)
+                                    If TypeOf f Is frmAttiva Then Assert.StartsWith("Continua", AppFixture.Find(Of Label)(f, "labTrial_1").Text)
+                                    Answer(f, psw)
+                                End Sub)
+            Assert.Equal({"frmAttiva", "frmDatalink"}, seen.Where(Function(n) n <> "dlgWait" AndAlso n <> "frmAvvio"))
+            Assert.True(Page("frmUserDept1").Visible)
+            db.Load()
+            Assert.Equal(psw, db.Psw)
+            CloseProgram()
+        Finally
+            TS_Folders.BasePath = Nothing
+            tsglobal.Folder = saved.Item1
+            IniCommands.iniPath = saved.Item2
+            mdlComune.APP = saved.Item3
+            ToolKit.mysql.ConnectionString = App.Db.ConnectionString
+            Using cn As New MySqlConnection(App.Db.ConnectionString)
+                cn.Open()
+                Call New MySqlCommand($"DROP DATABASE IF EXISTS `{b.Database}`", cn).ExecuteNonQuery()
+            End Using
+        End Try
+    End Sub
+End Class
