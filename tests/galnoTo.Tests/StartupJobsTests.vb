@@ -54,6 +54,16 @@ Public Class StartupJobsTests
     Private Shared Sub Answer(f As Form, psw As String)
         Select Case f.GetType().Name
             Case "frmAttiva"
+                ' a licence key the activation server refuses (J04), then the free trial (J05)
+                For Each k In {"tKey1", "tKey2", "tKey3"}
+                    AppFixture.Find(Of TextBox)(f, k).Text = "1234"
+                Next
+                Dim refused = AppFixture.Find(Of Label)(f, "lAvviso"), until = Now.AddSeconds(20)
+                AppFixture.Raise(AppFixture.Find(Of Button)(f, "Attiva"), "OnClick", EventArgs.Empty)
+                Do While refused.Text = "" AndAlso Now < until
+                    Application.DoEvents()
+                Loop
+                Assert.Equal("Verificare i dati inseriti", refused.Text)
                 AppFixture.Raise(AppFixture.Find(Of Button)(f, "trial_start"), "OnClick", EventArgs.Empty)
             Case "frmDatalink"
                 AppFixture.Find(Of TextBox)(f, "txPsw").Text = psw
@@ -67,7 +77,7 @@ Public Class StartupJobsTests
 
     Private Shared Sub CloseProgram()
         Dim main As Form = MyForms.GetType().GetProperty("frmMain").GetValue(MyForms)
-        main.Close()
+        If Not main.IsDisposed Then main.Close()
         MyForms.GetType().GetProperty("frmMain").SetValue(MyForms, Nothing)
         ' what a new process starts with
         tsglobal.STOP_ALL = False
@@ -104,11 +114,28 @@ Public Class StartupJobsTests
             Assert.Equal("Ditta di prova", q("SELECT deptName FROM ts_depts WHERE idDept = 1"))
             Assert.Equal(CInt(mdlComune.APP.GetVersion(True)), CInt(q("SELECT MAX(Ver) FROM ts_updates WHERE Extra = 0")))
             Assert.Equal(1, CInt(q("SELECT COUNT(*) FROM ts_loginstatus WHERE Action = 1")))
+            ' another PC queues an update (Action 2): the next heartbeat closes the program, which removes its rows
+            ToolKit.mysql.Execute("INSERT INTO ts_loginstatus VALUES ('altropc', 0, '1.0.0', NOW(), 2)")
+            Dim main As Form = MyForms.GetType().GetProperty("frmMain").GetValue(MyForms)
+            main.GetType().GetMethod("bgKeepMeOnline_ProgressChanged", Flags).Invoke(main, {Nothing, Nothing})
+            Dim until = Now.AddSeconds(30)
+            Do Until main.IsDisposed OrElse Now > until
+                Application.DoEvents()
+            Loop
+            Assert.True(main.IsDisposed)
+            Assert.Equal(0, CInt(q("SELECT COUNT(*) FROM ts_loginstatus WHERE id_pc <> 'altropc'")))
             CloseProgram()
-            ' the orderly shutdown removes this PC's heartbeat
-            Assert.Equal(0, CInt(q("SELECT COUNT(*) FROM ts_loginstatus")))
 
-            ' second start with a wrong password saved: the connection dialog, then the trial goes on
+            ' a restore left in Tmp (a dump holding an older schema version) and a wrong password saved:
+            ' the connection dialog, the restore, the schema upgrade, then the trial goes on
+            ToolKit.mysql.Execute("DELETE FROM ts_loginstatus")
+            ToolKit.mysql.Execute("UPDATE ts_updates SET Ver = 99")
+            Using cn As New MySqlConnection(ToolKit.mysql.ConnectionString), cmd As New MySqlCommand, dump As New MySqlBackup(cmd)
+                cmd.Connection = cn
+                cn.Open()
+                dump.ExportToFile(Path.Combine(root, "Tmp", "restore.sql"))
+            End Using
+            ToolKit.mysql.Execute("UPDATE ts_depts SET deptName = 'Cambiata' WHERE idDept = 1")
             db.Psw = "wrong"
             db.Save()
             seen = StartProgram(Sub(f)
@@ -119,7 +146,12 @@ Public Class StartupJobsTests
             Assert.True(Page("frmUserDept1").Visible)
             db.Load()
             Assert.Equal(psw, db.Psw)
+            Assert.Equal("Ditta di prova", q("SELECT deptName FROM ts_depts WHERE idDept = 1"))
+            Assert.False(File.Exists(Path.Combine(root, "Tmp", "restore.sql")))
+            Assert.Equal(CInt(mdlComune.APP.GetVersion(True)), CInt(q("SELECT MAX(Ver) FROM ts_updates WHERE Extra = 0")))
+            ' the user closes the program: the orderly shutdown removes this PC's heartbeat
             CloseProgram()
+            Assert.Equal(0, CInt(q("SELECT COUNT(*) FROM ts_loginstatus")))
         Finally
             TS_Folders.BasePath = Nothing
             tsglobal.Folder = saved.Item1
