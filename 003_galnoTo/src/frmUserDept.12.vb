@@ -68,7 +68,7 @@ Partial Public Class frmUserDept
             Dim ShowApriPorta As Boolean, ShowInvalid As Boolean
             Me.Invoke(Sub()
                           ShowApriPorta = Chb_ApriPorta.Checked
-                          ShowInvalid = Chb_Invalidato.Checked AndAlso Chb_Invalidato.Visible
+                          ShowInvalid = Chb_Invalidato.Checked AndAlso Not hide_storico_e_invalida
                       End Sub)
             Dim Directions As RecordDirections = If(ShowApriPorta, RecordDirections.AllDirections, RecordDirections.IN_and_OUT)
             Dim Extra As RecordExtraInformation = RecordExtraInformation.GetGeo Or RecordExtraInformation.GetExtra

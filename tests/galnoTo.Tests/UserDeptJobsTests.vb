@@ -1,0 +1,194 @@
+Imports tscore
+
+''' <summary>
+''' The jobs of the users page (frmUserDept and its dialogs) on the tests' database: two departments
+''' of their own, two users, the first with two clockings of yesterday.
+''' </summary>
+<Collection("App")>
+Public Class UserDeptJobsTests
+    Implements IDisposable
+
+    Private ReadOnly f As New galnoTo.frmUserDept
+    Private ReadOnly Tag As String = Guid.NewGuid().ToString("N").Substring(0, 8)
+    Private ReadOnly Office, Prod As Integer
+    Private ReadOnly Rossi, Bianchi As TS_User
+
+    Public Sub New(app As AppFixture)
+        Dim n = New Random().Next(100000, 900000)
+        Using cn = ToolKit.mysql.NewCN(False)
+            Office = ToolKit.mysql.Execute_ReturnInsert(cn, "INSERT INTO ts_depts (deptName, idUpDept) VALUES (@n, 1)", "Uff" & Tag)
+            Prod = ToolKit.mysql.Execute_ReturnInsert(cn, "INSERT INTO ts_depts (deptName, idUpDept) VALUES (@n, @u)", "Prod" & Tag, Office)
+            ToolKit.mysql.Execute_ReturnInsert(cn, "INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Card, enabled) VALUES (@u, @d, @n, 'Mario', @c, 1)", n, Office, "Rossi" & Tag, "c" & Tag)
+            ToolKit.mysql.Execute_ReturnInsert(cn, "INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Sex, enabled) VALUES (@u, @d, @n, 'Anna', 'F', 1)", n + 1, Prod, "Bianchi" & Tag)
+            For Each r In {({8, 0, 1}), ({17, 1, 0})}
+                ToolKit.mysql.Execute_ReturnInsert(cn, "INSERT INTO ts_records (idUser, logTime, logAction, logCode, logMode, deviceNum, valid) VALUES (@u, @t, @a, 0, 0, 0, @v)", n, Today.AddDays(-1).AddHours(r(0)), r(1), r(2))
+            Next
+        End Using
+        Dim users = New DepartmentTree(True).GetUsers(True)
+        Rossi = users.Single(Function(u) u.Cognome = "Rossi" & Tag)
+        Bianchi = users.Single(Function(u) u.Cognome = "Bianchi" & Tag)
+        AppFixture.SetField(f, "FrmUserDeptDepartmentTree", New DepartmentTree(False))
+        mdlComune.APP.UILastPeriodStartSelected = Today.AddDays(-3)
+        mdlComune.APP.UILastPeriodLastSelected = Today
+        AppFixture.CallPrivate(f, "init_Reports") ' the report part of the form's Load
+        Dim h = f.Handle
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        f.Dispose()
+    End Sub
+
+    Private Function Ctl(Of T As Control)(name As String) As T
+        Return If(f.Controls.Find(name, True).OfType(Of T).SingleOrDefault(), CType(AppFixture.Member(f, name), T))
+    End Function
+
+    Private Sub Click(name As String)
+        AppFixture.Raise(Ctl(Of Control)(name), "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Runs act; each message box it shows is read and answered. Returns the texts shown.</summary>
+    Private Shared Function Answering(answer As DialogResult, act As Action) As String
+        Dim seen As String = ""
+        Using tm As New Timer With {.Interval = 50}
+            AddHandler tm.Tick, Sub()
+                                    Dim m = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible)
+                                    If m Is Nothing Then Return
+                                    seen &= m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m) & "|"
+                                    m.DialogResult = answer
+                                End Sub
+            tm.Start()
+            act()
+        End Using
+        Return seen
+    End Function
+
+    ''' <summary>Runs act, which opens a modal form of type T; once shown, look reads it and it is closed.</summary>
+    Private Shared Function OnForm(Of T As Form)(act As Action, look As Func(Of T, Object)) As Object
+        Dim seen As Object = Nothing
+        Using tm As New Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    Dim dlg = Application.OpenForms.OfType(Of T).FirstOrDefault()
+                                    If dlg Is Nothing OrElse Not dlg.Visible Then Return
+                                    tm.Stop()
+                                    seen = look(dlg)
+                                    dlg.Close()
+                                End Sub
+            tm.Start()
+            act()
+        End Using
+        Return seen
+    End Function
+
+    Private Shared Sub WaitFor(done As Func(Of Boolean))
+        Dim until = Now.AddSeconds(20)
+        Do Until done() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(done())
+    End Sub
+
+    Private Shared Function Scalar(sql As String, ParamArray p() As Object) As String
+        Return Convert.ToString(ToolKit.mysql.Scalar(sql, p))
+    End Function
+
+    Private Function Tree() As TreeView
+        f.GetType().GetMethod("popola_tUtenti", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {CType(Rossi, IUserDept)})
+        Dim tv = Ctl(Of TreeView)("tUtenti")
+        WaitFor(Function() tv.Enabled AndAlso tv.Nodes.Count > 0)
+        Return tv
+    End Function
+
+    <Fact>
+    Public Sub J21_J22_tree_lists_departments_with_their_users_and_the_search_marks_name_or_card()
+        Dim tv = Tree()
+        Dim node = tv.Nodes.Find(Rossi.id.ToString, True).Single(Function(x) TypeOf x.Tag Is TS_User)
+        Assert.Equal({"Uff" & Tag, $"Rossi{Tag} Mario [{Rossi.idUser}]"}, {node.Parent.Text, node.Text})
+        Assert.Same(node, tv.SelectedNode)
+        Dim anna = tv.Nodes.Find(Bianchi.id.ToString, True).Single(Function(x) TypeOf x.Tag Is TS_User)
+        Assert.Equal({"Prod" & Tag, "2"}, {anna.Parent.Text, anna.ImageIndex.ToString})
+
+        Click("UserCerca")
+        Dim box = Ctl(Of TextBox)("txRicerca")
+        box.Text = "c" & Tag
+        Assert.Equal({Color.FromArgb(255, 253, 135), tv.BackColor}, {node.BackColor, anna.BackColor})
+        box.Text = "bianchi" & Tag
+        Assert.Equal({tv.BackColor, Color.FromArgb(255, 253, 135)}, {node.BackColor, anna.BackColor})
+    End Sub
+
+    ''' <summary>Clicks a report button and waits for its load thread to end.</summary>
+    Private Sub Load(button As String)
+        Dim th = Function() CType(AppFixture.Member(f, "thPresenze"), Threading.Thread)
+        Dim before = th()
+        Click(button)
+        WaitFor(Function() th() IsNot Nothing AndAlso th() IsNot before AndAlso Not th().IsAlive AndAlso Not CBool(AppFixture.Member(f, "TimedPresenzeAvviato")))
+        Application.DoEvents()
+    End Sub
+
+    Private Function Listed() As String()
+        Return Ctl(Of ListView)("lPresenze").Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(5).Text & " " & i.SubItems(6).Text).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub J38_clockings_list_shows_the_period_and_the_invalid_ones_only_when_asked()
+        f.SEL = Rossi
+        Ctl(Of CheckBox)("Chb_Invalidato").Checked = False
+        Load("bu_report_listview")
+        Assert.Equal({"08:00:00 Entrata"}, Listed())
+        Ctl(Of CheckBox)("Chb_Invalidato").Checked = True
+        Load("Presenze_refresh")
+        Assert.Equal({"08:00:00 Entrata", "17:00:00 Uscita"}, Listed())
+        Assert.Equal(Color.Gray, Ctl(Of ListView)("lPresenze").Items(1).ForeColor)
+
+        mdlComune.APP.UILastPeriodStartSelected = New Date(2025, 3, 15)
+        Click("bP_anno_meno")
+        Assert.Equal({New Date(2025, 2, 1), New Date(2025, 2, 28, 23, 59, 59)}, {mdlComune.APP.UILastPeriodStartSelected, mdlComune.APP.UILastPeriodLastSelected})
+        Load("Presenze_refresh")
+        Assert.Empty(Listed())
+        ' A range over 30 days is cut to 30.
+        Ctl(Of Panel)("pPeriodo").Tag = "0"
+        Ctl(Of DateTimePicker)("dAl").Value = New Date(2025, 6, 30)
+        Ctl(Of DateTimePicker)("dDal").Value = New Date(2025, 4, 1)
+        Assert.Equal(New Date(2025, 5, 1), Ctl(Of DateTimePicker)("dAl").Value.Date)
+    End Sub
+
+    <Fact>
+    Public Sub J44_a_clocking_added_by_hand_is_saved_with_its_note_and_listed()
+        f.SEL = Rossi
+        Load("bu_report_listview")
+        Dim msg = ""
+        AppFixture.OnDialog(Of galnoTo.frmRecord)(Ctl(Of Button)("Bu_NewRecord"),
+            Function(d)
+                Dim save = AppFixture.Find(Of Button)(d, "Bu_Save")
+                AppFixture.Find(Of TextBox)(d, "Tb_Note").Text = "x"
+                AppFixture.Find(Of ComboBox)(d, "Cb_LogAction").SelectedIndex = -1
+                msg = Answering(DialogResult.OK, Sub() save.PerformClick())
+                AppFixture.Find(Of ComboBox)(d, "Cb_LogAction").SelectedIndex = 1
+                AppFixture.Find(Of DateTimePicker)(d, "Dtp_Day").Value = Today.AddDays(-1)
+                AppFixture.Find(Of DateTimePicker)(d, "Dtp_Time").Value = Today.AddHours(12.5)
+                AppFixture.Find(Of TextBox)(d, "Tb_Note").Text = "pranzo"
+                save.PerformClick()
+                Return d.DialogResult
+            End Function)
+        Assert.Equal("Campo 'Azione' non compilato|", msg)
+        Assert.Equal("pranzo", Scalar("SELECT e.logNote FROM ts_records r JOIN ts_records_extra e USING (idLog) WHERE r.idUser = @u AND r.logAction = 1 AND r.logTime = @t", Rossi.idUser, Today.AddDays(-1).AddHours(12.5)))
+        WaitFor(Function() Listed().Length = 2)
+    End Sub
+
+    <Fact>
+    Public Sub J45_J46_convert_and_invalidate_change_the_clocking_and_its_history_lists_the_versions()
+        f.SEL = Rossi
+        Load("bu_report_listview")
+        Dim list = Ctl(Of ListView)("lPresenze"), lh = list.Handle
+        list.Items(0).Selected = True
+        Dim idLog = CInt(list.Items(0).Name)
+        Dim menu = list.ContextMenuStrip.Items.Cast(Of ToolStripItem)
+        menu.Single(Function(m) m.Text = "Converti in Uscita").PerformClick()
+        Assert.Equal("1", Scalar("SELECT logAction FROM ts_records WHERE idLog = @i", idLog))
+        menu.Single(Function(m) m.Text = "Invalida Registrazione").PerformClick()
+        Assert.Equal("False", Scalar("SELECT valid FROM ts_records WHERE idLog = @i", idLog))
+        Dim versions = OnForm(Of galnoTo.FrmViewRecordHistory)(Sub() menu.Single(Function(m) m.Text = "Visualizza modifiche").PerformClick(),
+            Function(h) h.Controls.Cast(Of Control).SelectMany(Function(c) If(TypeOf c Is DataGridView, {c}, c.Controls.Cast(Of Control))).OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        Assert.Equal(3, versions)
+    End Sub
+End Class
