@@ -23,6 +23,8 @@ Public Class StartupJobsTests
         End Get
     End Property
 
+    Private Shared ReadOnly Pages As String() = {"frmUserDept1", "frmDevices1", "frmProfiles1", "frmOptions1", "frmSupport1", "frmInfo1"}
+
     Private Shared Function Page(name As String) As Form
         Return GetType(frmMain).Assembly.GetType("galnoTo.mdlCommon").GetField(name, Flags).GetValue(Nothing)
     End Function
@@ -32,11 +34,15 @@ Public Class StartupJobsTests
     ''' returns the dialogs seen, by type name, once the users page shows.
     ''' </summary>
     Private Shared Function StartProgram(answer As Action(Of Form)) As List(Of String)
-        Dim seen As New List(Of String), handled As New HashSet(Of Form)
+        ' forms other tests left open are not the program's; its pages start unset, as in a new process
+        Dim seen As New List(Of String), handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        For Each p In Pages
+            GetType(frmMain).Assembly.GetType("galnoTo.mdlCommon").GetField(p, Flags).SetValue(Nothing, Nothing)
+        Next
         Using tm As New Timer With {.Interval = 150}
             AddHandler tm.Tick, Sub()
                                     For Each f In Application.OpenForms.Cast(Of Form).ToList()
-                                        If f.Visible AndAlso Not TypeOf f Is frmMain AndAlso handled.Add(f) Then seen.Add(f.GetType().Name) : answer(f)
+                                        If f.Visible AndAlso f.TopLevel AndAlso Not TypeOf f Is frmMain AndAlso handled.Add(f) Then seen.Add(f.GetType().Name) : answer(f)
                                     Next
                                 End Sub
             tm.Start()
@@ -106,7 +112,7 @@ Public Class StartupJobsTests
             Assert.Equal({"frmAttiva", "frmAzienda"}, seen.Where(Function(n) n <> "dlgWait" AndAlso n <> "frmAvvio"))
             Assert.True(mdlComune.APP.Demo)
             Assert.True(File.Exists(Path.Combine(root, "t005.tsd")))
-            For Each p In {"frmUserDept1", "frmDevices1", "frmProfiles1", "frmOptions1", "frmSupport1", "frmInfo1"}
+            For Each p In Pages
                 Assert.NotNull(Page(p))
             Next
             Assert.True(Page("frmUserDept1").Visible)
@@ -114,9 +120,15 @@ Public Class StartupJobsTests
             Assert.Equal("Ditta di prova", q("SELECT deptName FROM ts_depts WHERE idDept = 1"))
             Assert.Equal(CInt(mdlComune.APP.GetVersion(True)), CInt(q("SELECT MAX(Ver) FROM ts_updates WHERE Extra = 0")))
             Assert.Equal(1, CInt(q("SELECT COUNT(*) FROM ts_loginstatus WHERE Action = 1")))
+            ' the info page tells the demo licence and the version (J107); the support menu stays hidden (J105, J106)
+            Dim main As Form = MyForms.GetType().GetProperty("frmMain").GetValue(MyForms)
+            Assert.False(AppFixture.Find(Of Label)(main, "lSupport").Visible)
+            AppFixture.Raise(AppFixture.Find(Of Label)(main, "lInfo"), "OnClick", EventArgs.Empty)
+            Assert.True(Page("frmInfo1").Visible)
+            Assert.Equal("Licenza concessa in uso limitato a scopo dimostrativo", AppFixture.Find(Of Label)(Page("frmInfo1"), "la_info_licenza").Text)
+            Assert.Contains(mdlComune.APP.GetVersion(False), AppFixture.Find(Of Label)(Page("frmInfo1"), "la_info_ver").Text)
             ' another PC queues an update (Action 2): the next heartbeat closes the program, which removes its rows
             ToolKit.mysql.Execute("INSERT INTO ts_loginstatus VALUES ('altropc', 0, '1.0.0', NOW(), 2)")
-            Dim main As Form = MyForms.GetType().GetProperty("frmMain").GetValue(MyForms)
             main.GetType().GetMethod("bgKeepMeOnline_ProgressChanged", Flags).Invoke(main, {Nothing, Nothing})
             Dim until = Now.AddSeconds(30)
             Do Until main.IsDisposed OrElse Now > until
@@ -163,5 +175,24 @@ Public Class StartupJobsTests
                 Call New MySqlCommand($"DROP DATABASE IF EXISTS `{b.Database}`", cn).ExecuteNonQuery()
             End Using
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub Daily_dump_writes_one_archive_a_day_and_drops_the_oldest_at_the_limit()
+        Dim dir = Path.Combine(App.Root, "dumps") & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        For Each d In {3, 5}
+            File.WriteAllText(dir & $"TS_Backup_{d}.tsz", "")
+            File.SetLastWriteTime(dir & $"TS_Backup_{d}.tsz", Now.AddDays(-d))
+        Next
+        With mdlComune.APP.Database
+            .dumpPath = dir
+            .maxDump = 2
+        End With
+        Using main As New frmMain
+            main.dailyDump()
+            main.dailyDump()
+        End Using
+        Assert.Equal({"TS_Backup_3.tsz", $"TS_Backup_{Today:yyyy_MM_dd}.tsz"}, Directory.GetFiles(dir).Select(Function(f) Path.GetFileName(f)).OrderBy(Function(f) f.Length))
     End Sub
 End Class
