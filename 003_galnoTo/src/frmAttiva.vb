@@ -215,7 +215,7 @@ Public Class frmAttiva
 
                             Dim cmd As String = "Select DISTINCT `TABLE_NAME` FROM INFORMATION_SCHEMA.`COLUMNS` Where TABLE_SCHEMA = @DataBaseName;"
                             Dim conn As New MySql.Data.MySqlClient.MySqlConnection(mysql.ConnectionString)
-                            Dim rd As MySql.Data.MySqlClient.MySqlDataReader = mysql.Reader(cmd, conn, "lannevex_ts")
+                            Dim rd As MySql.Data.MySqlClient.MySqlDataReader = mysql.Reader(cmd, conn, APP.Database.Name)
 
                             Dim DROP As String = "Drop Table "
 
