@@ -342,6 +342,7 @@ Partial Class frmOptions
         Me.pDatabase.Name = "pDatabase"
         Me.pDatabase.TabIndex = 2
         Me.pDatabase.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pDatabase.Enabled = False
         '
         'Label7
         '
@@ -444,6 +445,7 @@ Partial Class frmOptions
         Me.pa_db_backup.Name = "pa_db_backup"
         Me.pa_db_backup.TabIndex = 13
         Me.pa_db_backup.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pa_db_backup.Enabled = False
         '
         'Rb_BackupLocPredef
         '
@@ -506,6 +508,7 @@ Partial Class frmOptions
         Me.Bu_BackupLocSave.TabIndex = 20
         Me.Bu_BackupLocSave.Text = "Salva"
         Me.Bu_BackupLocSave.UseVisualStyleBackColor = True
+        Me.Bu_BackupLocSave.Enabled = False
         '
         'pServizioNotturno
         '
@@ -522,6 +525,7 @@ Partial Class frmOptions
         Me.pServizioNotturno.Name = "pServizioNotturno"
         Me.pServizioNotturno.TabIndex = 21
         Me.pServizioNotturno.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pServizioNotturno.Enabled = False
         '
         'Label1
         '
@@ -644,6 +648,7 @@ Partial Class frmOptions
         Me.pTema.Name = "pTema"
         Me.pTema.TabIndex = 34
         Me.pTema.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.pTema.Enabled = False
         '
         'Label21
         '
@@ -846,6 +851,7 @@ Partial Class frmOptions
         Me.Pa_CalcRules_Alert.Size = New System.Drawing.Size(598, 48)
         Me.Pa_CalcRules_Alert.Name = "Pa_CalcRules_Alert"
         Me.Pa_CalcRules_Alert.TabIndex = 55
+        Me.Pa_CalcRules_Alert.Visible = False
         '
         'La_CalcRules_Alert
         '
@@ -1308,6 +1314,7 @@ Partial Class frmOptions
         Me.Mods_attiva.TabIndex = 104
         Me.Mods_attiva.Text = "Attiva"
         Me.Mods_attiva.UseVisualStyleBackColor = True
+        Me.Mods_attiva.Enabled = False
         '
         'La_Attivazione_Alert_Riavvio
         '
@@ -1316,6 +1323,7 @@ Partial Class frmOptions
         Me.La_Attivazione_Alert_Riavvio.Name = "La_Attivazione_Alert_Riavvio"
         Me.La_Attivazione_Alert_Riavvio.TabIndex = 105
         Me.La_Attivazione_Alert_Riavvio.Text = ""
+        Me.La_Attivazione_Alert_Riavvio.Visible = False
         '
         'panPlus
         '
@@ -1329,6 +1337,7 @@ Partial Class frmOptions
         Me.panPlus.Name = "panPlus"
         Me.panPlus.TabIndex = 106
         Me.panPlus.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.panPlus.Enabled = False
         '
         'Label69
         '
@@ -1406,6 +1415,7 @@ Partial Class frmOptions
         Me.panSmartSync.Name = "panSmartSync"
         Me.panSmartSync.TabIndex = 114
         Me.panSmartSync.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.panSmartSync.Enabled = False
         '
         'Label71
         '
@@ -1510,6 +1520,7 @@ Partial Class frmOptions
         Me.panSmartAccess.Name = "panSmartAccess"
         Me.panSmartAccess.TabIndex = 125
         Me.panSmartAccess.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.panSmartAccess.Enabled = False
         '
         'Label20
         '
@@ -1644,6 +1655,7 @@ Partial Class frmOptions
         Me.panSmartExport.Name = "panSmartExport"
         Me.panSmartExport.TabIndex = 139
         Me.panSmartExport.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.panSmartExport.Enabled = False
         '
         'Label18
         '
@@ -2144,6 +2156,7 @@ Partial Class frmOptions
         Me.Bu_ProjectSaveChanges.TabIndex = 194
         Me.Bu_ProjectSaveChanges.Text = "Salva"
         Me.Bu_ProjectSaveChanges.UseVisualStyleBackColor = True
+        Me.Bu_ProjectSaveChanges.Enabled = False
         '
         'Bu_ProjectCancelChanges
         '
@@ -2153,6 +2166,7 @@ Partial Class frmOptions
         Me.Bu_ProjectCancelChanges.TabIndex = 195
         Me.Bu_ProjectCancelChanges.Text = "Annulla"
         Me.Bu_ProjectCancelChanges.UseVisualStyleBackColor = True
+        Me.Bu_ProjectCancelChanges.Enabled = False
         '
         'TP_PWC_Workcodes
         '
@@ -2217,6 +2231,7 @@ Partial Class frmOptions
         Me.Sc_EditWorkCode.Size = New System.Drawing.Size(860, 504)
         Me.Sc_EditWorkCode.Name = "Sc_EditWorkCode"
         Me.Sc_EditWorkCode.TabIndex = 201
+        Me.Sc_EditWorkCode.Visible = False
         Me.Sc_EditWorkCode.SplitterDistance = 420
         '
         'Pa_WorkCode_Edit
@@ -2329,6 +2344,7 @@ Partial Class frmOptions
         Me.Bu_WorkCode_Save.TabIndex = 213
         Me.Bu_WorkCode_Save.Text = "Salva"
         Me.Bu_WorkCode_Save.UseVisualStyleBackColor = True
+        Me.Bu_WorkCode_Save.Enabled = False
         '
         'Bu_WorkCode_Undo
         '
@@ -2338,6 +2354,7 @@ Partial Class frmOptions
         Me.Bu_WorkCode_Undo.TabIndex = 214
         Me.Bu_WorkCode_Undo.Text = "Annulla"
         Me.Bu_WorkCode_Undo.UseVisualStyleBackColor = True
+        Me.Bu_WorkCode_Undo.Enabled = False
         '
         'Pa_WorkCode_SpecialFunctions
         '

@@ -224,7 +224,7 @@ Public Class LoginDeviceFormsTests
             lvDev.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = nUser.ToString).Selected = True
             Using tm As New Timer With {.Interval = 100}
                 AddHandler tm.Tick, Sub()
-                                        Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x IsNot f AndAlso x.Visible)
+                                        Dim box = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm")
                                         If box Is Nothing Then Return
                                         tm.Stop()
                                         box.DialogResult = DialogResult.Yes
