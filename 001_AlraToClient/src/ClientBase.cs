@@ -899,7 +899,7 @@ namespace AlraTo.Client
             return CreateBitmap(Width, Height, baryArr8bppBmp, PixelFormat.Format8bppIndexed, 1);
         }
 
-        private static Bitmap CreateBitmap(int width, int height, byte[] data, PixelFormat format, int bytesPerPixel)
+        internal static Bitmap CreateBitmap(int width, int height, byte[] data, PixelFormat format, int bytesPerPixel)
         {
             if (data == null || width <= 0 || height <= 0)
                 return null;

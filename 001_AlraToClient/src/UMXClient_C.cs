@@ -1047,7 +1047,7 @@ namespace AlraTo.Client
         /// </summary>
         public Bitmap CreateBitmapFrom24bppBmpImage(int Width, int Height, byte[] baryArr24bppBmp)
         {
-            return CreateBitmap(Width, Height, baryArr24bppBmp, System.Drawing.Imaging.PixelFormat.Format24bppRgb, 3);
+            return ClientBase.CreateBitmap(Width, Height, baryArr24bppBmp, System.Drawing.Imaging.PixelFormat.Format24bppRgb, 3);
         }
 
         /// <summary>
@@ -1055,49 +1055,9 @@ namespace AlraTo.Client
         /// </summary>
         public Bitmap CreateBitmapFrom8bppBmpImage(int Width, int Height, byte[] baryArr8bppBmp)
         {
-            return CreateBitmap(Width, Height, baryArr8bppBmp, System.Drawing.Imaging.PixelFormat.Format8bppIndexed, 1);
+            return ClientBase.CreateBitmap(Width, Height, baryArr8bppBmp, System.Drawing.Imaging.PixelFormat.Format8bppIndexed, 1);
         }
 
-        private static Bitmap CreateBitmap(int width, int height, byte[] data, System.Drawing.Imaging.PixelFormat format, int bytesPerPixel)
-        {
-            if (data == null || width <= 0 || height <= 0)
-                return null;
-
-            if (data.Length > 2 && data[0] == 0x42 && data[1] == 0x4D)
-            {
-                using (MemoryStream ms = new MemoryStream(data))
-                {
-                    return new Bitmap(ms);
-                }
-            }
-
-            int rowLength = width * bytesPerPixel;
-            if (data.Length < rowLength * height)
-                throw new ArgumentException("The image holds " + data.Length + " bytes, less than " + width + "x" + height + " pixels.");
-
-            Bitmap bitmap = new Bitmap(width, height, format);
-            if (format == System.Drawing.Imaging.PixelFormat.Format8bppIndexed)
-            {
-                System.Drawing.Imaging.ColorPalette palette = bitmap.Palette;
-                for (int i = 0; i < 256; i++)
-                    palette.Entries[i] = Color.FromArgb(i, i, i);
-                bitmap.Palette = palette;
-            }
-
-            System.Drawing.Imaging.BitmapData bits = bitmap.LockBits(new Rectangle(0, 0, width, height), System.Drawing.Imaging.ImageLockMode.WriteOnly, format);
-            try
-            {
-                for (int y = 0; y < height; y++)
-                {
-                    Marshal.Copy(data, y * rowLength, IntPtr.Add(bits.Scan0, y * bits.Stride), rowLength);
-                }
-            }
-            finally
-            {
-                bitmap.UnlockBits(bits);
-            }
-            return bitmap;
-        }
 
         #endregion
 
