@@ -129,9 +129,13 @@ Public Class frmTimeTable_Wizard
         End Select
 
         ' Only one page is ever in the control. Controls are refilled from tt and ts, so going
-        ' back shows saved values, not unsaved edits.
-        tc_wizard.TabPages.Clear()
-        tc_wizard.TabPages.Add(tp)
+        ' back shows saved values, not unsaved edits. (The new page comes in before the old one
+        ' goes: Mono moves a removed page's focus onto the tab control, which throws when empty.)
+        If Not tc_wizard.TabPages.Contains(tp) Then tc_wizard.TabPages.Add(tp)
+        tc_wizard.SelectedTab = tp
+        For Each old In tc_wizard.TabPages.Cast(Of TabPage).ToList()
+            If old IsNot tp Then tc_wizard.TabPages.Remove(old)
+        Next
 
     End Sub
 
