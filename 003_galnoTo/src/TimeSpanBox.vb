@@ -17,6 +17,8 @@ Public Class TimeSpanBox
     Public NextTSB As TimeSpanBox = Nothing
     Public Event PropertyChanged As System.ComponentModel.PropertyChangedEventHandler Implements System.ComponentModel.INotifyPropertyChanged.PropertyChanged
     Public Event TimeChanged As EventHandler
+    ''' <summary>Raised with TimeChanged: Mono's bindings follow a control's ValueChanged event, not PropertyChanged.</summary>
+    Public Event ValueChanged As EventHandler
     Private max_hours As Integer = 23
     Private max_time As TimeSpan = New TimeSpan(23, 59, 0)
 
@@ -72,6 +74,7 @@ Public Class TimeSpanBox
                 ManageHandle(True)
                 RaiseEvent PropertyChanged(Me, New System.ComponentModel.PropertyChangedEventArgs("Value"))
                 RaiseEvent TimeChanged(Me, New EventArgs)
+                RaiseEvent ValueChanged(Me, EventArgs.Empty)
             End If
         End Set
     End Property

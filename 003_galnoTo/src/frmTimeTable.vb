@@ -431,8 +431,8 @@ Public Class frmTimeTable
         If selected_TT IsNot Nothing Then RemoveHandler selected_TT.PropertyChanged, AddressOf OnTimeTablePropertyChanged
         If selected_TT IsNot Nothing Then
             ' Use timetable control
-            Tb_TimeTableShortname.DataBindings.Add(New Binding("text", selected_TT, "ShortName", False, DataSourceUpdateMode.OnPropertyChanged))
-            Tb_TimeTableName.DataBindings.Add(New Binding("text", selected_TT, "Name", False, DataSourceUpdateMode.OnPropertyChanged))
+            Tb_TimeTableShortname.DataBindings.Add(New Binding("Text", selected_TT, "ShortName", False, DataSourceUpdateMode.OnPropertyChanged))
+            Tb_TimeTableName.DataBindings.Add(New Binding("Text", selected_TT, "Name", False, DataSourceUpdateMode.OnPropertyChanged))
             Cb_FlexType.SafeBind("SelectedValue", selected_TT, "Flexibility", False, DataSourceUpdateMode.OnPropertyChanged, True, 0)
             Cb_FlexType.DataBindings(0).NullValue = 0
             Cb_FlexType.DataBindings(0).DataSourceNullValue = 0
