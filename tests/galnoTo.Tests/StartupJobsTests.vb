@@ -4,8 +4,8 @@ Imports MySql.Data.MySqlClient
 Imports tscore
 
 ''' <summary>
-''' The start-up path (jobs J01-J11, J14, J20) through frmMain itself, as the program starts it: the
-''' main form's default instance is shown and its dialogs are answered as a user would.
+''' The start-up and background jobs (J01-J11, J14, J19, J20; J105-J107 after start) through frmMain itself,
+''' as the program starts it: the main form's default instance is shown and its dialogs are answered as a user would.
 ''' </summary>
 <Collection("App")>
 Public Class StartupJobsTests
