@@ -21,10 +21,11 @@ for proj in tests/*.Tests; do
   # A run that ends with no summary is a crash of the Mono runtime itself (seen rarely with the
   # native stand-in's callback thread): that assembly runs once more. Failed tests are not rerun.
   for try in 1 2; do
-    run_gui mono "$runner" "$dll" -noshadow -parallel none -xml "$out.xml" 2>&1 | tee "$out"
+    run_gui timeout 1200 mono "$runner" "$dll" -noshadow -parallel none -xml "$out.xml" 2>&1 | tee "$out"
     code=${PIPESTATUS[0]}
     t=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1)
     [ -n "$t" ] && break
+    [ "$code" -eq 124 ] && { echo "test.sh: $name did not finish within 20 minutes"; break; }
     echo "test.sh: $name ended without a summary (runtime crash); running it again"
   done
   [ "$code" -eq 0 ] || rc=1
