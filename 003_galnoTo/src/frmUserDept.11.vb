@@ -517,8 +517,13 @@ Partial Public Class frmUserDept
                 End If
 
                 ' The saved file is opened with the program registered for its extension in the
-                ' Windows shell.
-                Diagnostics.Process.Start(zw)
+                ' Windows shell. (Where none is, as on Mono here, that is only logged: this thread
+                ' has no handler and the program would end.)
+                Try
+                    Diagnostics.Process.Start(zw)
+                Catch ex As Exception
+                    tsglobal.WriteLog("Ex[ExcelReport open]:" & ex.Message, False)
+                End Try
 
             End Using
 
