@@ -395,6 +395,7 @@ Partial Class frmOptions
         Me.rDatabase_autoDump_on.Size = New System.Drawing.Size(240, 22)
         Me.rDatabase_autoDump_on.Name = "rDatabase_autoDump_on"
         Me.rDatabase_autoDump_on.TabIndex = 8
+        Me.rDatabase_autoDump_on.Checked = True
         Me.rDatabase_autoDump_on.Text = "Backup automatico attivo"
         Me.rDatabase_autoDump_on.UseVisualStyleBackColor = True
         '
@@ -543,6 +544,7 @@ Partial Class frmOptions
         Me.rServizioNotturno_Off.Size = New System.Drawing.Size(240, 22)
         Me.rServizioNotturno_Off.Name = "rServizioNotturno_Off"
         Me.rServizioNotturno_Off.TabIndex = 23
+        Me.rServizioNotturno_Off.Checked = True
         Me.rServizioNotturno_Off.Text = "Non calcolare le ore notturne"
         Me.rServizioNotturno_Off.UseVisualStyleBackColor = True
         '

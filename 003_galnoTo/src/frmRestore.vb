@@ -25,7 +25,7 @@ Public Class frmRestore
         For Each fname As IO.FileInfo In d.GetFiles
             ' Extensions are compared lower-cased, so "DUMP.SQL" is listed as well; every other
             ' file in the folder is ignored.
-            If {".sql", ".tsz"}.Contains(fname.Extension.ToLower) Then listDB.Items.Add(fname)
+            If {".sql", ".tsz"}.Contains(fname.Extension.ToLower) Then listDB.Items.Add(fname.Name)
         Next
     End Sub
 

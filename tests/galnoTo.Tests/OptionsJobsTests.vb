@@ -1,0 +1,125 @@
+Imports CModule
+Imports tscore
+
+''' <summary>The profiles page, the options page and SmartExport (jobs J77-J104), run in Demo as the free trial runs them.</summary>
+<Collection("App")>
+Public Class OptionsJobsTests
+    Implements IDisposable
+
+    Private ReadOnly App As AppFixture
+    Private ReadOnly Tag As String = Guid.NewGuid().ToString("N").Substring(0, 6)
+
+    Public Sub New(app As AppFixture)
+        Me.App = app
+        mdlComune.APP.Demo = True
+        mdlComune.APP.Database.dumpPath = tsglobal.Folder.Backup
+        ' the two themes frmMain's start-up builds (13 menu images each)
+        For Each t In {"theme_black", "theme_blue"}
+            Dim il As New ImageList With {.Tag = t}
+            il.Images.AddRange(Enumerable.Range(0, 13).Select(Function(i) New Bitmap(4, 4)).ToArray())
+            If t = "theme_black" Then mdlComune.il_main_black = il Else mdlComune.il_main_blue = il
+        Next
+        mdlComune.APP.GetTheme()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mdlComune.APP.Demo = False
+        For Each f In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Runs act while every message box or file dialog that opens is answered: a message box with
+    ''' answer, a file dialog with the file path. Returns the captions of the message boxes.
+    ''' </summary>
+    Private Shared Function Answering(act As Action, Optional answer As DialogResult = DialogResult.OK, Optional path As String = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Using tm As New Timer With {.Interval = 50}
+            AddHandler tm.Tick, Sub()
+                                    For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
+                                        Select Case d.GetType().Name
+                                            Case "MessageBoxForm"
+                                                seen.Add(d.Text)
+                                                d.DialogResult = answer
+                                            Case "DialogForm"
+                                                All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                                All(d).OfType(Of Button).First(Function(b) b.Text = "&Open" OrElse b.Text = "&Save" OrElse b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                                        End Select
+                                    Next
+                                End Sub
+            tm.Start()
+            act()
+        End Using
+        Return seen
+    End Function
+
+    Private Shared Function All(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    Private Shared Sub Click(f As Control, name As String)
+        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Function Options() As galnoTo.frmOptions
+        Dim f As New galnoTo.frmOptions
+        f.Show()
+        Return f
+    End Function
+
+    Private Shared Function Rows(sql As String) As String
+        Dim dt = ToolKit.mysql.FillDT(sql)
+        Return String.Join(";", dt.Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
+    End Function
+
+    <Fact>
+    Public Sub J77_profiles_show_the_administrator_and_refuse_saving_in_demo()
+        Using f As New galnoTo.frmProfiles
+            f.Show()
+            f.popola_lw_profiles()
+            Dim lw = AppFixture.Find(Of ListView)(f, "lwProfiles")
+            Assert.False(AppFixture.Find(Of Button)(f, "bu_profili_nuovo").Visible)
+            lw.Items(0).Selected = True
+            Dim name = AppFixture.Find(Of TextBox)(f, "tb_profilo_nome")
+            Assert.Equal(mdlComune.APP.Profile.name, name.Text)
+            Dim before = Rows("SELECT * FROM ts_profiles")
+            name.Text = "Capo " & Tag
+            Assert.Equal({"Operazione non consentita"}, Answering(Sub() Click(f, "bu_salva")))
+            Assert.Equal(before, Rows("SELECT * FROM ts_profiles"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J78_cloud_profiles_without_SmartAccess_open_the_module_page()
+        Using f As New galnoTo.frmProfiles
+            f.Show()
+            Assert.NotNull(AppFixture.OnDialog(Of galnoTo.dlgProfiloCreato)(AppFixture.Find(Of Button)(f, "bu_profili_remoti"), Function(d) d))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J79_J82_a_backup_restores_into_the_same_rows()
+        Dim cs = ToolKit.mysql.ConnectionString
+        ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last) VALUES (9101, 1, 'Rossi'), (9102, 1, 'Bianchi')")
+        ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction) VALUES (9101, '2026-11-02 08:00', 0), (9101, '2026-11-02 17:00', 1), (9102, '2026-11-02 09:00', 0)")
+        Dim users = Rows("SELECT * FROM ts_users ORDER BY id"), recs = Rows("SELECT * FROM ts_records ORDER BY idLog")
+        Dim bk = tsglobal.Folder.Backup & "bk_" & Tag & ".tsz"
+        Using f = Options()
+            Assert.Equal({"Operazione completata"}, Answering(Sub() Click(f, "Options_BackupDB"), path:=bk))
+            Assert.True(File.Exists(bk))
+        End Using
+        ToolKit.mysql.Execute("DELETE FROM ts_records WHERE idUser = 9102")
+        ToolKit.mysql.Execute("UPDATE ts_users SET Name_Last = 'Cambiato' WHERE idUser = 9101")
+
+        Using r As New galnoTo.frmRestore
+            r.Show()
+            Dim list = AppFixture.Find(Of ListBox)(r, "listDB")
+            list.SelectedItem = Path.GetFileName(bk)
+            Click(r, "restore")
+            Assert.Equal(DialogResult.OK, r.DialogResult)
+        End Using
+        Assert.True(mdlComune.ButtaFuoriTutti(mdlComune.actions_BFT.Restore))
+        Assert.Equal({users, recs}, {Rows("SELECT * FROM ts_users ORDER BY id"), Rows("SELECT * FROM ts_records ORDER BY idLog")})
+    End Sub
+End Class
