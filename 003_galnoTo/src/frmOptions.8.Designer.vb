@@ -798,6 +798,7 @@ Partial Class frmOptions
         Me.rCalcoliOrari_OreMin.Size = New System.Drawing.Size(240, 22)
         Me.rCalcoliOrari_OreMin.Name = "rCalcoliOrari_OreMin"
         Me.rCalcoliOrari_OreMin.TabIndex = 49
+        Me.rCalcoliOrari_OreMin.Checked = True
         Me.rCalcoliOrari_OreMin.Text = "Ore e minuti"
         Me.rCalcoliOrari_OreMin.UseVisualStyleBackColor = True
         '

@@ -122,4 +122,30 @@ Public Class OptionsJobsTests
         Assert.True(mdlComune.ButtaFuoriTutti(mdlComune.actions_BFT.Restore))
         Assert.Equal({users, recs}, {Rows("SELECT * FROM ts_users ORDER BY id"), Rows("SELECT * FROM ts_records ORDER BY idLog")})
     End Sub
+
+    <Fact>
+    Public Sub J81_J84_to_J87_J99_settings_are_stored_and_read_back()
+        Using f = Options()
+            AppFixture.CallPrivate(f, "Disegna_Settings")
+            AppFixture.Find(Of RadioButton)(f, "rDatabase_autoDump_off").Checked = True
+            AppFixture.Find(Of RadioButton)(f, "rTema_azzurro").Checked = True
+            AppFixture.Find(Of RadioButton)(f, "rNavigazionePresenze_date").Checked = True
+            Dim round = AppFixture.Find(Of ComboBox)(f, "Cb_Regole_RoundTotal")
+            round.SelectedIndex = round.Items.Count - 1
+            AppFixture.Find(Of NumericUpDown)(f, "Nud_maxinout_max").Value = 600
+            AppFixture.Find(Of RadioButton)(f, "rCalcoliOrari_OreCent").Checked = True
+            ' switching the night service on warns once
+            Assert.Equal({"Attenzione!"}, Answering(Sub() AppFixture.Find(Of RadioButton)(f, "rServizioNotturno_On").Checked = True))
+            AppFixture.Find(Of DateTimePicker)(f, "dServizioNotturno_start").Value = Today.AddHours(21)
+            AppFixture.Find(Of NumericUpDown)(f, "nServizioNotturno_len").Value = 9
+            Assert.Equal({"06:00 - 20:59", "21:00 - 05:59"}, {AppFixture.Find(Of Label)(f, "labDiurno_calc").Text, AppFixture.Find(Of Label)(f, "labNotturno_calc").Text})
+            AppFixture.Find(Of CheckBox)(f, "cb_advanced_autocreateusers").Checked = True
+            AppFixture.Find(Of CheckBox)(f, "cb_advanced_clocksync").Checked = False
+            Dim roundValue As Integer = round.SelectedItem.value
+            Dim db As New TS_Database, ts As New TS_TimeSettings, dn As New TS_DayNight, adv As New TS_Advanced
+            db.Load() : ts.Load() : dn.Load() : adv.Load()
+            Assert.Equal(New Object() {False, "theme_blue", TS_TimeSettings.ScrollFormats.DatePresenzeScroll, roundValue, 600, TS_TimeSettings.TimeFormats.Decimals, True, New TimeSpan(21, 0, 0), 540, True, False},
+                         New Object() {db.autoDump, mdlComune.APP.Theme.Tag, ts.ScrollFormat, ts.Round, ts.MaxTimeBetweenRecords, ts.TimeFormat, dn.Enabled, dn.NightStart, dn.NightLen, adv.Users_AutoCreate, adv.ClockSync})
+        End Using
+    End Sub
 End Class
