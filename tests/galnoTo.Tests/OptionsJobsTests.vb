@@ -148,4 +148,23 @@ Public Class OptionsJobsTests
                          New Object() {db.autoDump, mdlComune.APP.Theme.Tag, ts.ScrollFormat, ts.Round, ts.MaxTimeBetweenRecords, ts.TimeFormat, dn.Enabled, dn.NightStart, dn.NightLen, adv.Users_AutoCreate, adv.ClockSync})
         End Using
     End Sub
+
+    <Fact>
+    Public Sub J89_to_J95_module_jobs_stay_closed_without_a_licence()
+        Using f = Options()
+            Assert.Equal({"Funzione inattiva"}, Answering(Sub() Click(f, "Bu_Clean")))
+            Assert.Equal({"Trial version"}, Answering(Sub() Click(f, "Mods_attiva")))
+            Assert.Equal({"Modulo Inattivo", "Modulo Inattivo"}, Answering(Sub()
+                                                                                Click(f, "bu_marcature_remote")
+                                                                                Click(f, "bu_profili_remoti")
+                                                                            End Sub))
+            ' the SmartAccess and SmartSync switches can't be ticked
+            Assert.Equal({False, False}, {AppFixture.Find(Of CheckBox)(f, "ckSmartAccess_Enabled").Enabled, AppFixture.Find(Of CheckBox)(f, "ckSmartSync_Enabled").Enabled})
+            mdlComune.APP.Demo = False
+            AppFixture.Find(Of TextBox)(f, "tMods_Key1").Text = "ABCD"
+            Assert.Equal({"Attenzione"}, Answering(Sub() Click(f, "Mods_attiva")))
+            ' a trial asks the activation service, which refuses
+            Assert.Equal({"Prova gratuita", "Errore di comunicazione"}, Answering(Sub() Click(f, "trial_start_smartexport"), DialogResult.Yes))
+        End Using
+    End Sub
 End Class
