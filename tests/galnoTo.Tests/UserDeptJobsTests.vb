@@ -30,7 +30,8 @@ Public Class UserDeptJobsTests
         AppFixture.SetField(f, "FrmUserDeptDepartmentTree", New DepartmentTree(False))
         mdlComune.APP.UILastPeriodStartSelected = Today.AddDays(-3)
         mdlComune.APP.UILastPeriodLastSelected = Today
-        AppFixture.CallPrivate(f, "init_Reports") ' the report part of the form's Load
+        AppFixture.CallPrivate(f, "init_Reports") ' the report part of the form's Load, and its combos
+        AppFixture.CallPrivate(f, "popola_tabUtente_combo")
         Dim h = f.Handle
     End Sub
 
@@ -190,5 +191,67 @@ Public Class UserDeptJobsTests
         Dim versions = OnForm(Of galnoTo.FrmViewRecordHistory)(Sub() menu.Single(Function(m) m.Text = "Visualizza modifiche").PerformClick(),
             Function(h) h.Controls.Cast(Of Control).SelectMany(Function(c) If(TypeOf c Is DataGridView, {c}, c.Controls.Cast(Of Control))).OfType(Of DataGridView).First().Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
         Assert.Equal(3, versions)
+    End Sub
+
+    <Fact>
+    Public Sub J23_a_new_user_is_saved_in_the_chosen_department_and_a_number_in_use_is_refused()
+        Dim tv = Tree()
+        tv.SelectedNode = tv.Nodes.Find(Prod.ToString, True).First(Function(n) TypeOf n.Tag Is TS_Department)
+        Click("Utenti_nuovo")
+        Dim num = Ctl(Of NumericUpDown)("nUser_id")
+        num.Value = Rossi.idUser
+        Ctl(Of TextBox)("txUser_cognome").Text = "Verdi" & Tag
+        Ctl(Of TextBox)("txUser_Mail").Text = "verdi.example.com"
+        Dim msg = Answering(DialogResult.OK, Sub() Click("Utenti_salva"))
+        Ctl(Of TextBox)("txUser_Mail").Text = "verdi@example.com"
+        msg &= Answering(DialogResult.OK, Sub() Click("Utenti_salva"))
+        Assert.Equal($"verdi.example.com{vbCrLf}{vbCrLf}Indirizzo eMail non valido|Num.Utente già in uso! (Rossi{Tag} Mario)|", msg.Replace(vbLf, vbCrLf).Replace(vbCr & vbCrLf, vbCrLf))
+        num.Value = Rossi.idUser + 2
+        Answering(DialogResult.OK, Sub() Click("Utenti_salva"))
+        Assert.Equal($"{Prod} verdi@example.com", Scalar("SELECT CONCAT(idDept, ' ', email) FROM ts_users WHERE idUser = @n AND Name_Last = @c", Rossi.idUser + 2, "Verdi" & Tag))
+    End Sub
+
+    <Fact>
+    Public Sub J24_J25_departments_are_created_named_and_their_users_moved_or_handed_up_on_delete()
+        Dim tv = Tree()
+        tv.SelectedNode = tv.Nodes.Find(Office.ToString, True).First(Function(n) TypeOf n.Tag Is TS_Department)
+        Click("rep_nuovo")
+        Ctl(Of TextBox)("txRep_nome").Text = "  "
+        Assert.Equal("Digitare un nome per il reparto!|", Answering(DialogResult.OK, Sub() Click("rep_salva")))
+        Ctl(Of TextBox)("txRep_nome").Text = "Magazzino" & Tag
+        Click("rep_salva")
+        Dim store = CInt(Scalar("SELECT idDept FROM ts_depts WHERE deptName = @n AND idUpDept = @u", "Magazzino" & Tag, Office))
+
+        Using t As New galnoTo.frmRep_trasfUtenti
+            AppFixture.SetField(t, "idRep", Prod)
+            t.Show()
+            Dim target = AppFixture.Find(Of ComboBox)(t, "cNewRep")
+            target.SelectedItem = target.Items.Cast(Of Object).Single(Function(i) CInt(i.value) = store)
+            Answering(DialogResult.Yes, Sub() AppFixture.Find(Of Button)(t, "Trasferisci_rep").PerformClick())
+        End Using
+        Assert.Equal(store.ToString, Scalar("SELECT idDept FROM ts_users WHERE id = @i", Bianchi.id))
+
+        tv = Tree()
+        tv.SelectedNode = tv.Nodes.Find(store.ToString, True).First(Function(n) TypeOf n.Tag Is TS_Department)
+        Ctl(Of Button)("rep_salva").Tag = tv.SelectedNode.Tag ' what the department's page keeps when shown
+        Assert.StartsWith("Magazzino" & Tag, Answering(DialogResult.Yes, Sub() Click("rep_elimina")))
+        Assert.Equal({Office.ToString, "0"}, {Scalar("SELECT idDept FROM ts_users WHERE id = @i", Bianchi.id), Scalar("SELECT COUNT(*) FROM ts_depts WHERE idDept = @d", store)})
+    End Sub
+
+    <Fact>
+    Public Sub J26_J27_department_exports_list_its_users_and_who_is_in_today()
+        ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction, logCode, logMode, deviceNum, valid) VALUES (@u, NOW(), 0, 0, 0, 0, 1)", Bianchi.idUser)
+        f.SEL = New DepartmentTree(True).Find(Function(d) d.IdDept = Office)
+        Dim Sheet = Function() As String()
+                        Dim file = New DirectoryInfo(CModule.tsglobal.Folder.Report).GetFiles("*.xlsx").OrderBy(Function(x) x.LastWriteTimeUtc).Last()
+                        Using p As New OfficeOpenXml.ExcelPackage(file)
+                            Dim ws = p.Workbook.Worksheets(1)
+                            Return Enumerable.Range(1, ws.Dimension.End.Row).Select(Function(r) String.Join(",", Enumerable.Range(1, 5).Select(Function(c) ws.Cells(r, c).Text))).ToArray()
+                        End Using
+                    End Function
+        Click("rep_esporta_utenti")
+        Assert.Equal({"Numero,Cognome,Nome,Reparto,Username", $"{Bianchi.idUser},Bianchi{Tag},Anna,Prod{Tag},", $"{Rossi.idUser},Rossi{Tag},Mario,Uff{Tag},"}, Sheet())
+        Click("rep_presenti")
+        Assert.Equal({"Numero,Cognome,Nome,Reparto,Ultima Azione", $"{Bianchi.idUser},Bianchi{Tag},Anna,Prod{Tag},Entrata", $"{Rossi.idUser},Rossi{Tag},Mario,Uff{Tag},/"}, Sheet())
     End Sub
 End Class
