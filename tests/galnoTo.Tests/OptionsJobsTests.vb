@@ -20,6 +20,9 @@ Public Class OptionsJobsTests
             If t = "theme_black" Then mdlComune.il_main_black = il Else mdlComune.il_main_blue = il
         Next
         mdlComune.APP.GetTheme()
+        ' the company department start-up makes sure of
+        ToolKit.mysql.Execute("INSERT IGNORE INTO ts_depts (idDept, deptName, idUpDept) VALUES (1, 'Azienda', 0)")
+        ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last, Sex) VALUES (@u, 1, 'Neri', 'F')", New Random().Next(100000, 999999))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -165,6 +168,31 @@ Public Class OptionsJobsTests
             Assert.Equal({"Attenzione"}, Answering(Sub() Click(f, "Mods_attiva")))
             ' a trial asks the activation service, which refuses
             Assert.Equal({"Prova gratuita", "Errore di comunicazione"}, Answering(Sub() Click(f, "trial_start_smartexport"), DialogResult.Yes))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J97_work_codes_are_added_checked_and_removed()
+        Using f = Options()
+            AppFixture.Find(Of TabControl)(f, "tabSettings").SelectedTab = AppFixture.Find(Of TabPage)(f, "tabOptions_workcodes")
+            Dim title = AppFixture.Find(Of TextBox)(f, "Tb_WorkCode_Title")
+            Dim count = Function() CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_workcodes"))
+            Dim before = count()
+            Click(f, "Bu_WorkCode_Add")
+            title.Text = ""
+            Assert.Equal({"Titolo mancante"}, Answering(Sub() Click(f, "Bu_WorkCode_Save")))
+            title.Text = "Cantiere " & Tag
+            ' a new code goes into the main project when the user says so
+            Assert.Equal({"Aggiunta a progetto"}, Answering(Sub() Click(f, "Bu_WorkCode_Save"), DialogResult.Yes))
+            Dim id = ToolKit.mysql.Scalar("SELECT MAX(id) FROM ts_workcodes")
+            Assert.Equal({before + 1, 1}, {count(), CInt(ToolKit.mysql.Scalar($"SELECT pja_project_id FROM ts_projects_associations WHERE pja_type = 3 AND pja_target_id = {id}"))})
+            ' a second new code with a number already in use is refused, undo drops it
+            Click(f, "Bu_WorkCode_Add")
+            AppFixture.Find(Of NumericUpDown)(f, "NuD_WorkCode_Number").Value = CDec(ToolKit.mysql.Scalar($"SELECT WorkCode_Number FROM ts_workcodes WHERE id = {id}"))
+            title.Text = "Doppio"
+            Assert.Equal({"Numero già in uso"}, Answering(Sub() Click(f, "Bu_WorkCode_Save")))
+            Click(f, "Bu_WorkCode_Undo")
+            Assert.Equal(before + 1, count())
         End Using
     End Sub
 End Class
