@@ -347,7 +347,7 @@ startagain:
     Private Sub bu_open_smartexport_Click(sender As Object, e As EventArgs) Handles bu_open_smartexport.Click
         ' Demo mode opens SmartExport even when the module is not active.
         If APP.Mods.SmartExport.Active Or APP.Demo Then
-            Using smart_ex_form As New FrmSmartExport
+            Using smart_ex_form As New FrmSmartExport With {.ID_UserDept = -1}
                 smart_ex_form.ShowDialog()
             End Using
         Else

@@ -195,4 +195,12 @@ Public Class OptionsJobsTests
             Assert.Equal(before + 1, count())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub J96_SmartExport_opens_in_demo()
+        Using f = Options()
+            Dim seen = AppFixture.OnDialog(Of galnoTo.FrmSmartExport)(AppFixture.Find(Of Button)(f, "bu_open_smartexport"), Function(d) d.Visible)
+            Assert.Equal(True, seen)
+        End Using
+    End Sub
 End Class
