@@ -203,4 +203,47 @@ Public Class OptionsJobsTests
             Assert.Equal(True, seen)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub J100_J101_an_export_schema_writes_each_user_and_his_period_hours()
+        Dim u = New Random().Next(100000, 999999)
+        ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last, enabled) VALUES (@u, 1, 'Rossi', 1)", u)
+        ' in 08:00, out 12:00, in 13:00, out 17:30: 8 h 30 worked
+        Dim times = {"08:00", "12:00", "13:00", "17:30"}
+        For i = 0 To 3
+            ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction) VALUES (@u, @t, @a)", u, Date.Parse("2026-11-02 " & times(i)), i Mod 2)
+        Next
+        Dim dir = Path.Combine(App.Root, "export_" & Tag)
+        Directory.CreateDirectory(dir)
+        Using f As New galnoTo.FrmSmartExport
+            AppFixture.SetField(f, "ID_UserDept", -1)
+            f.Show()
+            Dim Press = Sub(text As String) AppFixture.Raise(All(f).OfType(Of Button).First(Function(b) b.Text = text), "OnClick", EventArgs.Empty)
+            AppFixture.Find(Of TabControl)(f, "Tc_Main").SelectedTab = AppFixture.Find(Of TabPage)(f, "Tp_Schema")
+            Press(mdlComune.LoopTypeToString(LoopType.Users))
+            ' the objects go into the users' loop, selected in the schema tree
+            Dim ov = AppFixture.Find(Of TreeView)(f, "Tv_SEObjectView")
+            Dim Nodes As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Function(c) c.Cast(Of TreeNode).SelectMany(Function(n) {n}.Concat(Nodes(n.Nodes)))
+            ov.SelectedNode = Nodes(ov.Nodes).First(Function(n) n.Text.Contains("Ciclo"))
+            For Each o In {"Numero utente", "Tabulazione", "Ore presenza periodo", "Nuova riga"}
+                Press(o)
+            Next
+            Dim se = CType(AppFixture.Member(f, "SmartExport"), SmartExportManager)
+            se.ExportFileSettings.FileFolder = dir
+            AppFixture.Find(Of DateTimePicker)(f, "Dtp_DateFrom").Value = New Date(2026, 11, 1)
+            AppFixture.Find(Of DateTimePicker)(f, "Dtp_DateTo").Value = New Date(2026, 11, 30)
+            Dim tree = AppFixture.Find(Of TreeView)(f, "Tv_UserSelection")
+            tree.SelectedNode = tree.Nodes(0)
+            Using tm As New Timer With {.Interval = 100}
+                AddHandler tm.Tick, Sub()
+                                        Dim d = Application.OpenForms.OfType(Of galnoTo.frmSmartExport_Dialog).FirstOrDefault()
+                                        If d IsNot Nothing AndAlso AppFixture.Find(Of Button)(d, "bu_interrompi").Text = "Chiudi" Then AppFixture.Find(Of Button)(d, "bu_interrompi").PerformClick()
+                                    End Sub
+                tm.Start()
+                Click(f, "Bu_Apply")
+            End Using
+            Dim lines = File.ReadAllLines(Directory.GetFiles(dir).Single())
+            Assert.True(lines.Contains(u & vbTab & "8:30"), String.Join("|", lines))
+        End Using
+    End Sub
 End Class
