@@ -205,7 +205,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J100_J101_an_export_schema_writes_each_user_and_his_period_hours()
+    Public Sub J100_to_J102_an_export_schema_writes_each_user_and_his_period_hours_and_travels_as_tss()
         Dim u = New Random().Next(100000, 999999)
         ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last, enabled) VALUES (@u, 1, 'Rossi', 1)", u)
         ' in 08:00, out 12:00, in 13:00, out 17:30: 8 h 30 worked
@@ -244,6 +244,18 @@ Public Class OptionsJobsTests
             End Using
             Dim lines = File.ReadAllLines(Directory.GetFiles(dir).Single())
             Assert.True(lines.Contains(u & vbTab & "8:30"), String.Join("|", lines))
+            ' saved, exported as .tss and imported back as a second schema; a file that is no schema is refused
+            Dim count = Function() CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_export_templates"))
+            Dim before = count()
+            Click(f, "bu_schema_save")
+            Dim tss = Path.Combine(dir, "schema.tss"), bad = Path.Combine(dir, "bad.tss")
+            Answering(Sub() Click(f, "Bu_ExportSchema"), path:=tss)
+            Assert.Contains("Ore presenza periodo", File.ReadAllText(tss))
+            Answering(Sub() Click(f, "Bu_ImportSchema"), path:=tss)
+            Assert.Equal(before + 2, count())
+            File.WriteAllText(bad, "nessuno schema")
+            Assert.Equal(1, Answering(Sub() Click(f, "Bu_ImportSchema"), path:=bad).Count)
+            Assert.Equal(before + 2, count())
         End Using
     End Sub
 End Class
