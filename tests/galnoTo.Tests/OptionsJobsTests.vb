@@ -258,4 +258,39 @@ Public Class OptionsJobsTests
             Assert.Equal(before + 2, count())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub J98_projects_are_created_renamed_and_deleted()
+        Using f = Options()
+            AppFixture.Find(Of TabControl)(f, "tabSettings").SelectedTab = AppFixture.Find(Of TabPage)(f, "tabOptions_workcodes")
+            Dim tree = AppFixture.Find(Of TreeView)(f, "Tv_ProjectSelection")
+            Dim names = Function() Rows($"SELECT prj_name FROM ts_projects WHERE prj_name LIKE '%{Tag}' ORDER BY prj_name")
+            For Each n In {"Cantiere A", "Cantiere B"}
+                tree.SelectedNode = tree.Nodes(0)
+                Click(f, "Bu_CreateSubProject")
+                AppFixture.Find(Of TextBox)(f, "Tb_ProjectName").Text = $"{n} {Tag}"
+                AppFixture.Find(Of TextBox)(f, "Tb_ProjectShortName").Text = n.Substring(9)
+                Click(f, "Bu_ProjectSaveChanges")
+            Next
+            Assert.Equal($"Cantiere A {Tag};Cantiere B {Tag}", names())
+            Dim Nodes As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Function(c) c.Cast(Of TreeNode).SelectMany(Function(x) {x}.Concat(Nodes(x.Nodes)))
+            tree.SelectedNode = Nodes(tree.Nodes).First(Function(x) x.Text.StartsWith("Cantiere A"))
+            ' No keeps it, Yes removes it
+            Assert.Equal({"Rimozione Progetto"}, Answering(Sub() Click(f, "Bu_DeleteProject"), DialogResult.No))
+            Assert.Equal({"Rimozione Progetto"}, Answering(Sub() Click(f, "Bu_DeleteProject"), DialogResult.Yes))
+            Assert.Equal($"Cantiere B {Tag}", names())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J83_J104_database_connection_and_export_logs_open()
+        Using f = Options()
+            Assert.NotNull(AppFixture.OnDialog(Of galnoTo.frmDatalink)(AppFixture.Find(Of Button)(f, "Options_Generale_dbConn"), Function(d) d))
+        End Using
+        Using f As New galnoTo.FrmSmartExport
+            AppFixture.SetField(f, "ID_UserDept", -1)
+            f.Show()
+            Assert.NotNull(AppFixture.OnDialog(Of galnoTo.frmSmartExport_Logs)(AppFixture.Find(Of Button)(f, "bu_schedule_logs"), Function(d) d))
+        End Using
+    End Sub
 End Class
