@@ -48,15 +48,15 @@ Partial Public Class frmOptions
             NuD_WorkCode_Number.DataBindings.Clear()
             ' OnPropertyChanged writes each edit to the work code immediately, rather than on
             ' validation.
-            NuD_WorkCode_Number.DataBindings.Add(New Binding("value", SelWorkCode, "Number",
+            NuD_WorkCode_Number.DataBindings.Add(New Binding("Value", SelWorkCode, "Number",
                                                              True, DataSourceUpdateMode.OnPropertyChanged))
             Tb_WorkCode_Desc.DataBindings.Add(New Binding("Text", SelWorkCode, "Desc", True,
                                                           DataSourceUpdateMode.OnPropertyChanged))
             Tb_WorkCode_Title.DataBindings.Add(New Binding("Text", SelWorkCode, "Title", True,
                                                            DataSourceUpdateMode.OnPropertyChanged))
-            Chb_WorkcodeService.DataBindings.Add(New Binding("checked", SelWorkCode, "ValidForService", True,
+            Chb_WorkcodeService.DataBindings.Add(New Binding("Checked", SelWorkCode, "ValidForService", True,
                                                              DataSourceUpdateMode.OnPropertyChanged))
-            Chb_WCWriteMessages.DataBindings.Add(New Binding("checked", SelWorkCode, "WriteMessages", True,
+            Chb_WCWriteMessages.DataBindings.Add(New Binding("Checked", SelWorkCode, "WriteMessages", True,
                                                              DataSourceUpdateMode.OnPropertyChanged))
 
             GenerateWorkCodeFunctionControls()

@@ -175,20 +175,24 @@ Public Class OptionsJobsTests
     Public Sub J97_work_codes_are_added_checked_and_removed()
         Using f = Options()
             AppFixture.Find(Of TabControl)(f, "tabSettings").SelectedTab = AppFixture.Find(Of TabPage)(f, "tabOptions_workcodes")
-            Dim title = AppFixture.Find(Of TextBox)(f, "Tb_WorkCode_Title")
+            AppFixture.Find(Of TabControl)(f, "TC_ProjectWorkcodes").SelectedTab = AppFixture.Find(Of TabPage)(f, "TP_PWC_Workcodes")
+            Dim title = AppFixture.Find(Of TextBox)(f, "Tb_WorkCode_Title"), num = AppFixture.Find(Of NumericUpDown)(f, "NuD_WorkCode_Number")
             Dim count = Function() CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_workcodes"))
             Dim before = count()
             Click(f, "Bu_WorkCode_Add")
             title.Text = ""
             Assert.Equal({"Titolo mancante"}, Answering(Sub() Click(f, "Bu_WorkCode_Save")))
             title.Text = "Cantiere " & Tag
+            num.Value = 71
+            AppFixture.Find(Of CheckBox)(f, "Chb_WorkcodeService").Checked = False
             ' a new code goes into the main project when the user says so
             Assert.Equal({"Aggiunta a progetto"}, Answering(Sub() Click(f, "Bu_WorkCode_Save"), DialogResult.Yes))
             Dim id = ToolKit.mysql.Scalar("SELECT MAX(id) FROM ts_workcodes")
             Assert.Equal({before + 1, 1}, {count(), CInt(ToolKit.mysql.Scalar($"SELECT pja_project_id FROM ts_projects_associations WHERE pja_type = 3 AND pja_target_id = {id}"))})
+            Assert.Equal("71,Cantiere " & Tag & ",False", Rows($"SELECT WorkCode_Number, WorkCode_Title, WorkCode_ValidForService FROM ts_workcodes WHERE id = {id}"))
             ' a second new code with a number already in use is refused, undo drops it
             Click(f, "Bu_WorkCode_Add")
-            AppFixture.Find(Of NumericUpDown)(f, "NuD_WorkCode_Number").Value = CDec(ToolKit.mysql.Scalar($"SELECT WorkCode_Number FROM ts_workcodes WHERE id = {id}"))
+            num.Value = 71
             title.Text = "Doppio"
             Assert.Equal({"Numero già in uso"}, Answering(Sub() Click(f, "Bu_WorkCode_Save")))
             Click(f, "Bu_WorkCode_Undo")
