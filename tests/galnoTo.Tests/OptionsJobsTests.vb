@@ -197,6 +197,10 @@ Public Class OptionsJobsTests
             Assert.Equal({"Numero già in uso"}, Answering(Sub() Click(f, "Bu_WorkCode_Save")))
             Click(f, "Bu_WorkCode_Undo")
             Assert.Equal(before + 1, count())
+            ' removing a code in use by a project asks twice
+            AppFixture.Find(Of ListView)(f, "Lv_WorkCode").Items.Cast(Of ListViewItem).Single(Function(x) CType(x.Tag, TS_WorkCode).dbId = CInt(id)).Selected = True
+            Assert.Equal({"Conferma rimozione", "Codice Lavoro in uso"}, Answering(Sub() Click(f, "Bu_WorkCode_Remove"), DialogResult.Yes))
+            Assert.Equal(before, count())
         End Using
     End Sub
 
