@@ -34,6 +34,9 @@ Public Class frmImport
             Dim num_devices As Integer = 0
 
             Try
+                ' Mono has no OLE DB: its OleDbConnection throws when made and again from its
+                ' finalizer, which would end the program, so none is made there.
+                If Type.GetType("Mono.Runtime") IsNot Nothing Then Throw New PlatformNotSupportedException("OLE DB")
                 Dim DBCN As New System.Data.OleDb.OleDbConnection()
                 Dim MyConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & db_path
                 DBCN.ConnectionString = MyConnectionString

@@ -301,4 +301,16 @@ Public Class OptionsJobsTests
             Assert.NotNull(AppFixture.OnDialog(Of galnoTo.frmSmartExport_Logs)(AppFixture.Find(Of Button)(f, "bu_schedule_logs"), Function(d) d))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub J88_a_file_the_Access_provider_cannot_open_is_refused()
+        ' Mono has no Jet/ACE OLE DB provider, so here every file takes this path
+        Dim mdb = Path.Combine(App.Root, "vecchio.mdb")
+        File.WriteAllText(mdb, "non un database")
+        Using f As New galnoTo.frmImport
+            f.Show()
+            Assert.Equal({""}, Answering(Sub() Click(f, "IAL_SelectDB"), path:=mdb))
+            Assert.False(AppFixture.Find(Of Button)(f, "IAL_Importa").Enabled AndAlso AppFixture.Find(Of Label)(f, "labIALdbPath").Tag IsNot Nothing)
+        End Using
+    End Sub
 End Class
