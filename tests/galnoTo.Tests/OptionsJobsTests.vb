@@ -153,8 +153,10 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J89_to_J95_module_jobs_stay_closed_without_a_licence()
+    Public Sub J89_to_J95_module_status_shows_and_module_jobs_stay_closed_without_a_licence()
         Using f = Options()
+            ' module status: TimePro shows as demo, SmartSync as not active
+            Assert.Equal({"in demo", "-"}, {AppFixture.Find(Of Label)(f, "labPlus_ModuleState").Text, AppFixture.Find(Of Label)(f, "labSmartSync_ModuleState").Text})
             Assert.Equal({"Funzione inattiva"}, Answering(Sub() Click(f, "Bu_Clean")))
             Assert.Equal({"Trial version"}, Answering(Sub() Click(f, "Mods_attiva")))
             Assert.Equal({"Modulo Inattivo", "Modulo Inattivo"}, Answering(Sub()
