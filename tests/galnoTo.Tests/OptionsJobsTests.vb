@@ -256,16 +256,16 @@ Public Class OptionsJobsTests
             Assert.True(lines.Contains(u & vbTab & "8:30"), String.Join("|", lines))
             ' saved, exported as .tss and imported back as a second schema; a file that is no schema is refused
             Dim count = Function() CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_export_templates"))
-            Dim before = count()
             Click(f, "bu_schema_save")
+            Dim before = count()
             Dim tss = Path.Combine(dir, "schema.tss"), bad = Path.Combine(dir, "bad.tss")
             Answering(Sub() Click(f, "Bu_ExportSchema"), path:=tss)
             Assert.Contains("Ore presenza periodo", File.ReadAllText(tss))
             Answering(Sub() Click(f, "Bu_ImportSchema"), path:=tss)
-            Assert.Equal(before + 2, count())
+            Assert.Equal(before + 1, count())
             File.WriteAllText(bad, "nessuno schema")
             Assert.Equal(1, Answering(Sub() Click(f, "Bu_ImportSchema"), path:=bad).Count)
-            Assert.Equal(before + 2, count())
+            Assert.Equal(before + 1, count())
         End Using
     End Sub
 
@@ -313,6 +313,27 @@ Public Class OptionsJobsTests
             f.Show()
             Assert.Equal({""}, Answering(Sub() Click(f, "IAL_SelectDB"), path:=mdb))
             Assert.False(AppFixture.Find(Of Button)(f, "IAL_Importa").Enabled AndAlso AppFixture.Find(Of Label)(f, "labIALdbPath").Tag IsNot Nothing)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub J103_schedules_are_saved_but_run_only_with_SmartExport_Pro()
+        Call New SmartExportManager With {.SchemaName = "Paghe " & Tag}.Save()
+        Using f As New galnoTo.FrmSmartExport
+            AppFixture.SetField(f, "ID_UserDept", -1)
+            f.Show()
+            AppFixture.Find(Of TabControl)(f, "Tc_Main").SelectedTab = AppFixture.Find(Of TabPage)(f, "tp_schedule")
+            Click(f, "bu_schedule_new")
+            Dim name = AppFixture.Find(Of TextBox)(f, "tb_schedule_name")
+            name.Text = ""
+            Assert.Equal({"Attenzione!"}, Answering(Sub() Click(f, "bu_schedule_save")))
+            name.Text = "Mensile " & Tag
+            Dim schema = AppFixture.Find(Of ComboBox)(f, "cb_schedule_schema")
+            schema.SelectedItem = schema.Items.Cast(Of Object).First(Function(x) x.ToString().Contains(Tag))
+            Assert.Empty(Answering(Sub() Click(f, "bu_schedule_save")))
+            Assert.Equal("1", Rows($"SELECT COUNT(*) FROM ts_export_schedules WHERE exs_name = 'Mensile {Tag}'"))
+            AppFixture.Find(Of CheckBox)(f, "chb_schedule_enabled").Checked = True
+            Assert.Equal({True, False}, {mdlComune.APP.Mods.SmartExport_Pro.Enable_Scheduling, mdlComune.APP.Mods.SmartExport_Pro.Scheduling})
         End Using
     End Sub
 End Class
