@@ -30,12 +30,14 @@ Public Class UserDeptJobsTests
         AppFixture.SetField(f, "FrmUserDeptDepartmentTree", New DepartmentTree(False))
         mdlComune.APP.UILastPeriodStartSelected = Today.AddDays(-3)
         mdlComune.APP.UILastPeriodLastSelected = Today
+        mdlComune.APP.Demo = True ' the program's free trial, which opens the planner pages
         AppFixture.CallPrivate(f, "init_Reports") ' the report part of the form's Load, and its combos
         AppFixture.CallPrivate(f, "popola_tabUtente_combo")
         Dim h = f.Handle
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        mdlComune.APP.Demo = False
         f.Dispose()
     End Sub
 
@@ -253,5 +255,47 @@ Public Class UserDeptJobsTests
         Assert.Equal({"Numero,Cognome,Nome,Reparto,Username", $"{Bianchi.idUser},Bianchi{Tag},Anna,Prod{Tag},", $"{Rossi.idUser},Rossi{Tag},Mario,Uff{Tag},"}, Sheet())
         Click("rep_presenti")
         Assert.Equal({"Numero,Cognome,Nome,Reparto,Ultima Azione", $"{Bianchi.idUser},Bianchi{Tag},Anna,Prod{Tag},Entrata", $"{Rossi.idUser},Rossi{Tag},Mario,Uff{Tag},/"}, Sheet())
+    End Sub
+
+    <Fact>
+    Public Sub J36_J37_absence_reasons_are_listed_and_an_absence_needs_its_description()
+        Using l As New galnoTo.frmAssenze_list
+            l.Show()
+            AppFixture.Find(Of Button)(l, "Nuovo").PerformClick()
+            AppFixture.Find(Of TextBox)(l, "txWhy").Text = "Permesso" & Tag
+            AppFixture.Find(Of TextBox)(l, "txCode").Text = "P" & Tag.Substring(0, 3)
+            AppFixture.Find(Of Button)(l, "Ok").PerformClick()
+        End Using
+        Assert.Equal("1", Scalar("SELECT COUNT(*) FROM ts_schedules_ex_list WHERE exWhy = @w", "Permesso" & Tag))
+
+        f.SEL = Rossi
+        Click("Assenze_new")
+        Dim why = Ctl(Of ComboBox)("txAssenza_motivo")
+        Assert.Contains("Permesso" & Tag, why.Items.Cast(Of Object).Select(Function(i) i.ToString))
+        Assert.Equal("Digitare la Descrizione per l'assenza giustificata, o selezionarla dall'elenco|", Answering(DialogResult.OK, Sub() Click("Assenza_save")))
+        why.Text = "Permesso" & Tag
+        Ctl(Of NumericUpDown)("nAssenza_durata").Value = 3
+        Ctl(Of DateTimePicker)("dAssenza_inizio").Value = New Date(2025, 8, 4)
+        Click("Assenza_save")
+        Assert.Equal("2025-08-04 3 -1", Scalar("SELECT CONCAT(DATE_FORMAT(dayStart, '%Y-%m-%d'), ' ', exLen_days, ' ', exLen_time) FROM ts_schedules_ex WHERE idDeptUser = @u AND typeDeptUser = 1 AND exWhy = @w", Rossi.id, "Permesso" & Tag))
+    End Sub
+
+    <Fact>
+    Public Sub J34_hours_typed_in_a_timetable_segment_reach_the_segment()
+        Using frm As New Form, uc As New galnoTo.UC_TimeSegment
+            frm.Controls.Add(uc)
+            frm.Show()
+            Dim seg As New TS_TimeSegment(SegmentType.TimeWithPauseSegment)
+            uc.LoadTS(seg)
+            Dim Hours = Function(box As String) AppFixture.Find(Of TextBox)(AppFixture.Find(Of galnoTo.TimeSpanBox)(uc, box), "TB_Hours")
+            Hours("TSB_Lun_Durata").Text = "8"
+            Hours("TSB_Lun_Inizio").Text = "9"
+            Hours("TSB_Lun_Pausa_Durata").Text = "1"
+            Hours("TSB_Lun_Pausa_Inizio").Text = "13"
+            Dim mon = seg.Days(DayOfWeek.Monday)
+            Assert.Equal({TimeSpan.FromHours(8), TimeSpan.FromHours(9), TimeSpan.FromHours(1), TimeSpan.FromHours(13)},
+                         {mon.ServiceChunk.Duration, mon.ServiceChunk.StartTime, mon.BreakChunk.Duration, mon.BreakChunk.StartTime})
+            Assert.Equal("18:00", AppFixture.Find(Of Label)(uc, "lFineLun").Text)
+        End Using
     End Sub
 End Class
