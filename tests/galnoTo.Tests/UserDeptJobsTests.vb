@@ -298,4 +298,34 @@ Public Class UserDeptJobsTests
             Assert.Equal("18:00", AppFixture.Find(Of Label)(uc, "lFineLun").Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub J29_a_users_templates_are_listed_and_deleted()
+        For i = 0 To 1
+            ToolKit.mysql.Execute("INSERT INTO ts_users_bio (idUser, bioType, bioIndex, sData1) VALUES (@u, 0, @i, 'A1B2')", Rossi.idUser, i)
+        Next
+        f.GetType().GetMethod("popola_tabUtente", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic, Nothing, {GetType(IUserDept)}, Nothing).Invoke(f, {Rossi})
+        Dim bio = Ctl(Of ListView)("lwBio"), h = bio.Handle
+        Assert.Equal(2, bio.Items.Count)
+        bio.Items(0).Selected = True
+        Assert.StartsWith("Elementi selezioni: 1", Answering(DialogResult.Yes, Sub() Click("User_BioDelete")))
+        Assert.Equal({"1", "1"}, {Scalar("SELECT COUNT(*) FROM ts_users_bio WHERE idUser = @u", Rossi.idUser), bio.Items.Count.ToString})
+    End Sub
+
+    <Fact>
+    Public Sub J47_a_clocking_with_a_position_shows_the_map_button_and_one_without_says_so()
+        Dim idLog = Scalar("SELECT idLog FROM ts_records WHERE idUser = @u AND valid = 1", Rossi.idUser)
+        ToolKit.mysql.Execute("INSERT INTO ts_records_geoloc (idLog, latitude, longitude, accuracy) VALUES (@l, '45.46', '9.19', '20')", idLog)
+        ToolKit.mysql.Execute("INSERT INTO ts_records_geoloc (idLog, latitude, longitude, accuracy) VALUES ((SELECT MAX(idLog) FROM ts_records WHERE idUser = @u AND valid = 0), '', '', '')", Rossi.idUser)
+        f.SEL = Rossi
+        Ctl(Of CheckBox)("Chb_Invalidato").Checked = True
+        Load("bu_report_listview")
+        Dim list = Ctl(Of ListView)("lPresenze"), lh = list.Handle
+        list.Items(0).Selected = True
+        ' The map page of a web host: no browser here, only logged.
+        Assert.Equal("", Answering(DialogResult.OK, Sub() Click("bu_geoloc")))
+        list.Items(0).Selected = False
+        list.Items(1).Selected = True
+        Assert.Equal("Dati di geolocalizzazione mancanti|", Answering(DialogResult.OK, Sub() Click("bu_geoloc")))
+    End Sub
 End Class
