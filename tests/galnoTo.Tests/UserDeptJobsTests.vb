@@ -328,4 +328,14 @@ Public Class UserDeptJobsTests
         list.Items(1).Selected = True
         Assert.Equal("Dati di geolocalizzazione mancanti|", Answering(DialogResult.OK, Sub() Click("bu_geoloc")))
     End Sub
+
+    <Fact>
+    Public Sub J48_custom_rounding_of_a_user_is_saved_as_his_rule()
+        Tree()
+        f.SEL = Rossi
+        f.GetType().GetMethod("popola_tabUtente_regole", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {Rossi})
+        Ctl(Of RadioButton)("RB_Rules_Round_Custom").Checked = True
+        Ctl(Of ComboBox)("Cb_Regole_RoundIn").SelectedIndex = 3
+        Assert.Contains("""RoundIn"":15", Scalar("SELECT rls_data FROM ts_rules WHERE rls_subj_id = @i AND rls_subj_type = 1", Rossi.id))
+    End Sub
 End Class
