@@ -338,4 +338,33 @@ Public Class UserDeptJobsTests
         Ctl(Of ComboBox)("Cb_Regole_RoundIn").SelectedIndex = 3
         Assert.Contains("""RoundIn"":15", Scalar("SELECT rls_data FROM ts_rules WHERE rls_subj_id = @i AND rls_subj_type = 1", Rossi.id))
     End Sub
+
+    <Fact>
+    Public Sub J30_a_fingerprint_read_by_the_usb_scanner_is_saved_in_the_chosen_slot()
+        Dim scan = Path.GetTempFileName()
+        File.WriteAllText(scan, String.Concat(Enumerable.Repeat("A1B2C3D4E5F60718", 64)))
+        Environment.SetEnvironmentVariable("CKT_AV_BIO_SCAN", scan)
+        Try
+            f.SEL = Rossi
+            Dim msg = ""
+            AppFixture.OnDialog(Of galnoTo.frm_AV_Scanner)(Ctl(Of Button)("User_AddBioAV"),
+                Function(d)
+                    Dim save = AppFixture.Find(Of Panel)(d, "pa_save")
+                    Dim pict = AppFixture.Find(Of PictureBox)(d, "pb_preview")
+                    AppFixture.Find(Of Button)(d, "bu_scan").PerformClick() ' start, then capture once the finger shows
+                    WaitFor(Function() pict.Image IsNot Nothing)
+                    AppFixture.Find(Of Button)(d, "bu_scan").PerformClick()
+                    WaitFor(Function() save.Enabled)
+                    msg = Answering(DialogResult.OK, Sub() AppFixture.Find(Of Button)(d, "bu_save").PerformClick())
+                    AppFixture.Find(Of RadioButton)(d, "rb_fp2").Checked = True
+                    AppFixture.Find(Of Button)(d, "bu_save").PerformClick()
+                    Return Nothing
+                End Function)
+            Assert.Equal("", msg) ' slot 1 is chosen when the dialog opens
+            Assert.Equal("1,2", Scalar("SELECT GROUP_CONCAT(bioIndex ORDER BY bioIndex) FROM ts_users_bio WHERE idUser = @u", Rossi.idUser))
+        Finally
+            Environment.SetEnvironmentVariable("CKT_AV_BIO_SCAN", Nothing)
+            File.Delete(scan)
+        End Try
+    End Sub
 End Class
