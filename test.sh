@@ -13,15 +13,28 @@ start_standins
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 passed=0; failed=0; rc=0
-for proj in tests/*.Tests; do
-  name=$(basename "$proj")
-  dll="$proj/bin/Debug/net48/$name.dll"
+# The program's form tests share WinForms and the program's modules within a process, so each of
+# their test classes runs in a process of its own; the other assemblies run whole.
+runs() {
+  for proj in tests/*.Tests; do
+    name=$(basename "$proj")
+    if [ "$name" = galnoTo.Tests ]; then
+      for c in $(grep -ho '^Public Class [A-Za-z0-9_]*Tests\b' "$proj"/*.vb | awk '{print $3}' | sort -u); do
+        echo "$name galnoTo.Tests.$c"
+      done
+    else
+      echo "$name"
+    fi
+  done
+}
+while read name class; do
+  dll="tests/$name/bin/Debug/net48/$name.dll"
   [ -f "$dll" ] || continue
   out=$(mktemp)
   # A run that ends with no summary is a crash of the Mono runtime itself (seen rarely with the
   # native stand-in's callback thread): that assembly runs once more. Failed tests are not rerun.
   for try in 1 2; do
-    run_gui timeout 1200 mono "$runner" "$dll" -noshadow -parallel none -xml "$out.xml" 2>&1 | tee "$out"
+    run_gui timeout 1200 mono "$runner" "$dll" -noshadow -parallel none ${class:+-class "$class"} -xml "$out.xml" </dev/null 2>&1 | tee "$out"
     code=${PIPESTATUS[0]}
     t=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1)
     [ -n "$t" ] && break
@@ -33,7 +46,7 @@ for proj in tests/*.Tests; do
   n=$(echo "$t" | sed -E 's/Total: ([0-9]+), Errors: ([0-9]+), Failed: ([0-9]+), Skipped: ([0-9]+)/\1 \2 \3 \4/')
   set -- $n
   passed=$((passed + $1 - $3 - $4)); failed=$((failed + $2 + $3))
-done
+done < <(runs)
 stop_standins
 echo "$passed passed, $failed failed"
 [ $rc -eq 0 ] && [ $failed -eq 0 ]

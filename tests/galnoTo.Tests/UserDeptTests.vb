@@ -75,7 +75,7 @@ Public Class UserDeptTests
         AppFixture.Raise(AppFixture.Find(Of Button)(f, "Bu_serialize_report"), "OnClick", EventArgs.Empty)
         Dim until = Now.AddSeconds(30)
         Dim Loading = Function() CType(AppFixture.Member(f, "thPresenze"), Threading.Thread)
-        Do Until Loading() IsNot Nothing AndAlso Not Loading().IsAlive OrElse Now > until
+        Do Until File.Exists(saved) AndAlso Loading() IsNot Nothing AndAlso Not Loading().IsAlive OrElse Now > until
             Application.DoEvents()
             Threading.Thread.Sleep(50)
         Loop
