@@ -272,7 +272,7 @@ namespace AlraTo.Client.Tests
         {
             var reply = new byte[1024];
             Action<string, int> put = (s, at) => System.Text.Encoding.ASCII.GetBytes(s).CopyTo(reply, at);
-            put("10.9.8.7", 55);
+            put("127.0.0.7", 55);
             put("iRIS-170", 151);
             put("SN0042", 199);
             put("1.2.34", 295);
@@ -297,7 +297,7 @@ namespace AlraTo.Client.Tests
             {
                 manager.Stop();
             }
-            var m1 = found.Single(m => m.IP == "10.9.8.7");
+            var m1 = found.Single(m => m.IP == "127.0.0.7");
             Assert.Equal("iRIS-170", m1.Model);
             Assert.Equal("SN0042", m1.SerialNumber);
             Assert.Equal("1.2.34", m1.AppVersion);

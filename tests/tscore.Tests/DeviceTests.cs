@@ -136,7 +136,7 @@ namespace tscore.Tests
             Assert.Same(devices_shared.AV_old, ((AVOld_Device)devices.First(d => d.devType == ts_devices.i910)).AV);
             Assert.Same(devices_shared.AV_New, ((AVOld_Device)devices.First(d => d.devType == ts_devices.M6)).AV);
 
-            Assert.False(AddDevice(ts_devices.i980, 2, "10.1.2.3").Connect(false, false));
+            Assert.False(AddDevice(ts_devices.i980, 2, "127.0.0.2").Connect(false, false));
             mysql.Execute("UPDATE ts_devices SET devType = 0");
             Assert.Throws<NotImplementedException>(() => TS_Device.FromID(devices[0].idDevice));
         }
