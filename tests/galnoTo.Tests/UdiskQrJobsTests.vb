@@ -1,0 +1,160 @@
+Imports CModule
+Imports CModule.Devices
+Imports tscore
+
+''' <summary>
+''' The USB-disk dialogs (frmUdisk_Zk, frmUdisk_AV, frmUsersList) with files made here in the formats
+''' their code reads, and the QR-Card dialog (frmDevice_QVisio_QR) in the free trial (Demo).
+''' </summary>
+<Collection("App")>
+Public Class UdiskQrJobsTests
+    Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "galnoto_udisk_" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New(app As AppFixture)
+        tsglobal.Iapp = mdlComune.APP
+        Directory.CreateDirectory(Dir)
+    End Sub
+
+    ''' <summary>A USB-disk device of the given type registered in the database.</summary>
+    Private Shared Function NewDevice(type As ts_devices) As IA_Device
+        Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_devices (devNum, devName, devType, connType, addr, port) VALUES (@n, @name, @t, @c, '', 0)",
+                                                    New Random().Next(100, 30000), type.ToString, CInt(type), CInt(ts_connection_mode.USB_Disk_Pendrive))
+        Return TS_Device.FromID(id)
+    End Function
+
+    ''' <summary>Runs act: message boxes are answered (Yes/OK, or No), file dialogs given file; returns the boxes' texts.</summary>
+    Private Shared Function Boxes(act As Action, Optional answer As DialogResult = DialogResult.Yes, Optional file As String = Nothing) As List(Of String)
+        Dim seen As New List(Of String)
+        Using tm As New Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
+                                        If box.GetType().Name = "MessageBoxForm" Then
+                                            Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                            seen.Add(If(fld?.GetValue(box), box.Text))
+                                            ' Mono's box buttons carry no DialogResult: Yes/OK come first, No last
+                                            Dim bs = box.Controls.OfType(Of Button)().OrderBy(Function(x) x.Left)
+                                            If answer = DialogResult.No Then bs.Last().PerformClick() Else bs.First().PerformClick()
+                                        ElseIf box.GetType().Name = "DialogForm" Then
+                                            All(box).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                                            All(box).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
+                                        End If
+                                    Next
+                                End Sub
+            tm.Start()
+            act()
+        End Using
+        Return seen
+    End Function
+
+    Private Shared Function All(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    Private Shared Sub Click(f As Control, name As String)
+        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Function Rows(sql As String, ParamArray p As Object()) As String
+        Return String.Join(";", ToolKit.mysql.FillDT(sql, p).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
+    End Function
+
+    ''' <summary>
+    ''' A ZK user.dat: 72 bytes a user: index (2, low byte first), privilege (1), password (8), name (24),
+    ''' card (4, low byte first), group (1), time zones (8), user number as text (24).
+    ''' </summary>
+    Private Shared Function UserDat(ParamArray users As (pin As String, name As String, card As Integer, priv As Byte, pwd As String)()) As Byte()
+        Dim b(users.Length * 72 - 1) As Byte
+        For i = 0 To users.Length - 1
+            Dim u = users(i), o = i * 72
+            b(o) = CByte(i + 1) : b(o + 2) = u.priv : b(o + 39) = 1
+            Text.Encoding.ASCII.GetBytes(u.pwd).CopyTo(b, o + 3)
+            Text.Encoding.ASCII.GetBytes(u.name).CopyTo(b, o + 11)
+            BitConverter.GetBytes(u.card).CopyTo(b, o + 35)
+            Text.Encoding.ASCII.GetBytes(u.pin).CopyTo(b, o + 48)
+        Next
+        Return b
+    End Function
+
+    <Fact>
+    Public Sub J70_clockings_of_a_ZK_attlog_file_are_imported()
+        Dim d = NewDevice(ts_devices.i980)
+        ' n_attlog.dat: user, time, terminal, state, verify mode, work code; a bad time is skipped, a line without CR LF never read
+        Dim file = Path.Combine(Dir, "1_attlog.dat")
+        IO.File.WriteAllText(file, "   7101" & vbTab & "2026-03-02 08:00:00" & vbTab & "1" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf &
+                                   "   7102" & vbTab & "2026-03-02 17:30:00" & vbTab & "1" & vbTab & "1" & vbTab & "1" & vbTab & "3" & vbCrLf &
+                                   "   7103" & vbTab & "2026-13-45 99:00:00" & vbTab & "1" & vbTab & "0" & vbTab & "1" & vbTab & "0" & vbCrLf &
+                                   "   7104" & vbTab & "2026-03-02 09:00:00" & vbTab & "1" & vbTab & "0")
+        Using f As New galnoTo.frmUdisk_Zk
+            AppFixture.SetField(f, "device", d)
+            f.Show()
+            Boxes(Sub() Click(f, "ApriReg"), file:=file)
+            Assert.Equal(3, AppFixture.Find(Of ListView)(f, "listReg_usb").SelectedItems.Count)
+            Boxes(Sub() Click(f, "ImportaReg"))
+            Assert.Contains("nuove registrazioni memorizzate: 2", AppFixture.Find(Of TextBox)(f, "textLogs").Text)
+        End Using
+        Assert.Equal("7101,2026-03-02 08:00:00,0,0;7102,2026-03-02 17:30:00,1,3",
+                     Rows("SELECT idUser, DATE_FORMAT(logTime, '%Y-%m-%d %H:%i:%s'), logAction, logCode FROM ts_records WHERE idUser BETWEEN 7101 AND 7104 ORDER BY idUser"))
+    End Sub
+
+    <Fact>
+    Public Sub J70_clockings_of_an_AV_KQ_file_are_imported()
+        Dim d = NewDevice(ts_devices.M6P)
+        ' .KQ: record count (3 bytes), then 14 bytes a clocking: user (5), seconds from 2000-01-01 (4),
+        ' backup code (1), direction (1), work code (3), all most significant byte first
+        Dim kq = Function(n As Integer, rs As (user As Long, at As Date, dir As Byte, code As Integer)())
+                     Dim b As New List(Of Byte) From {0, 0, CByte(n)}
+                     For Each r In rs
+                         Dim s = CInt((r.at - New Date(2000, 1, 1)).TotalSeconds)
+                         b.AddRange(BitConverter.GetBytes(r.user).Take(5).Reverse())
+                         b.AddRange(BitConverter.GetBytes(s).Reverse())
+                         b.Add(0) : b.Add(r.dir)
+                         b.AddRange(BitConverter.GetBytes(r.code).Take(3).Reverse())
+                     Next
+                     Return b.ToArray()
+                 End Function
+        Dim recs = {(7201L, #2026-03-03 08:00:00#, CByte(&H80), 0), (7202L, #2026-03-03 17:00:00#, CByte(1), 70000)}
+        Dim good = Path.Combine(Dir, "good.KQ"), bad = Path.Combine(Dir, "bad.KQ")
+        IO.File.WriteAllBytes(good, kq(2, recs))
+        IO.File.WriteAllBytes(bad, kq(3, recs))
+        Using f As New galnoTo.frmUdisk_AV
+            AppFixture.SetField(f, "device", d)
+            f.Show()
+            Dim grid = AppFixture.Find(Of DataGridView)(f, "DGV_DownReg")
+            ' a count that is not the file's leaves the grid as it was
+            Boxes(Sub() Click(f, "ApriReg"), file:=bad)
+            Assert.Equal(0, grid.Rows.Count)
+            Boxes(Sub() Click(f, "ApriReg"), file:=good)
+            Assert.Equal(2, grid.SelectedRows.Count)
+            Assert.Equal("Uscita", grid.Rows(1).Cells("AzioneCol").Value)
+            Boxes(Sub() Click(f, "ImportaReg"))
+        End Using
+        Assert.Equal("7201,2026-03-03 08:00:00,0,0;7202,2026-03-03 17:00:00,1,70000",
+                     Rows("SELECT idUser, DATE_FORMAT(logTime, '%Y-%m-%d %H:%i:%s'), logAction, logCode FROM ts_records WHERE deviceNum = @d ORDER BY idUser", d.devNum))
+    End Sub
+
+    <Fact>
+    Public Sub J71_users_of_a_ZK_user_file_are_imported()
+        Dim d = NewDevice(ts_devices.i985)
+        ' 7302 is known: his surname stays, his terminal name and card come from the file
+        ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, Username, Name_Last, Card) VALUES (7302, 'old', 'Neri', '5')")
+        Dim file = Path.Combine(Dir, "user.dat"), bad = Path.Combine(Dir, "bad.dat")
+        IO.File.WriteAllBytes(file, UserDat(("7301", "Verdi", 123456, 14, "1234"), ("7302", "Neri A", 654321, 0, "")))
+        IO.File.WriteAllBytes(bad, New Byte(99) {})
+        Using f As New galnoTo.frmUdisk_Zk
+            AppFixture.SetField(f, "device", d)
+            f.Show()
+            Dim list = AppFixture.Find(Of ListView)(f, "listUtenti_usb")
+            AppFixture.Find(Of TabControl)(f, "tabUdisk").SelectedIndex = 1
+            Assert.Equal("Data Error!Please check whether you have chosen the right file!", Boxes(Sub() Click(f, "ApriUtenti"), file:=bad).Single())
+            Boxes(Sub() Click(f, "ApriUtenti"), file:=file)
+            Assert.Equal("7301|Verdi|123456|Admin|1234|1", String.Join("|", list.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Take(6).Select(Function(s) s.Text)))
+            Click(f, "SelezionaUtenti")
+            Boxes(Sub() Click(f, "ImportaUtenti"))
+            Assert.Contains("nuovi utenti registrati: 1", AppFixture.Find(Of TextBox)(f, "textLogs").Text)
+            Assert.Contains("utenti aggiornati      : 1", AppFixture.Find(Of TextBox)(f, "textLogs").Text)
+        End Using
+        Assert.Equal("7301,Verdi,Verdi,123456,1234,True;7302,Neri A,Neri,654321,,False",
+                     Rows("SELECT idUser, Username, Name_Last, Card, Pwd, isAdmin FROM ts_users WHERE idUser IN (7301, 7302) ORDER BY idUser"))
+        Assert.Equal("7301;7302", Rows("SELECT nUser FROM ts_devices_users WHERE idDevice = @d ORDER BY nUser", d.idDevice))
+    End Sub
+End Class
