@@ -232,7 +232,8 @@ Public Class frmPlan
         Bu_ModifiyTT.Enabled = CB_TimeTables.Items.Count > 0 AndAlso CB_TimeTables.SelectedItem IsNot Nothing
     End Sub
 
-    Private Sub Datetimes_TextChanged(sender As Object, e As EventArgs) Handles dDal.TextChanged, dAl.TextChanged
+    ' ValueChanged, as Mono's DateTimePicker raises no TextChanged when a date is changed.
+    Private Sub Datetimes_TextChanged(sender As Object, e As EventArgs) Handles dDal.ValueChanged, dAl.ValueChanged
         UpdateSaveButtonUI(True)
     End Sub
 
