@@ -157,4 +157,42 @@ Public Class UdiskQrJobsTests
                      Rows("SELECT idUser, Username, Name_Last, Card, Pwd, isAdmin FROM ts_users WHERE idUser IN (7301, 7302) ORDER BY idUser"))
         Assert.Equal("7301;7302", Rows("SELECT nUser FROM ts_devices_users WHERE idDevice = @d ORDER BY nUser", d.idDevice))
     End Sub
+
+    <Fact>
+    Public Sub J72_a_ZK_user_file_is_built_from_a_file_and_the_database_users()
+        ' the company department, as the first start makes it (frmAzienda)
+        ToolKit.mysql.Execute("INSERT IGNORE INTO ts_depts (idDept, deptName, idUpDept) VALUES (1, 'Ditta', 0)")
+        ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, Username, Name_Last, Card, Pwd, isAdmin, tzGroup) VALUES (7403, 'Gialli', 'Gialli', '777', '9', 1, 2)")
+        Dim file = Path.Combine(Dir, "ul_user.dat"), bad = Path.Combine(Dir, "ul_bad.dat"), saved = Path.Combine(Dir, "new_user.dat")
+        IO.File.WriteAllBytes(file, UserDat(("7401", "Blu", 11, 0, "1"), ("7402", "Rosa", 12, 0, "")))
+        IO.File.WriteAllBytes(bad, New Byte(72) {})
+        Using f As New galnoTo.frmUdisk_Zk
+            AppFixture.SetField(f, "device", NewDevice(ts_devices.i980))
+            ' as frmDevices opens it: the users list adds to the dialog it names
+            GetType(galnoTo.frmUsersList).Assembly.GetType("galnoTo.mdlCommon").GetField("frmUdisk_Zk1", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).SetValue(Nothing, f)
+            f.Show()
+            AppFixture.Find(Of TabControl)(f, "tabUdisk").SelectedIndex = 2
+            Dim list = AppFixture.Find(Of ListView)(f, "lUpUtenti")
+            Assert.Single(Boxes(Sub() Click(f, "UlApriFile"), file:=bad))
+            Boxes(Sub() Click(f, "UlApriFile"), file:=file)
+            Assert.Equal("7401,7402", String.Join(",", list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text)))
+            ' a database user picked in the users list; Rosa removed
+            Dim users As Form = Nothing
+            Boxes(Sub() users = AppFixture.OnDialog(Of galnoTo.frmUsersList)(AppFixture.Find(Of Button)(f, "UpCarica"),
+                    Function(u)
+                        AppFixture.Find(Of ListView)(u, "listUtentiDB").Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "7403").Selected = True
+                        Click(u, "Abbina")
+                        Return u
+                    End Function))
+            users.Dispose() ' (left to the finalizer, it lays out its disposed owner)
+            list.Items(1).Selected = True
+            Click(f, "UpElimina")
+            Assert.StartsWith("Salvataggio file completato!", Boxes(Sub() Click(f, "UpSalva"), file:=saved).Single())
+        End Using
+        ' Blu keeps his index 1, Gialli takes the free 2, as an administrator (14) with his card and group
+        Dim b = IO.File.ReadAllBytes(saved)
+        Dim txt = Function(o As Integer, n As Integer) Text.Encoding.ASCII.GetString(b, o, n).TrimEnd(ChrW(0))
+        Assert.Equal(144, b.Length)
+        Assert.Equal({"1|0|Blu|11|1|7401", "2|14|Gialli|777|2|7403"}, {0, 72}.Select(Function(o) $"{b(o)}|{b(o + 2)}|{txt(o + 11, 24)}|{BitConverter.ToInt32(b, o + 35)}|{b(o + 39)}|{txt(o + 48, 24)}"))
+    End Sub
 End Class
