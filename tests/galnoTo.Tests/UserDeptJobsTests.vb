@@ -367,4 +367,50 @@ Public Class UserDeptJobsTests
             File.Delete(scan)
         End Try
     End Sub
+
+    ''' <summary>Presses the mouse on day d of this month's plan row, as a click on the yearly plan does.</summary>
+    Private Sub PlanCell(d As Integer)
+        Dim lv = Ctl(Of ListView)("lPlan"), h = lv.Handle
+        Dim r = lv.Items.Cast(Of ListViewItem).Single(Function(i) i.Name = "plan_" & Today.Month).SubItems(d).Bounds
+        AppFixture.Raise(lv, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0))
+    End Sub
+
+    <Fact>
+    Public Sub J33_a_users_plan_is_created_edited_and_deleted_over_the_inherited_one()
+        Dim tt = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_timetables (timeName) VALUES (@n)", "Orario" & Tag)
+        ToolKit.mysql.Execute("INSERT INTO ts_schedules (idTime, idDeptUser, typeDeptUser, startDate, endDate) VALUES (@t, @d, 0, @s, @e)", tt, Office, New Date(Today.Year, 1, 1), New Date(Today.Year, 12, 31))
+        Tree()
+        f.SEL = Rossi
+        Dim msg = ""
+        AppFixture.OnDialog(Of galnoTo.frmPlan)(Ctl(Of Button)("cal_NewPlan"),
+            Function(d)
+                Dim cb = AppFixture.Find(Of ComboBox)(d, "CB_TimeTables"), dAl = AppFixture.Find(Of DateTimePicker)(d, "dAl")
+                cb.SelectedItem = cb.Items.Cast(Of TS_TimeTable).Single(Function(t) t.id = tt)
+                GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cb, {EventArgs.Empty})
+                AppFixture.Find(Of RadioButton)(d, "rSettAlterna").Checked = True
+                AppFixture.Find(Of NumericUpDown)(d, "nSettSi").Value = 2
+                AppFixture.Find(Of ComboBox)(d, "cPriorita").SelectedIndex = 1
+                dAl.Value = Today.AddDays(-Today.Day) ' the day before the start
+                msg = Answering(DialogResult.OK, Sub() AppFixture.Find(Of Button)(d, "SavePlan").PerformClick())
+                dAl.Value = Today.AddDays(10 - Today.Day)
+                AppFixture.Find(Of Button)(d, "SavePlan").PerformClick()
+                Return Nothing
+            End Function)
+        Assert.Equal("Verificare le date impostate per Inizio e Fine pianificazione|", msg)
+        Dim Own = Function() Scalar("SELECT CONCAT(DATE_FORMAT(endDate, '%d'), ' ', priority, altWeeks, weekYes) FROM ts_schedules WHERE idDeptUser = @u AND typeDeptUser = 1", Rossi.id)
+        Assert.Equal("10 112", Own())
+
+        ' Day 1 is his own plan: its end moved; day 20 is the department's: no editor.
+        OnForm(Of galnoTo.frmPlan)(Sub() PlanCell(1), Function(d)
+                                                          AppFixture.Find(Of DateTimePicker)(d, "dAl").Value = Today.AddDays(12 - Today.Day)
+                                                          AppFixture.Find(Of Button)(d, "SavePlan").PerformClick()
+                                                          Return Nothing
+                                                      End Function)
+        Assert.Equal("12 112", Own())
+        Assert.Null(OnForm(Of galnoTo.frmPlan)(Sub() PlanCell(20), Function(d) d))
+        OnForm(Of galnoTo.frmPlan)(Sub() PlanCell(1), Function(d) Answering(DialogResult.Yes, Sub() AppFixture.Find(Of Button)(d, "DelPlan").PerformClick()))
+        Assert.Equal("", Own())
+        Dim cell = Ctl(Of ListView)("lPlan").Items.Cast(Of ListViewItem).Single(Function(i) i.Name = "plan_" & Today.Month).SubItems(1)
+        Assert.Equal(Office, CType(cell.Tag, SpecialArgs).UserDept.id)
+    End Sub
 End Class
