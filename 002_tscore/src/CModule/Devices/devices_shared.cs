@@ -76,7 +76,7 @@ namespace CModule.Devices
         public static ts_devices[] devList_AVCom = new ts_devices[] { ts_devices.M4XP, ts_devices.M6XP };
         public static ts_devices[] devList_CV = new ts_devices[] { ts_devices.M3 };
         public static ts_devices[] devList_CMI = new ts_devices[] { ts_devices.iRIS170 };
-        public static ts_devices[] devList_LLKM = new ts_devices[] { ts_devices.QVisio, ts_devices.QVisioPro };
+        public static ts_devices[] devList_LLKM = new ts_devices[] { ts_devices.QVisio, ts_devices.QVisioPro, ts_devices.MP_1201 };
 
         public static void init_devices_sockets(bool start_ZK = true, bool start_AV = true, bool start_CV = true)
         {
