@@ -8,11 +8,17 @@ Imports tscore
 ''' </summary>
 <Collection("App")>
 Public Class UdiskQrJobsTests
+    Implements IDisposable
     Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "galnoto_udisk_" & Guid.NewGuid().ToString("N"))
 
     Public Sub New(app As AppFixture)
         tsglobal.Iapp = mdlComune.APP
+        mdlComune.APP.Demo = True ' the program's free trial
         Directory.CreateDirectory(Dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mdlComune.APP.Demo = False
     End Sub
 
     ''' <summary>A USB-disk device of the given type registered in the database.</summary>
@@ -194,5 +200,48 @@ Public Class UdiskQrJobsTests
         Dim txt = Function(o As Integer, n As Integer) Text.Encoding.ASCII.GetString(b, o, n).TrimEnd(ChrW(0))
         Assert.Equal(144, b.Length)
         Assert.Equal({"1|0|Blu|11|1|7401", "2|14|Gialli|777|2|7403"}, {0, 72}.Select(Function(o) $"{b(o)}|{b(o + 2)}|{txt(o + 11, 24)}|{BitConverter.ToInt32(b, o + 35)}|{b(o + 39)}|{txt(o + 48, 24)}"))
+    End Sub
+
+    ''' <summary>The QR-Card dialog as frmDevices opens it for a QR device (in Demo, binding unchecked), with the card's images, font and folder as the start-up sets them.</summary>
+    Private Shared Function QrCards() As galnoTo.frmDevice_QVisio_QR
+        Dim res = GetType(galnoTo.frmMain).Assembly.GetType("galnoTo.My.Resources.Resources")
+        Dim r = Function(n As String) res.GetProperty(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        mdlComune.ia_logo = r("logo_ia_lowres") : mdlComune.ia_hand_qr = r("QR_code_Hand_white")
+        mdlComune.qrcard_font = r("ARLRDBD") : mdlComune.qrcard_email_text = r("email_qrcard")
+        mdlComune.qr_tmpFolder = tsglobal.Folder.Tmp
+        Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_devices (devNum, devName, devType, connType, addr, port, serial) VALUES (@n, 'QR', @t, @c, '', 0, 'QV1')",
+                                                    New Random().Next(100, 30000), CInt(ts_devices.QVisio), CInt(ts_connection_mode.CloudConnect))
+        Dim f As New galnoTo.frmDevice_QVisio_QR
+        AppFixture.SetField(f, "from_id_device", id)
+        f.Show()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub J73_QR_cards_are_previewed_and_printed_to_PDF_with_their_title_remembered()
+        Using f = QrCards()
+            Dim devs = AppFixture.Find(Of ListView)(f, "lw_devices")
+            Assert.Equal("Virtual QVisio Demo Unit", devs.CheckedItems.Cast(Of ListViewItem).Single().Text)
+            ' no device chosen: no card
+            Click(f, "bu_dev_desel")
+            Assert.Equal("Nessun dispositivo QR selezionato", Boxes(Sub() Click(f, "Preview")).Single())
+            Click(f, "bu_dev_sel")
+            AppFixture.Find(Of ComboBox)(f, "cb_titolo_qr").Text = " Visite  "
+            AppFixture.Find(Of CheckBox)(f, "cb_title_remember").Checked = True
+            AppFixture.Find(Of RadioButton)(f, "rb_accessi_n").Checked = True
+            AppFixture.Find(Of NumericUpDown)(f, "NUD_accessi_n").Value = 3
+            Click(f, "Preview")
+            Dim shown = New ZXing.BarcodeReader().Decode(CType(AppFixture.Find(Of PictureBox)(f, "pb_preview").Image, Bitmap)).Text
+            Assert.Matches(";h=24;n=3;dev=demo_\w{16};demo=1$", shown)
+            Assert.Empty(Boxes(Sub() Click(f, "bu_print_qrcard")))
+        End Using
+        ' the PDF holds the card recorded with its title: its QR (the 480 x 480 image) reads as the card's content
+        Dim card = ToolKit.mysql.FillDT("SELECT code, content FROM ts_qrcards WHERE note = 'Visite'").Rows.Cast(Of DataRow).Single()
+        Dim doc = PdfSharp.Pdf.IO.PdfReader.Open(Path.Combine(tsglobal.Folder.Tmp, $"qrcard_{card(0)}.pdf"), PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+        Dim xo = doc.Pages(0).Resources.Elements.GetDictionary("/XObject")
+        Dim qr = xo.Elements.Keys.Select(Function(k) CType(xo.Elements.GetReference(k).Value, PdfSharp.Pdf.PdfDictionary)).Single(Function(x) x.Elements.GetInteger("/Width") = 480)
+        Assert.Equal(1, doc.PageCount)
+        Assert.Equal(card(1), New ZXing.BarcodeReader().Decode(qr.Stream.UnfilteredValue, 480, 480, ZXing.RGBLuminanceSource.BitmapFormat.RGB24).Text)
+        Assert.Equal("Visite", ToolKit.mysql.Scalar("SELECT Val2 FROM ts_settings WHERE Cod = 7"))
     End Sub
 End Class

@@ -229,7 +229,15 @@ namespace CModule
                 }
                 if (make)
                 {
-                    Process.Start(new ProcessStartInfo(pdf_file) { UseShellExecute = true });
+                    // the card is made even where no program opens a PDF (Mono without a desktop)
+                    try
+                    {
+                        Process.Start(new ProcessStartInfo(pdf_file) { UseShellExecute = true });
+                    }
+                    catch (System.ComponentModel.Win32Exception ex)
+                    {
+                        tsglobal.WriteLog("[QR_Card] create_pdf: " + pdf_file + " not opened: " + ex.Message);
+                    }
                 }
                 return true;
             }
