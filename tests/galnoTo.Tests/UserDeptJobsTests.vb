@@ -413,4 +413,24 @@ Public Class UserDeptJobsTests
         Dim cell = Ctl(Of ListView)("lPlan").Items.Cast(Of ListViewItem).Single(Function(i) i.Name = "plan_" & Today.Month).SubItems(1)
         Assert.Equal(Office, CType(cell.Tag, SpecialArgs).UserDept.id)
     End Sub
+
+    <Fact>
+    Public Sub J31_the_QR_card_button_needs_a_local_face_device_and_a_valid_mail_and_opens_the_cards_for_the_user()
+        ToolKit.mysql.Execute("UPDATE ts_users SET email = IF(id = @r, 'rossi.example.com', 'anna@example.com') WHERE id IN (@r, @b)", Rossi.id, Bianchi.id)
+        Dim users = New DepartmentTree(True).GetUsers(True)
+        Dim mario = users.Single(Function(u) u.id = Rossi.id), anna = users.Single(Function(u) u.id = Bianchi.id)
+        Dim Shown = Function(u As TS_User) As Boolean
+                        f.GetType().GetMethod("popola_tabUtente_info", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {u})
+                        ' Mono's own flag of the button: Visible reads False on a form not on screen.
+                        Return CBool(GetType(Control).GetField("is_visible", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(Ctl(Of Button)("bu_info_qrcard")))
+                    End Function
+        Assert.False(Shown(anna)) ' no face device connected locally: none the devices page can add is one
+        ToolKit.mysql.Execute("INSERT INTO ts_devices (devNum, devName, devType, connType) VALUES (@n, 'Face', @t, @c)",
+                              New Random().Next(100, 30000), CInt(CModule.Devices.ts_devices.faceStation2), CInt(CModule.Devices.ts_connection_mode.Locale))
+        Assert.Equal({False, True}, {Shown(mario), Shown(anna)})
+        f.SEL = anna
+        Dim recipients = AppFixture.OnDialog(Of galnoTo.frmDevice_QVisio_QR)(Ctl(Of Button)("bu_info_qrcard"),
+            Function(d) AppFixture.Find(Of ListView)(d, "lw_destinatari").CheckedItems.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+        Assert.Equal({$"Bianchi{Tag} Anna (anna@example.com)"}, recipients)
+    End Sub
 End Class
