@@ -244,4 +244,20 @@ Public Class UdiskQrJobsTests
         Assert.Equal(card(1), New ZXing.BarcodeReader().Decode(qr.Stream.UnfilteredValue, 480, 480, ZXing.RGBLuminanceSource.BitmapFormat.RGB24).Text)
         Assert.Equal("Visite", ToolKit.mysql.Scalar("SELECT Val2 FROM ts_settings WHERE Cod = 7"))
     End Sub
+
+    <Fact>
+    Public Sub J74_J75_J76_QR_mail_direct_print_and_custom_logo_stay_closed_in_the_trial()
+        ' a custom logo chosen before stays unused without Plus
+        ToolKit.mysql.Execute("UPDATE ts_settings SET Val1 = '1' WHERE Cod = 7")
+        Assert.False(mdlComune.APP.Mods.Plus.Active)
+        Using f = QrCards()
+            Assert.True(AppFixture.Find(Of Panel)(f, "pPlus_trial").Visible)
+            Assert.Equal({False, False, False, False}, {"tb_nota_destinatari", "pa_qnt_directprint", "bu_logo_custom", "rb_logo_custom"}.Select(Function(n) AppFixture.Find(Of Control)(f, n).Enabled))
+            Assert.True(AppFixture.Find(Of RadioButton)(f, "rb_logo_ia").Checked)
+            Assert.Equal("Il servizio di invio email QR-Card non è disponibile durante il periodo dimostrativo", Boxes(Sub() Click(f, "bu_send_email")).Single())
+            AppFixture.Find(Of NumericUpDown)(f, "NUD_DirectPrint").Value = 2
+            Assert.Equal("Stampa Diretta non è disponibile durante il periodo dimostrativo", Boxes(Sub() Click(f, "Bu_DirectPrint")).Single())
+        End Using
+        Assert.Equal(0, CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_qrcards WHERE note = ''")))
+    End Sub
 End Class
