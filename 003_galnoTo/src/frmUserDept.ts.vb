@@ -183,6 +183,8 @@ Partial Public Class frmUserDept
             Next
 
             used_TTcolors_pool.Clear()
+            ' The cells are drawn anew: the next hover builds the pop-up from what they hold now.
+            LastHoverItem = Nothing
 
             popolaMesi(lPlan, anno, Cals, ExDays)
             ToolKit.extensions.SetControlScrollPos(lPlan, scrollPos)
