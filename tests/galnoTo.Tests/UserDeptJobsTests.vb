@@ -368,11 +368,17 @@ Public Class UserDeptJobsTests
         End Try
     End Sub
 
-    ''' <summary>Presses the mouse on day d of this month's plan row, as a click on the yearly plan does.</summary>
-    Private Sub PlanCell(d As Integer)
+    ''' <summary>Presses the mouse (or moves it, with OnMouseMove) on day d of this month's plan row of the yearly plan.</summary>
+    Private Sub PlanCell(d As Integer, Optional mouse As String = "OnMouseDown")
         Dim lv = Ctl(Of ListView)("lPlan"), h = lv.Handle
         Dim r = lv.Items.Cast(Of ListViewItem).Single(Function(i) i.Name = "plan_" & Today.Month).SubItems(d).Bounds
-        AppFixture.Raise(lv, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0))
+        AppFixture.Raise(lv, mouse, New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0))
+    End Sub
+
+    Private Shared Sub Pick(d As Form, idTime As Integer)
+        Dim cb = AppFixture.Find(Of ComboBox)(d, "CB_TimeTables")
+        cb.SelectedItem = cb.Items.Cast(Of TS_TimeTable).Single(Function(t) t.id = idTime)
+        GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cb, {EventArgs.Empty})
     End Sub
 
     <Fact>
@@ -384,9 +390,8 @@ Public Class UserDeptJobsTests
         Dim msg = ""
         AppFixture.OnDialog(Of galnoTo.frmPlan)(Ctl(Of Button)("cal_NewPlan"),
             Function(d)
-                Dim cb = AppFixture.Find(Of ComboBox)(d, "CB_TimeTables"), dAl = AppFixture.Find(Of DateTimePicker)(d, "dAl")
-                cb.SelectedItem = cb.Items.Cast(Of TS_TimeTable).Single(Function(t) t.id = tt)
-                GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cb, {EventArgs.Empty})
+                Dim dAl = AppFixture.Find(Of DateTimePicker)(d, "dAl")
+                Pick(d, tt)
                 AppFixture.Find(Of RadioButton)(d, "rSettAlterna").Checked = True
                 AppFixture.Find(Of NumericUpDown)(d, "nSettSi").Value = 2
                 AppFixture.Find(Of ComboBox)(d, "cPriorita").SelectedIndex = 1
@@ -432,5 +437,26 @@ Public Class UserDeptJobsTests
         Dim recipients = AppFixture.OnDialog(Of galnoTo.frmDevice_QVisio_QR)(Ctl(Of Button)("bu_info_qrcard"),
             Function(d) AppFixture.Find(Of ListView)(d, "lw_destinatari").CheckedItems.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
         Assert.Equal({$"Bianchi{Tag} Anna (anna@example.com)"}, recipients)
+    End Sub
+
+    <Fact>
+    Public Sub J33_the_plans_pop_up_names_the_timetable_the_plan_was_changed_to()
+        Dim tt = {"Giorno", "Notte"}.Select(Function(n) ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_timetables (timeName) VALUES (@n)", n & Tag)).ToArray()
+        ToolKit.mysql.Execute("INSERT INTO ts_schedules (idTime, idDeptUser, typeDeptUser, startDate, endDate) VALUES (@t, @u, 1, @s, @e)", tt(0), Rossi.id, New Date(Today.Year, 1, 1), New Date(Today.Year, 12, 31))
+        Tree()
+        f.SEL = Rossi
+        AppFixture.CallPrivate(f, "CalPopUp_Inizialize")
+        f.GetType().GetMethod("prepara_pPlan", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {0})
+        Dim Shown = Function(d As Integer)
+                        PlanCell(d, "OnMouseMove")
+                        Return CType(CType(AppFixture.Member(f, "CalendarPopUpFlp"), Control).Controls(0), galnoTo.CalPopUp_Plan).PlanName
+                    End Function
+        Assert.Equal("Giorno" & Tag, Shown(1))
+        OnForm(Of galnoTo.frmPlan)(Sub() PlanCell(1), Function(d)
+                                                          Pick(d, tt(1))
+                                                          AppFixture.Find(Of Button)(d, "SavePlan").PerformClick()
+                                                          Return Nothing
+                                                      End Function)
+        Assert.Equal("Notte" & Tag, Shown(2))
     End Sub
 End Class
