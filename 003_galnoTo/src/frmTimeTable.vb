@@ -349,8 +349,8 @@ Public Class frmTimeTable
                     Next ds
                     r.Dispose()
 
-                    ' Check users
-                    strSQL = "Select u.idUser, CONCAT(name_last,' ',name_first) as FullName, startDate, endDate FROM ts_schedules s INNER JOIN ts_users u ON s.idDeptUser = u.idUser WHERE typeDeptUser = 1 AND s.idTime = @idTime"
+                    ' Check users (a user's plan names his row id, ts_users.id, not his number)
+                    strSQL = "Select u.id AS idUser, CONCAT(name_last,' ',name_first) as FullName, startDate, endDate FROM ts_schedules s INNER JOIN ts_users u ON s.idDeptUser = u.id WHERE typeDeptUser = 1 AND s.idTime = @idTime"
                     Dim rU As DataTable = FillDT(cn, strSQL, selected_TT.id)
 
                     For Each dU As DataRow In rU.Rows
@@ -529,7 +529,7 @@ Public Class frmTimeTable
 
                 rD.Dispose()
 
-                strSQL = "SELECT u.idUser, CONCAT(name_last,' ',name_first) as FullName, startDate, endDate FROM ts_schedules s INNER JOIN ts_users u ON s.idDeptUser = u.idUser WHERE typeDeptUser = 1 AND s.idTime = @idTime"
+                strSQL = "SELECT u.id AS idUser, CONCAT(name_last,' ',name_first) as FullName, startDate, endDate FROM ts_schedules s INNER JOIN ts_users u ON s.idDeptUser = u.id WHERE typeDeptUser = 1 AND s.idTime = @idTime"
                 Dim rU As DataTable = FillDT(cn, strSQL, selected_TT.id)
 
                 For Each dr As DataRow In rU.Rows

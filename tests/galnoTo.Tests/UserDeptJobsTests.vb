@@ -459,4 +459,25 @@ Public Class UserDeptJobsTests
                                                       End Function)
         Assert.Equal("Notte" & Tag, Shown(2))
     End Sub
+
+    <Fact>
+    Public Sub J33_a_timetable_changed_from_a_plan_warns_of_the_other_users_plans_on_it()
+        Dim tt As New TS_TimeTable With {.Name = "Turno" & Tag}
+        tt.AddSegment(New TS_TimeSegment(SegmentType.TimeWithPauseSegment))
+        tt.Segments(0).Days(DayOfWeek.Monday).ServiceChunk.Duration = TimeSpan.FromHours(8)
+        tt.Save()
+        For Each u In {Rossi, Bianchi}
+            ToolKit.mysql.Execute("INSERT INTO ts_schedules (idTime, idDeptUser, typeDeptUser, startDate, endDate) VALUES (@t, @u, 1, @s, @e)", tt.id, u.id, New Date(Today.Year, 1, 1), New Date(Today.Year, 12, 31))
+        Next
+        Tree()
+        f.SEL = Rossi
+        f.GetType().GetMethod("prepara_pPlan", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {0})
+        Dim warning = OnForm(Of galnoTo.frmPlan)(Sub() PlanCell(1), Function(d) AppFixture.OnDialog(Of galnoTo.frmTimeTable)(AppFixture.Find(Of Button)(d, "Bu_ModifiyTT"),
+            Function(t)
+                AppFixture.Find(Of TextBox)(t, "Tb_TimeTableName").Text = "Turno B" & Tag
+                Return Answering(DialogResult.No, Sub() AppFixture.Find(Of Button)(t, "Bu_SaveTimeTable").PerformClick())
+            End Function))
+        Dim y = Today.Year
+        Assert.Equal($"Le modifiche influenzeranno anche le pianificazioni dei seguenti reparti e utenti:{ToolKit.common.NL}{ToolKit.common.NL}Bianchi{Tag} Anna - dal 01/01/{y} al 31/12/{y}{ToolKit.common.NL}{ToolKit.common.NL}Continuare?|", warning)
+    End Sub
 End Class
