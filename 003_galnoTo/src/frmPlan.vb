@@ -192,6 +192,9 @@ Public Class frmPlan
             frm.plan = SelectedPlan
             frm.ShowDialog()
             If frm.SomethingModified Then LoadTimeTables(ttSel.id)
+            ' A timetable deleted there is no longer listed, so it is not saved in the plan.
+            SelectedTimeTable = CB_TimeTables.SelectedItem
+            UpdateSaveButtonUI(SavePlan.Enabled)
         End Using
     End Sub
 

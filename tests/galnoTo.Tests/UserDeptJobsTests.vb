@@ -480,4 +480,19 @@ Public Class UserDeptJobsTests
         Dim y = Today.Year
         Assert.Equal($"Le modifiche influenzeranno anche le pianificazioni dei seguenti reparti e utenti:{ToolKit.common.NL}{ToolKit.common.NL}Bianchi{Tag} Anna - dal 01/01/{y} al 31/12/{y}{ToolKit.common.NL}{ToolKit.common.NL}Continuare?|", warning)
     End Sub
+
+    <Fact>
+    Public Sub J33_a_timetable_deleted_from_a_new_plan_is_not_saved_in_it()
+        Dim tt = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_timetables (timeName, partialFlexAmount) VALUES (@n, 60)", "Via" & Tag)
+        Tree()
+        f.SEL = Rossi
+        Dim canSave = AppFixture.OnDialog(Of galnoTo.frmPlan)(Ctl(Of Button)("cal_NewPlan"),
+            Function(d)
+                Pick(d, tt)
+                AppFixture.OnDialog(Of galnoTo.frmTimeTable)(AppFixture.Find(Of Button)(d, "Bu_ModifiyTT"),
+                    Function(t) Answering(DialogResult.Yes, Sub() AppFixture.Find(Of Button)(t, "Bu_DeleteTimeTable").PerformClick()))
+                Return AppFixture.Find(Of Button)(d, "SavePlan").Enabled
+            End Function)
+        Assert.Equal({"0", "False"}, {Scalar("SELECT COUNT(*) FROM ts_timetables WHERE idTime = @i", tt), canSave.ToString})
+    End Sub
 End Class
