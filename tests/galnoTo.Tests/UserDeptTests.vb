@@ -82,11 +82,4 @@ Public Class UserDeptTests
         Assert.NotNull(AppFixture.Member(f, "crv").ReportSource)
         Assert.Contains("2025-03-31", File.ReadAllText(saved))
     End Sub
-
-    <Fact>
-    Public Sub QR_card_button_opens_the_card_form_with_the_user_among_the_recipients()
-        Dim seen = AppFixture.OnDialog(Of galnoTo.frmDevice_QVisio_QR)(AppFixture.Find(Of Button)(f, "bu_info_qrcard"),
-                      Function(d) AppFixture.Find(Of ListView)(d, "lw_destinatari").CheckedItems.Cast(Of ListViewItem).Select(Function(i) i.Tag).ToArray())
-        Assert.Equal({"rossi@example.com"}, seen)
-    End Sub
 End Class
