@@ -199,14 +199,14 @@ Public Class frmDevice_QVisio_QR
             pa_qnt_directprint.Enabled = APP.Mods.Plus.Active
 
             ' Default window: start now, end tomorrow one minute earlier. At 10:25 this gives
-            ' 10:25 today to 10:24 tomorrow, a span of 23 h 59 min.
+            ' 10:25 today to 10:24 tomorrow, a span of 23 h 59 min; at 10:00 the end is 09:59.
             qr = New CModule.QR_Card
             dt_giorno_inizio.Value = Today
             dt_ore_inizio.Value = Now
             dt_min_inizio.Value = Now
 
-            dt_giorno_fine.Value = Today.AddDays(1)
-            dt_ore_fine.Value = Now.AddDays(1)
+            dt_giorno_fine.Value = Now.AddDays(1).AddMinutes(-1)
+            dt_ore_fine.Value = Now.AddDays(1).AddMinutes(-1)
             dt_min_fine.Value = Now.AddDays(1).AddMinutes(-1)
 
             rb_qrformat_pdf.Checked = True

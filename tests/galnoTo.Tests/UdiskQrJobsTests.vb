@@ -10,6 +10,7 @@ Imports tscore
 Public Class UdiskQrJobsTests
     Implements IDisposable
     Private Shared ReadOnly Dir As String = Path.Combine(Path.GetTempPath(), "galnoto_udisk_" & Guid.NewGuid().ToString("N"))
+    Private Shared num As Integer = 44600
 
     Public Sub New(app As AppFixture)
         tsglobal.Iapp = mdlComune.APP
@@ -19,17 +20,19 @@ Public Class UdiskQrJobsTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         mdlComune.APP.Demo = False
+        Directory.Delete(Dir, True)
     End Sub
 
     ''' <summary>A USB-disk device of the given type registered in the database.</summary>
     Private Shared Function NewDevice(type As ts_devices) As IA_Device
+        num += 1
         Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_devices (devNum, devName, devType, connType, addr, port) VALUES (@n, @name, @t, @c, '', 0)",
-                                                    New Random().Next(100, 30000), type.ToString, CInt(type), CInt(ts_connection_mode.USB_Disk_Pendrive))
+                                                    num, type.ToString, CInt(type), CInt(ts_connection_mode.USB_Disk_Pendrive))
         Return TS_Device.FromID(id)
     End Function
 
-    ''' <summary>Runs act: message boxes are answered (Yes/OK, or No), file dialogs given file; returns the boxes' texts.</summary>
-    Private Shared Function Boxes(act As Action, Optional answer As DialogResult = DialogResult.Yes, Optional file As String = Nothing) As List(Of String)
+    ''' <summary>Runs act: message boxes are answered Yes/OK, file dialogs given file; returns the boxes' texts.</summary>
+    Private Shared Function Boxes(act As Action, Optional file As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Using tm As New Timer With {.Interval = 100}
             AddHandler tm.Tick, Sub()
@@ -37,9 +40,8 @@ Public Class UdiskQrJobsTests
                                         If box.GetType().Name = "MessageBoxForm" Then
                                             Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                                             seen.Add(If(fld?.GetValue(box), box.Text))
-                                            ' Mono's box buttons carry no DialogResult: Yes/OK come first, No last
-                                            Dim bs = box.Controls.OfType(Of Button)().OrderBy(Function(x) x.Left)
-                                            If answer = DialogResult.No Then bs.Last().PerformClick() Else bs.First().PerformClick()
+                                            ' Mono's box buttons carry no DialogResult: Yes/OK come first
+                                            box.Controls.OfType(Of Button)().OrderBy(Function(x) x.Left).First().PerformClick()
                                         ElseIf box.GetType().Name = "DialogForm" Then
                                             All(box).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                                             All(box).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
@@ -209,8 +211,9 @@ Public Class UdiskQrJobsTests
         mdlComune.ia_logo = r("logo_ia_lowres") : mdlComune.ia_hand_qr = r("QR_code_Hand_white")
         mdlComune.qrcard_font = r("ARLRDBD") : mdlComune.qrcard_email_text = r("email_qrcard")
         mdlComune.qr_tmpFolder = tsglobal.Folder.Tmp
+        num += 1
         Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_devices (devNum, devName, devType, connType, addr, port, serial) VALUES (@n, 'QR', @t, @c, '', 0, 'QV1')",
-                                                    New Random().Next(100, 30000), CInt(ts_devices.QVisio), CInt(ts_connection_mode.CloudConnect))
+                                                    num, CInt(ts_devices.QVisio), CInt(ts_connection_mode.CloudConnect))
         Dim f As New galnoTo.frmDevice_QVisio_QR
         AppFixture.SetField(f, "from_id_device", id)
         f.Show()
