@@ -227,7 +227,8 @@ Public Class UdiskQrJobsTests
             Assert.Equal("Virtual QVisio Demo Unit", devs.CheckedItems.Cast(Of ListViewItem).Single().Text)
             ' no device chosen: no card
             Click(f, "bu_dev_desel")
-            Assert.Equal("Nessun dispositivo QR selezionato", Boxes(Sub() Click(f, "Preview")).Single())
+            Assert.Equal("Nessun dispositivo QR selezionato", Boxes(Sub() Click(f, "bu_print_qrcard")).Single())
+            Assert.Equal(0, CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_qrcards")))
             Click(f, "bu_dev_sel")
             AppFixture.Find(Of ComboBox)(f, "cb_titolo_qr").Text = " Visite  "
             AppFixture.Find(Of CheckBox)(f, "cb_title_remember").Checked = True
