@@ -628,6 +628,7 @@ Partial Public Class frmDevices
                                         exit_recheck = selected_area_id = current_area.id
                                     End Sub)
         If Not exit_recheck Then selected_area_id = 0
+        common.AddComboElement(cb, ATree.Areas.Where(Function(a) Not listed_areas.Contains(a.id)).Select(Function(a) New ComboElement(Of Integer)(a.name, a.id)))
         common.SelectComboElement(cb, selected_area_id)
     End Sub
 

@@ -1,0 +1,233 @@
+Imports CModule
+Imports CModule.Devices
+Imports tscore
+
+''' <summary>
+''' The devices page (frmDevices): areas, devices, their users, connection, door, user upload and
+''' SmartSync switch, on the tests' database and the device stand-ins.
+''' </summary>
+<Collection("App")>
+Public Class DevicesPageJobsTests
+    Private Shared port As Integer = 44000
+
+    Public Sub New(app As AppFixture)
+        tsglobal.Iapp = mdlComune.APP
+        If devices_shared.devices_names.Count = 0 Then mdlComune.popola_Dictionary() ' as the start-up does
+        ' the company, as the start-up makes it
+        ToolKit.mysql.Execute("INSERT IGNORE INTO ts_depts (idDept, deptName, idUpDept) VALUES (1, 'Ditta', 0)")
+        If mdlData.thPool Is Nothing Then mdlData.thPool = New mdlData.ThreadPoolForDevices
+        If devices_shared.ZK Is Nothing Then
+            devices_shared.init_devices_sockets()
+            devices_shared.thZK?.Join()
+        End If
+    End Sub
+
+    ''' <summary>A device registered in the database on a new stand-in port.</summary>
+    Private Shared Function NewDevice(type As ts_devices, Optional conn As ts_connection_mode = ts_connection_mode.lan, Optional area As Integer = 0) As IA_Device
+        port += 1
+        Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_devices (devNum, devName, devType, devKey, connType, addr, port, tsa_id) VALUES (@n, @name, @t, 0, @c, @a, @p, @ar)",
+                                                    port - 44000, type.ToString & port, CInt(type), CInt(conn), "127.0.0.1", port, area)
+        Return TS_Device.FromID(id)
+    End Function
+
+    ''' <summary>Runs act while every message box is answered with answer (else its first button); returns their texts.</summary>
+    Private Shared Function Boxes(act As Action, Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
+        Dim seen As New List(Of String)
+        Using tm As New Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
+                                        Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                        seen.Add(If(fld?.GetValue(box), box.Text))
+                                        Dim bs = box.Controls.OfType(Of Button)()
+                                        ' Mono's box buttons carry no DialogResult: Yes/OK come first, No last
+                                        Dim b = If(answer = DialogResult.No, bs.OrderBy(Function(x) x.Left).Last(), bs.OrderBy(Function(x) x.Left).First())
+                                        b.PerformClick()
+                                    Next
+                                End Sub
+            tm.Start()
+            act()
+        End Using
+        Return seen
+    End Function
+
+    Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional seconds As Integer = 20)
+        Dim until = Now.AddSeconds(seconds)
+        Do Until cond() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(cond())
+    End Sub
+
+    Private Shared Function Ctl(Of T)(f As Object, name As String) As T
+        Return CType(AppFixture.Member(f, name), T)
+    End Function
+
+    ''' <summary>Clicks a control, answering the message boxes it shows; returns their texts.</summary>
+    Private Shared Function Click(f As Object, name As String, Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
+        Return Boxes(Sub() AppFixture.Raise(Ctl(Of Control)(f, name), "OnClick", EventArgs.Empty), answer)
+    End Function
+
+    ''' <summary>The page as frmMain hosts it and shows it (FiP, refresh_devices, frmDevices_Shown), once its tree is drawn.</summary>
+    Private Shared Function Page() As galnoTo.frmDevices
+        Dim f As New galnoTo.frmDevices
+        Boxes(Sub()
+                  f.Show()
+                  mdlComune.CurrentPage = f.Name
+                  WaitFor(Function() Ctl(Of TreeView)(f, "tv_aree").Nodes.Count > 0 AndAlso Ctl(Of Button)(f, "Bu_Refresh").Enabled)
+              End Sub)
+        Return f
+    End Function
+
+    ''' <summary>Every node of the area tree, in order.</summary>
+    Private Shared Function Nodes(f As galnoTo.frmDevices) As List(Of TreeNode)
+        Dim all As New List(Of TreeNode)
+        Dim walk As Action(Of TreeNodeCollection) = Sub(c)
+                                                        For Each n As TreeNode In c
+                                                            all.Add(n) : walk(n.Nodes)
+                                                        Next
+                                                    End Sub
+        walk(Ctl(Of TreeView)(f, "tv_aree").Nodes)
+        Return all
+    End Function
+
+    Private Shared Function Node(f As galnoTo.frmDevices, text As String) As TreeNode
+        Return Nodes(f).First(Function(n) n.Text = text)
+    End Function
+
+    Private Shared Sub SelectNode(f As galnoTo.frmDevices, text As String)
+        Dim tv = Ctl(Of TreeView)(f, "tv_aree")
+        tv.SelectedNode = Nothing
+        tv.SelectedNode = Node(f, text)
+    End Sub
+
+    Private Shared Function Row(sql As String, ParamArray args As Object()) As String
+        Dim r = ToolKit.mysql.FillDR(sql, args)
+        Return If(r Is Nothing, Nothing, String.Join(",", r.ItemArray))
+    End Function
+
+    Private Shared Sub Pick(f As Object, combo As String, value As Object)
+        mdlComune.SelectComboValue(Ctl(Of ComboBox)(f, combo), value)
+    End Sub
+
+    <Fact>
+    Public Sub J49_areas_and_devices_are_shown_with_their_reachability()
+        Dim area = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_areas (tsa_name, tsa_parent_id) VALUES ('Magazzino', 0)")
+        Dim lan = NewDevice(ts_devices.i980, area:=area)
+        Dim usb = NewDevice(ts_devices.M6P, ts_connection_mode.USB_Cable)
+        Dim f = Page()
+        Try
+            Assert.Same(Node(f, "Magazzino"), Node(f, lan.devName).Parent)
+            ' the page's check: the LAN device answers (green), the USB-cable one is not on the network (orange)
+            WaitFor(Function() Node(f, lan.devName).ImageIndex = 2 AndAlso Node(f, usb.devName).ImageIndex = 3, 30)
+            ' a USB device plugged in: only the USB-cable devices are checked again
+            Node(f, lan.devName).ImageIndex = 1 : Node(f, usb.devName).ImageIndex = 1
+            GetType(galnoTo.frmDevices).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {Message.Create(f.Handle, &H219, IntPtr.Zero, IntPtr.Zero)})
+            WaitFor(Function() Node(f, usb.devName).ImageIndex = 3)
+            Assert.Equal(1, Node(f, lan.devName).ImageIndex)
+
+            SelectNode(f, lan.devName)
+            Assert.Equal({lan.devName, "127.0.0.1", "Magazzino"}, {Ctl(Of TextBox)(f, "txDevNome").Text, Ctl(Of TextBox)(f, "txDevIndirizzo").Text, Ctl(Of ComboBox)(f, "CB_Device_Area").Text})
+            SelectNode(f, "Magazzino")
+            Assert.Equal("Magazzino", Ctl(Of TextBox)(f, "TB_Area_Name").Text)
+            ' a device added meanwhile shows after Aggiorna
+            Dim cv = NewDevice(ts_devices.M3)
+            Click(f, "Bu_Refresh")
+            WaitFor(Function() Nodes(f).Any(Function(n) n.Text = cv.devName))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J50_areas_are_created_renamed_undone_and_deleted()
+        Dim f = Page()
+        Try
+            Click(f, "Bu_CreateSubAreas")
+            Ctl(Of TextBox)(f, "TB_Area_Name").Text = " "
+            Assert.Equal({"Compilare il nome dell'area"}, Click(f, "Bu_Area_Save"))
+            Ctl(Of TextBox)(f, "TB_Area_Name").Text = "Uffici"
+            Click(f, "Bu_Area_Save")
+            Dim uffici = CInt(ToolKit.mysql.Scalar("SELECT tsa_id FROM ts_areas WHERE tsa_name = 'Uffici' AND tsa_parent_id = 0"))
+            ' a sub-area of it
+            SelectNode(f, "Uffici")
+            Click(f, "Bu_CreateSubAreas")
+            Ctl(Of TextBox)(f, "TB_Area_Name").Text = "Piano 1"
+            ToolKit.common.SelectComboElement(Ctl(Of ComboBox)(f, "CB_Area_Parent"), uffici)
+            Click(f, "Bu_Area_Save")
+            Assert.Equal(uffici.ToString, Row("SELECT tsa_parent_id FROM ts_areas WHERE tsa_name = 'Piano 1'"))
+            Assert.Same(Node(f, "Uffici"), Node(f, "Piano 1").Parent)
+            ' an area cannot go under its own sub-area: the parent list leaves it out
+            SelectNode(f, "Uffici")
+            Assert.DoesNotContain("Piano 1", Ctl(Of ComboBox)(f, "CB_Area_Parent").Items.Cast(Of ToolKit.ComboElement(Of Integer)).Select(Function(c) c.Text))
+            ' renamed and undone, then renamed and saved
+            SelectNode(f, "Piano 1")
+            Ctl(Of TextBox)(f, "TB_Area_Name").Text = "Piano 2"
+            Click(f, "Bu_Area_Undo")
+            Assert.Equal("Piano 1", Ctl(Of TextBox)(f, "TB_Area_Name").Text)
+            Ctl(Of TextBox)(f, "TB_Area_Name").Text = "Piano terra"
+            Click(f, "Bu_Area_Save")
+            Assert.Equal(uffici.ToString, Row("SELECT tsa_parent_id FROM ts_areas WHERE tsa_name = 'Piano terra'"))
+            ' deleted: its sub-area and device go to the area above
+            Dim d = NewDevice(ts_devices.i980, area:=uffici)
+            SelectNode(f, "Uffici")
+            Assert.Contains("verranno assocciati automaticamente all'area superiore", Click(f, "Bu_DeleteArea").Single())
+            Assert.Equal({"0", "0", "0"}, {Row("SELECT COUNT(*) FROM ts_areas WHERE tsa_id = @a", uffici), Row("SELECT tsa_parent_id FROM ts_areas WHERE tsa_name = 'Piano terra'"), Row("SELECT tsa_id FROM ts_devices WHERE idDevice = @d", d.idDevice)})
+            WaitFor(Function() Nodes(f).Any(Function(n) n.Text = d.devName) AndAlso Not Nodes(f).Any(Function(n) n.Text = "Uffici"))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ''' <summary>Fills the new-device panel as a user would and saves it; returns the boxes shown.</summary>
+    Private Shared Function Register(f As galnoTo.frmDevices, name As String, type As ts_devices, conn As ts_connection_mode, addr As String, Optional num As Integer = 0) As List(Of String)
+        Click(f, "deviceNuovo")
+        Pick(f, "cDevice_modello", CInt(type))
+        Pick(f, "cDevice_metodo", CInt(conn))
+        Ctl(Of TextBox)(f, "txDevNome").Text = name
+        Ctl(Of TextBox)(f, "txDevIndirizzo").Text = addr
+        If num > 0 Then Ctl(Of NumericUpDown)(f, "nDevNumTerm").Value = num
+        Return Click(f, "device_salva")
+    End Function
+
+    <Fact>
+    Public Sub J51_devices_are_registered_on_each_connection_edited_and_deleted()
+        Dim f = Page()
+        Try
+            Click(f, "deviceNuovo")
+            Assert.Equal({"Nessun terminale selezionato"}, Click(f, "device_salva"))
+            Assert.Equal({"Indirizzo IP non valido!"}, Register(f, "Ingresso", ts_devices.i980, ts_connection_mode.lan, "ingresso"))
+            Assert.Empty(Register(f, "Ingresso", ts_devices.i980, ts_connection_mode.lan, " 127.0.0.1 "))
+            Dim first = CInt(ToolKit.mysql.Scalar("SELECT devNum FROM ts_devices WHERE devName = 'Ingresso'"))
+            Assert.Equal({"L'ID dispositivo inserito è già in uso."}, Register(f, "Doppio", ts_devices.M6P, ts_connection_mode.USB_Cable, "", first))
+            Dim conns = {ts_connection_mode.USB_Cable, ts_connection_mode.USB_Disk_Pendrive, ts_connection_mode.Serial_Rs232, ts_connection_mode.Serial_Rs485, ts_connection_mode.Off_Line}
+            For Each c In conns
+                Assert.Empty(Register(f, "Via " & c.ToString, ts_devices.M6P, c, "x"))
+            Next
+            ' a LAN device keeps its address; the others none, with COM port 3
+            Assert.Equal({$"{CInt(ts_connection_mode.lan)},127.0.0.1,3,1"}.Concat(conns.Select(Function(c) $"{CInt(c)},,3,1")),
+                         ToolKit.mysql.FillDT("SELECT connType, addr, COM_port, enabled + 0 FROM ts_devices ORDER BY idDevice").Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
+
+            ' edited: renamed, entry only, disabled
+            SelectNode(f, "Ingresso")
+            Ctl(Of TextBox)(f, "txDevNome").Text = "Ingresso nord"
+            Pick(f, "Cb_Direction", 1)
+            Ctl(Of CheckBox)(f, "ckDeviceEnabled").Checked = False
+            Assert.Empty(Click(f, "device_salva"))
+            Assert.Equal("Ingresso nord,1,0", Row("SELECT devName, workMode, enabled + 0 FROM ts_devices WHERE devNum = @n", first))
+
+            ' deleted with its users' associations and its upload queue
+            Dim id = CInt(ToolKit.mysql.Scalar("SELECT idDevice FROM ts_devices WHERE devNum = @n", first))
+            ToolKit.mysql.Execute("INSERT INTO ts_areadev_associations (ada_areadev_id, ada_areadev_type, ada_target_id, ada_target_type) VALUES (@d, @t, 5, 0)", id, CInt(AreaTreeObjectType.device))
+            ToolKit.mysql.Execute("INSERT INTO ts_devices_users (idDevice, nUser) VALUES (@d, 5)", id)
+            SelectNode(f, "Ingresso nord")
+            Click(f, "Bu_DeleteDevice", DialogResult.No)
+            Assert.Equal("1", Row("SELECT COUNT(*) FROM ts_devices WHERE idDevice = @d", id))
+            Click(f, "Bu_DeleteDevice")
+            Assert.Equal("0,0,0", Row("SELECT (SELECT COUNT(*) FROM ts_devices WHERE idDevice = @d), (SELECT COUNT(*) FROM ts_areadev_associations WHERE ada_areadev_id = @d), (SELECT COUNT(*) FROM ts_devices_users WHERE idDevice = @d)", id))
+            Assert.DoesNotContain(Nodes(f), Function(n) n.Text = "Ingresso nord")
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+End Class
