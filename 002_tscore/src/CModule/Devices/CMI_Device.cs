@@ -400,7 +400,8 @@ namespace CModule.Devices
                         AccessAllowed = true
                     };
 
-                    if (CMI.GetUserInfoByUUID(uuid) == null)
+                    // the client throws for an unknown uuid: a new user is one the terminal does not list
+                    if (!CMI.GetAllUserList().Any(x => x.UserUUID == uuid))
                     {
                         CMI.AddUser(new User { UserUID = uuid, UserInfo = ui, Subject = subject, Faces = new List<Face>(), Cards = new List<Card>() });
                     }
