@@ -661,11 +661,11 @@ Public Class frmDevice
 
         Using cn = mysql.NewCN(False)
           ' All entries are saved on one connection. Only entries whose Save returns True are
-          ' counted, by type, and other bio types are saved but not counted.
+          ' counted, by type (the ZK fingerprint and face).
           For Each x As bioInfo In list
             If x.Save(cn) Then
               Select Case x.bioType
-                Case bioType.fingerprint
+                Case bioType.ZK_FP
                   conta_fp += 1
                 Case bioType.face
                   conta_face += 1
