@@ -230,4 +230,70 @@ Public Class DevicesPageJobsTests
             f.Dispose()
         End Try
     End Sub
+    ''' <summary>A node of the users/departments tree of the associations tab, by the start of its text.</summary>
+    Private Shared Function UserNode(f As galnoTo.frmDevices, text As String) As TreeNode
+        Dim all As New List(Of TreeNode)
+        Dim walk As Action(Of TreeNodeCollection) = Sub(c)
+                                                        For Each n As TreeNode In c
+                                                            all.Add(n) : walk(n.Nodes)
+                                                        Next
+                                                    End Sub
+        walk(Ctl(Of TreeView)(f, "Tv_AreaUserDepartments").Nodes)
+        Dim found = all.First(Function(n) n.Text.StartsWith(text))
+        Ctl(Of TreeView)(f, "Tv_AreaUserDepartments").SelectedNode = found
+        Return found
+    End Function
+
+    Private Shared Function Assoc(id As Integer) As String
+        Return String.Join(";", ToolKit.mysql.FillDT("SELECT ada_areadev_type, ada_target_id, ada_target_type FROM ts_areadev_associations WHERE ada_areadev_id = @a ORDER BY ada_target_type", id).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
+    End Function
+
+    <Fact>
+    Public Sub J52_users_and_departments_are_included_excluded_and_inherited_per_area_and_device()
+        Dim prod = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_depts (deptName, idUpDept) VALUES ('Produzione', 1)")
+        Dim rossi = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (5201, @d, 'Rossi', 'Mario', 1)", prod)
+        Dim bianchi = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (5202, @d, 'Bianchi', 'Anna', 1)", prod)
+        Dim area = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_areas (tsa_name, tsa_parent_id) VALUES ('Reparto', 0)")
+        Dim d = NewDevice(ts_devices.i980, area:=area)
+        Dim f = Page()
+        Try
+            Dim st = Function() Ctl(Of Label)(f, "la_assoc_sel_state").Text
+            SelectNode(f, "Reparto")
+            ' the department included by its check box, Bianchi excluded
+            UserNode(f, "Produzione").Checked = True
+            Assert.Equal("Incluso", st())
+            UserNode(f, "Bianchi")
+            Ctl(Of RadioButton)(f, "rb_assoc_exclude").Checked = True
+            Assert.Equal("Escluso", st())
+            UserNode(f, "Rossi")
+            Assert.Equal("Incluso - Eredita da reparto superiore", st())
+            Click(f, "Bu_Assoc_Save")
+            Assert.Equal($"0,{prod},2;0,{bianchi},4", Assoc(area))
+            Assert.False(Ctl(Of Button)(f, "Bu_Assoc_Save").Enabled)
+
+            ' a change undone is not saved
+            UserNode(f, "Rossi")
+            Ctl(Of RadioButton)(f, "rb_assoc_exclude").Checked = True
+            Click(f, "Bu_Assoc_Undo")
+            UserNode(f, "Rossi")
+            Assert.Equal("Incluso - Eredita da reparto superiore", st())
+
+            ' the device inherits from its area; Bianchi left to inherit there too
+            SelectNode(f, d.devName)
+            UserNode(f, "Produzione")
+            Assert.Equal("Incluso - Eredita da area REPARTO", st())
+            UserNode(f, "Bianchi")
+            Assert.Equal("Escluso - Eredita da area REPARTO", st())
+            Ctl(Of RadioButton)(f, "rb_assoc_include").Checked = True
+            Click(f, "Bu_Assoc_Save")
+            Assert.Equal($"1,{bianchi},1", Assoc(d.idDevice))
+            ' and back to inherit
+            UserNode(f, "Bianchi")
+            Ctl(Of RadioButton)(f, "rb_assoc_auto").Checked = True
+            Click(f, "Bu_Assoc_Save")
+            Assert.Equal("", Assoc(d.idDevice))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 End Class
