@@ -296,4 +296,66 @@ Public Class DevicesPageJobsTests
             f.Dispose()
         End Try
     End Sub
+    ''' <summary>Runs act while step is called, every tick, with the visible device dialog or connection queue; boxes answered.</summary>
+    Private Shared Sub Dialogs(act As Action, [step] As Action(Of Form))
+        Using tm As New Timer With {.Interval = 200}
+            AddHandler tm.Tick, Sub()
+                                    For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso (TypeOf x Is galnoTo.frmDevice OrElse TypeOf x Is galnoTo.frmConnQueue)).ToList()
+                                        [step](d)
+                                    Next
+                                End Sub
+            tm.Start()
+            Boxes(act)
+        End Using
+    End Sub
+
+    Private Shared Sub DoubleClick(f As galnoTo.frmDevices, text As String)
+        SelectNode(f, text)
+        GetType(TreeView).GetMethod("OnNodeMouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ctl(Of TreeView)(f, "tv_aree"), {New TreeNodeMouseClickEventArgs(Node(f, text), MouseButtons.Left, 2, 0, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub J53_a_device_is_connected_from_the_page_retried_when_unreachable_and_disconnected()
+        Dim zk = NewDevice(ts_devices.i980)
+        Dim usb = NewDevice(ts_devices.i985, ts_connection_mode.USB_Cable)
+        Dim f = Page()
+        Try
+            Dim seen As New List(Of String)
+            ' from the menu: the queue lets it through, the dialog connects, reads the device and is closed with Disconnetti
+            SelectNode(f, zk.devName)
+            Dialogs(Sub() Ctl(Of ToolStripMenuItem)(f, "Tsm_Connect").PerformClick(),
+                    Sub(d)
+                        If TypeOf d Is galnoTo.frmDevice AndAlso AppFixture.Find(Of Panel)(d, "pDevBase").Visible Then
+                            seen.Add(AppFixture.Find(Of Label)(d, "labConnectDeviceName").Text)
+                            AppFixture.Raise(AppFixture.Find(Of Button)(d, "Disconnetti"), "OnClick", EventArgs.Empty)
+                        ElseIf TypeOf d Is galnoTo.frmDevice AndAlso AppFixture.Find(Of Button)(d, "Conn_Riprova").Visible Then
+                            d.Close()
+                        End If
+                    End Sub)
+            Assert.Equal({$"{zk.devName} [{zk.devNum}]"}, seen)
+            Assert.Equal("0", Row("SELECT COUNT(*) FROM ts_devices_queue"))
+
+            ' by double click, on a device not reached: Riprova tries again, then the dialog is closed
+            Dialogs(Sub() DoubleClick(f, usb.devName),
+                    Sub(d)
+                        Dim retry = AppFixture.Find(Of Button)(d, "Conn_Riprova")
+                        If Not retry.Visible Then Return
+                        seen.Add(AppFixture.Find(Of Label)(d, "labConnectDeviceStatus").Text)
+                        If seen.Count = 2 Then AppFixture.Raise(retry, "OnClick", EventArgs.Empty) Else d.Close()
+                    End Sub)
+            Assert.Equal({"Dispositivo non raggiungibile", "Dispositivo non raggiungibile"}, seen.Skip(1))
+
+            ' a device another PC holds: the queue waits and is left with Chiudi, no dialog opens
+            ToolKit.mysql.Execute("INSERT INTO ts_devices_queue (idDevice, source, action) VALUES (@d, 'altroPC', 'DeviceBusy')", zk.idDevice)
+            seen.Clear()
+            Dialogs(Sub() DoubleClick(f, zk.devName),
+                    Sub(d)
+                        seen.Add(d.GetType().Name)
+                        If AppFixture.Find(Of Label)(d, "labLog").Text.Contains("In coda") Then AppFixture.Raise(AppFixture.Find(Of Button)(d, "chiudi"), "OnClick", EventArgs.Empty)
+                    End Sub)
+            Assert.Equal({"frmConnQueue"}, seen.Distinct())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 End Class

@@ -43,15 +43,21 @@ namespace CModule.Devices
             if (device == null)
                 return;
 
+            // frmConnQueue has queued this PC for the window (its row) and taken the SDK's flag for it
+            bool held = false;
             if (!device.CheckQueue(true, "DeviceBusy"))
             {
-                bgw.ReportProgress(0);
-                return;
+                held = Convert.ToString(ToolKit.mysql.Scalar("SELECT source FROM ts_devices_queue WHERE idDevice = @d", device.idDevice)) == tsglobal.Iapp.PCTOKEN + ".ADMIN";
+                if (!held)
+                {
+                    bgw.ReportProgress(0);
+                    return;
+                }
             }
-            bool taken = false;
+            bool taken = held;
             try
             {
-                while (!device.IsResourceFree() && !bgw.CancellationPending && !tsglobal.STOP_ALL)
+                while (!held && !device.IsResourceFree() && !bgw.CancellationPending && !tsglobal.STOP_ALL)
                     tsglobal.LogSleep(100, "bgConnect_DoWork", device.devName, "", "resource", false);
                 if (bgw.CancellationPending || tsglobal.STOP_ALL)
                     return;
