@@ -358,4 +358,45 @@ Public Class DevicesPageJobsTests
             f.Dispose()
         End Try
     End Sub
+    ''' <summary>How many times a stand-in terminal (by its port) had its door opened.</summary>
+    Private Shared Function DoorOpened(sdk As Type, p As Integer, field As String) As Integer
+        Dim ts = CType(sdk.GetField("terminals", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Collections.IDictionary)
+        Dim t = ts(ts.Keys.Cast(Of String).Single(Function(k) k.EndsWith(":" & p)))
+        Return CInt(t.GetType().GetField(field).GetValue(t))
+    End Function
+
+    <Fact>
+    Public Sub J54_the_door_is_opened_from_the_menu_on_ZK_and_AV_not_offered_on_CV()
+        Dim zk = NewDevice(ts_devices.i980)
+        Dim av = NewDevice(ts_devices.M6P)
+        Dim usb = NewDevice(ts_devices.i985, ts_connection_mode.USB_Cable)
+        Dim cv = NewDevice(ts_devices.M3)
+        Dim zkSdk = Type.GetType("zkemkeeper.CZKEM, zkemkeeper")
+        Dim f = Page()
+        Try
+            Dim opened = Function(d As IA_Device) If(d Is zk, DoorOpened(zkSdk, zk.Port, "OpenDoorCount"), DoorOpened(GetType(CKT_AV_Base), av.Port, "DoorOpened"))
+            Dim door = Function(name As String)
+                           SelectNode(f, name)
+                           Dim menu = Ctl(Of ContextMenuStrip)(f, "Cms_devices")
+                           GetType(galnoTo.frmDevices).GetMethod("Cms_devices_Opening", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {menu, New ComponentModel.CancelEventArgs})
+                           Dim item = Ctl(Of ToolStripMenuItem)(f, "Tsm_OpenDoor")
+                           If Not item.Enabled Then Return Nothing
+                           Return Boxes(Sub()
+                                            item.PerformClick()
+                                            ' the command runs on a thread of its own, which takes the device's queue and leaves it
+                                            Threading.Thread.Sleep(300)
+                                            WaitFor(Function() Row("SELECT COUNT(*) FROM ts_devices_queue") = "0" AndAlso Not devices_shared.occupato_ZK AndAlso Not devices_shared.occupato_AV)
+                                            Threading.Thread.Sleep(300)
+                                        End Sub)
+                       End Function
+            For Each d In {zk, av}
+                Assert.Empty(door(d.devName))
+                Assert.Equal(1, opened(d))
+            Next
+            Assert.Equal({"Dispositivo non raggiungibile"}, door(usb.devName))
+            Assert.Null(door(cv.devName))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 End Class
