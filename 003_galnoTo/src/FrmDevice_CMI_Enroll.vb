@@ -43,8 +43,8 @@ Public Class FrmDevice_CMI_Enroll
         End Select
         'add handler for preview event  
         AddHandler Devices.devices_shared.CMI_Client.onPreviewImage, AddressOf Me.PreviewImage
-        'Execute the preview event handler
-        PreviewImage(New PreviewImageEventArgs)
+        'Execute the preview event handler (no frame yet: an empty picture)
+        PreviewImage(New PreviewImageEventArgs With {.FaceIrisCapture = New Entities.Preview})
 
     End Sub
     ' stop the device
