@@ -1,0 +1,209 @@
+Imports CModule
+Imports CModule.Devices
+Imports tscore
+
+''' <summary>
+''' The connected-device dialog (frmDevice) and what it opens: the device's users, biometric
+''' downloads, the AV reset, the iris terminal's set-up and enrolment, on the tests' database and the
+''' device stand-ins (the iris terminal on CMI_TERMINAL_PORT, 9980 unless set).
+''' </summary>
+<Collection("App")>
+Public Class DeviceDialogJobsTests
+    Private Shared port As Integer = 44200
+    ' the iris terminal stand-in keeps its users for its life: user numbers of this run
+    Private Shared ReadOnly Users As Integer = New Random().Next(1000, 90000) * 10
+
+    Public Sub New(app As AppFixture)
+        tsglobal.Iapp = mdlComune.APP
+        If devices_shared.devices_names.Count = 0 Then mdlComune.popola_Dictionary() ' as the start-up does
+        If devices_shared.ZK Is Nothing Then
+            devices_shared.init_devices_sockets()
+            devices_shared.thZK?.Join()
+        End If
+    End Sub
+
+    ''' <summary>A device registered in the database on a new stand-in port (the iris terminal on the stand-in's own).</summary>
+    Private Shared Function NewDevice(type As ts_devices) As IA_Device
+        port += 1
+        Dim addr = "127.0.0.1"
+        If type = ts_devices.iRIS170 Then addr &= ":" & If(Environment.GetEnvironmentVariable("CMI_TERMINAL_PORT"), "9980")
+        Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_devices (devNum, devName, devType, connType, addr, port) VALUES (@n, @name, @t, @c, @a, @p)",
+                                                    port, type.ToString, CInt(type), CInt(ts_connection_mode.lan), addr, port)
+        Return TS_Device.FromID(id)
+    End Function
+
+    ''' <summary>Runs act while every message box is answered with answer (else its first button); returns their texts.</summary>
+    Private Shared Function Boxes(act As Action, Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
+        Dim seen As New List(Of String)
+        Using tm As New Timer With {.Interval = 100}
+            AddHandler tm.Tick, Sub()
+                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
+                                        Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                                        seen.Add(If(fld?.GetValue(box), box.Text))
+                                        Dim bs = box.Controls.OfType(Of Button)()
+                                        ' Mono's box buttons carry no DialogResult: Yes/OK come first, No last
+                                        Dim b = If(answer = DialogResult.No, bs.OrderBy(Function(x) x.Left).Last(), bs.OrderBy(Function(x) x.Left).First())
+                                        b.PerformClick()
+                                    Next
+                                    ' the notice on personal data (GDPR) is answered "Procedi senza trasferire"
+                                    For Each dlg In Application.OpenForms.OfType(Of galnoTo.dlgDatiPersonali).Where(Function(x) x.Visible).ToList()
+                                        seen.Add(dlg.Name)
+                                        AppFixture.Find(Of Button)(dlg, "ok").PerformClick()
+                                    Next
+                                End Sub
+            tm.Start()
+            act()
+        End Using
+        Return seen
+    End Function
+
+    Private Shared Sub Click(f As Control, name As String)
+        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
+    End Sub
+
+    Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional seconds As Integer = 20)
+        Dim until = Now.AddSeconds(seconds)
+        Do Until cond() OrElse Now > until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(cond())
+    End Sub
+
+    ''' <summary>frmDevice as frmDevices opens it, once its connection has been made; d becomes the connected device.</summary>
+    Private Shared Function Connected(ByRef d As IA_Device) As galnoTo.frmDevice
+        Dim f As New galnoTo.frmDevice
+        AppFixture.SetField(f, "device", d)
+        f.Show()
+        WaitFor(Function() AppFixture.Find(Of Panel)(f, "pDevBase").Visible)
+        d = DirectCast(AppFixture.Member(f, "device"), IA_Device)
+        Return f
+    End Function
+
+    Private Shared Sub Close(f As galnoTo.frmDevice)
+        Click(f, "Disconnetti")
+        ' the form closes itself once disconnected (as the dialog it is shown as)
+        WaitFor(Function() f.DialogResult = DialogResult.OK)
+        f.Dispose()
+    End Sub
+
+    Private Shared Sub PersonalInfo(use As Boolean)
+        mdlComune.APP.Advanced.PersonalInfo_use = use
+        Assert.True(mdlComune.APP.Advanced.Save())
+    End Sub
+
+    Private Shared Function Bio(idUser As Integer) As String
+        Return String.Join(",", ToolKit.mysql.FillDT("SELECT bioType, bioIndex FROM ts_users_bio WHERE idUser = @u ORDER BY bioType, bioIndex", idUser).Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}:{r(1)}"))
+    End Function
+
+    <Fact>
+    Public Sub J61_biometric_templates_are_downloaded_from_each_family_into_the_database_once_their_use_is_allowed()
+        Dim cancel = False
+        For Each t In {ts_devices.i985, ts_devices.M6, ts_devices.i955, ts_devices.M6XP, ts_devices.iRIS170}
+            Dim d = NewDevice(t)
+            Dim f = Connected(d)
+            Dim u = Users + port Mod 10
+            ' what a person enrols at the terminal, put there through the driver
+            d.SetUsers(New List(Of CTS_User) From {New CTS_User With {.idUser = u, .Nome = "Anna", .Cognome = "Neri"}}, cancel)
+            Dim want = {"1:3"}, button = "ZK_BioDL", said = "Impronta digitale: 1"
+            Select Case t
+                Case ts_devices.i985
+                    d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.ZK_FP, .bioIndex = 3, .sData1 = "0A0B0C", .nData1 = 6, .nData2 = 1})
+                Case ts_devices.M6, ts_devices.i955
+                    d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.AV_FP, .bioIndex = 1, .sData1 = "0A0B0C"})
+                    want = {"2:1"} : button = "AV_BioDL" : said = "correttamente trasferiti su DB: 1"
+                Case ts_devices.M6XP
+                    d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.AVCOM_FP, .bioIndex = 2, .sData1 = "0A0B0C"})
+                    want = {"6:2"} : button = "AVCom_BioDL"
+                Case ts_devices.iRIS170
+                    d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.CMI_Face, .bioIndex = 0, .sData1 = "0;60;3;0.9;0;10;50;0.1;0.8|0A0B0C|0D0E:"})
+                    d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.CMI_Iris, .bioIndex = 1, .sData1 = "0A0B", .sData2 = "0C"})
+                    d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.CMI_Iris, .bioIndex = 2, .sData1 = "0D0E", .sData2 = "0F"})
+                    want = {"4:0", "5:1", "5:2"} : button = "CMI_BioDL" : said = "iride: "
+            End Select
+
+            ' use not allowed: the notice (for a profile of level 3 and more), then the refusal
+            PersonalInfo(False)
+            Assert.Equal({"dlgDatiPersonali", "L'autorizzazione al trasferimento dati biometrici non è attiva"}, Boxes(Sub() Click(f, button)).Select(Function(x) x.Split(ControlChars.Lf)(0)))
+            Assert.Equal("", Bio(u))
+            PersonalInfo(True)
+            ' No to the confirmation transfers nothing
+            Boxes(Sub() Click(f, button), DialogResult.No)
+            Assert.Equal("", Bio(u))
+            Assert.Contains(said, Boxes(Sub() Click(f, button)).Last())
+            Assert.Equal(String.Join(",", want), Bio(u))
+            If t = ts_devices.iRIS170 Then
+                Assert.Equal({"0A0B|0C", "0D0E|0F"}, ToolKit.mysql.FillDT("SELECT CONCAT(sData1, '|', sData2) FROM ts_users_bio WHERE idUser = @u AND bioType = 5 ORDER BY bioIndex", u).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+                Assert.EndsWith("|0A0B0C|0D0E:", ToolKit.mysql.Scalar("SELECT sData1 FROM ts_users_bio WHERE idUser = @u AND bioType = 4", u).ToString)
+            End If
+            Close(f)
+        Next
+        PersonalInfo(False)
+    End Sub
+
+    <Fact>
+    Public Sub J62_AV_reset_erases_clockings_and_users_and_sets_the_defaults()
+        Dim file = Path.GetTempFileName()
+        IO.File.WriteAllLines(file, {"51,2020-01-02 08:00:00", "52,2020-01-02 08:01:00"})
+        Environment.SetEnvironmentVariable("AV_STANDIN_RECORDS", file)
+        Dim d = NewDevice(ts_devices.M6)
+        Dim f = Connected(d)
+        Dim cancel = False
+        d.SetUsers(New List(Of CTS_User) From {New CTS_User With {.idUser = 51, .Nome = "Anna"}, New CTS_User With {.idUser = 52, .Nome = "Bruno"}}, cancel)
+        Dim av = devices_shared.AV_New
+        av.CKT_SetSpeakerVolume(d.Serial, 7)
+        ' No keeps everything
+        Boxes(Sub() Click(f, "AV_Reset"), DialogResult.No)
+        Assert.Equal(2, d.GetUsers(cancel).Count)
+        Assert.Equal("Reset dispositivo completato", Boxes(Sub() Click(f, "AV_Reset")).Last())
+        Assert.Empty(d.GetUsers(cancel))
+        Assert.Equal({"0", "0"}, {"labRec", "labUsers"}.Select(Function(n) AppFixture.Find(Of Label)(f, n).Text))
+        Dim info As New CKT_AV.DEVICEINFO
+        Assert.Equal(1, av.CKT_GetDeviceInfo(d.Serial, info))
+        Assert.Equal({4, 1, 1, 2, 0, 1}, {info.SpeakerVolume, info.WGOption, info.AutoUpdateAllow, info.KQRepeatTime, info.RingAllow, info.LockDelayTime})
+        Assert.Equal("49", Text.Encoding.ASCII.GetString(info.AdminPassword).TrimEnd(ChrW(0)))
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub J69_enrolment_dialog_behind_the_hidden_button_puts_the_camera_in_preview_and_starts_a_capture()
+        Dim d = NewDevice(ts_devices.iRIS170)
+        Dim f = Connected(d)
+        Dim cmi = devices_shared.CMI_Client
+        cmi.SetCameraMode(AlraTo.Client.Enums.CameraMode.Disabled) ' the terminal idle in its own recognition
+        Dim seen As Object = Nothing
+        Assert.Empty(Boxes(Sub() seen = AppFixture.OnDialog(Of galnoTo.FrmDevice_CMI_Enroll)(AppFixture.Find(Of Button)(f, "CMI_Dev_Enroll"),
+                                 Function(e)
+                                     Dim mode = cmi.GetCameraMode()
+                                     Click(e, "Bu_Enroll")
+                                     Return {mode.ToString, cmi.IsCaptureStarted().ToString}
+                                 End Function)))
+        Assert.Equal({"Preview", "True"}, seen)
+        ' closing turns the preview off; what the capture brings is taken by no one
+        Assert.Equal(AlraTo.Client.Enums.CameraMode.Disabled, cmi.GetCameraMode())
+        Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub J68_iris_terminal_is_set_as_a_time_clock_and_the_hidden_interface_and_push_set_ups_reach_it()
+        Dim d = NewDevice(ts_devices.iRIS170)
+        Dim f = Connected(d)
+        Dim cmi = devices_shared.CMI_Client
+        Dim keys = {"ta.enable", "ta.manual", "tamode.mode", "takey.f1", "takey.f2", "takey.f3", "takey.f4", "takey.f5"}
+        Dim Read = Function() keys.Select(Function(k) cmi.GetConfigInt("launcher.auth." & k)).ToArray()
+        cmi.SetConfigInt("launcher.auth.takey.f2", 9)
+        Boxes(Sub() Click(f, "CMI_Init"), DialogResult.No)
+        Assert.Equal(9, Read()(4))
+        ' Yes: no message, the keys set
+        Assert.Single(Boxes(Sub() Click(f, "CMI_Init")))
+        Assert.Equal({1, 1, 1, 0, 1, 5, 5, 5}, Read())
+
+        ' the hidden buttons, as the code has them
+        Assert.Equal({"INTERFACE setup ... success"}, Boxes(Sub() Click(f, "CMI_Dev_Init_Interface")))
+        Assert.Equal({5, 5, 5, 5, 5}, Read().Skip(3))
+        Assert.Equal({"PUSH setup ... success"}, Boxes(Sub() Click(f, "CMI_Dev_Init_Push")))
+        Assert.Equal(1, cmi.GetConfigInt("launcher.network.server.useserver"))
+        Assert.Equal({"9998", "/iris-api/commute/"}, {"port", "commuteuri"}.Select(Function(k) cmi.GetConfigString("launcher.network.server." & k)))
+        Close(f)
+    End Sub
+End Class
