@@ -50,6 +50,8 @@ Public Class dlgWait
 
         ' The task starts only after the stopwatch, so it must not already be started.
         If Not Task Is Nothing Then
+            ' the dialog closes with OK once its task has ended
+            Task.ContinueWith(Sub(t) BeginInvoke(Sub() Me.DialogResult = DialogResult.OK))
             Task.Start()
         End If
     End Sub

@@ -399,4 +399,73 @@ Public Class DevicesPageJobsTests
             f.Dispose()
         End Try
     End Sub
+    ''' <summary>The users a stand-in terminal (by its port) holds: ids of ZK users or AV persons.</summary>
+    Private Shared Function OnDevice(sdk As Type, p As Integer, list As String) As String
+        Dim ts = CType(sdk.GetField("terminals", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Collections.IDictionary)
+        Dim key = ts.Keys.Cast(Of String).SingleOrDefault(Function(k) k.EndsWith(":" & p))
+        If key Is Nothing Then Return ""
+        Dim items = CType(ts(key).GetType().GetField(list).GetValue(ts(key)), Collections.IEnumerable).Cast(Of Object)
+        Return String.Join(",", items.Select(Function(u) u.GetType().GetField("Id").GetValue(u).ToString).OrderBy(Function(x) x))
+    End Function
+
+    <Fact>
+    Public Sub J56_users_of_an_area_are_uploaded_to_its_devices_after_the_biometric_consent()
+        ' only this test's devices take part
+        ToolKit.mysql.Execute("UPDATE ts_devices SET enabled = 0")
+        Dim dept = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_depts (deptName, idUpDept) VALUES ('Squadra', 1)")
+        ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Card, Enabled) VALUES (5601, @d, 'Verdi', 'Luca', '123', 1), (5602, @d, 'Neri', 'Sara', '', 1)", dept)
+        Dim area = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_areas (tsa_name, tsa_parent_id) VALUES ('Cantiere', 0)")
+        ToolKit.mysql.Execute("INSERT INTO ts_areadev_associations (ada_areadev_id, ada_areadev_type, ada_target_id, ada_target_type) VALUES (@a, 0, @d, 2)", area, dept)
+        Dim zk = NewDevice(ts_devices.i980, area:=area)
+        Dim av = NewDevice(ts_devices.M6P, area:=area)
+        Dim zkSdk = Type.GetType("zkemkeeper.CZKEM, zkemkeeper")
+        Dim f = Page()
+        Try
+            Dim consent = DialogResult.Cancel
+            Dim rows As New List(Of String), said As New List(Of String)
+            Dim run = Sub()
+                          Using tm As New Timer With {.Interval = 200}
+                              AddHandler tm.Tick, Sub()
+                                                      For Each d In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
+                                                          Select Case d.GetType().Name
+                                                              Case "dlgDatiPersonali"
+                                                                  said.Add("consenso")
+                                                                  AppFixture.Raise(AppFixture.Find(Of Button)(d, If(consent = DialogResult.OK, "ok", "cancel")), "OnClick", EventArgs.Empty)
+                                                              Case "frmDeviceSync_Select"
+                                                                  Dim lv = AppFixture.Find(Of ListView)(d, "Lv_Devices")
+                                                                  rows.AddRange(lv.Items.Cast(Of ListViewItem).Select(Function(i) String.Join("|", i.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))))
+                                                                  ' nothing checked: Carica leaves the dialog open
+                                                                  AppFixture.Raise(AppFixture.Find(Of Button)(d, "Deseleziona"), "OnClick", EventArgs.Empty)
+                                                                  AppFixture.Raise(AppFixture.Find(Of Button)(d, "Upload"), "OnClick", EventArgs.Empty)
+                                                                  said.Add(d.DialogResult.ToString)
+                                                                  AppFixture.Raise(AppFixture.Find(Of Button)(d, "Seleziona"), "OnClick", EventArgs.Empty)
+                                                                  AppFixture.Raise(AppFixture.Find(Of Button)(d, "Upload"), "OnClick", EventArgs.Empty)
+                                                              Case "frmDeviceSync"
+                                                                  Dim stopBu = AppFixture.Find(Of Button)(d, "Bu_Stop")
+                                                                  If stopBu.Text = "Chiudi" Then stopBu.PerformClick()
+                                                          End Select
+                                                      Next
+                                                  End Sub
+                              tm.Start()
+                              said.AddRange(Click(f, "SyncUtenti"))
+                          End Using
+                      End Sub
+            ' no consent to the biometric data: nothing sent
+            run()
+            Assert.Equal({"consenso"}, said)
+            Assert.Equal("", OnDevice(zkSdk, zk.Port, "Users"))
+            consent = DialogResult.OK : said.Clear()
+            run()
+            Assert.Equal({"consenso", "None"}, said)
+            Assert.Equal({$"{zk.devName}|ZK i980|2|2|0|0", $"{av.devName}|AV M6 Pro|2|2|0|0"}, rows.OrderBy(Function(r) r))
+            Assert.Equal("5601,5602", OnDevice(zkSdk, zk.Port, "Users"))
+            Assert.Equal("5601,5602", OnDevice(GetType(CKT_AV_Base), av.Port, "Persons"))
+            ' the queue is empty now
+            said.Clear()
+            run()
+            Assert.Equal({"Nessuna operazione in coda"}, said)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
 End Class
