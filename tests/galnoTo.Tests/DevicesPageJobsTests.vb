@@ -192,6 +192,7 @@ Public Class DevicesPageJobsTests
 
     <Fact>
     Public Sub J51_devices_are_registered_on_each_connection_edited_and_deleted()
+        Dim before = CInt(ToolKit.mysql.Scalar("SELECT COALESCE(MAX(idDevice), 0) FROM ts_devices"))
         Dim f = Page()
         Try
             Click(f, "deviceNuovo")
@@ -206,7 +207,7 @@ Public Class DevicesPageJobsTests
             Next
             ' a LAN device keeps its address; the others none, with COM port 3
             Assert.Equal({$"{CInt(ts_connection_mode.lan)},127.0.0.1,3,1"}.Concat(conns.Select(Function(c) $"{CInt(c)},,3,1")),
-                         ToolKit.mysql.FillDT("SELECT connType, addr, COM_port, enabled + 0 FROM ts_devices ORDER BY idDevice").Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
+                         ToolKit.mysql.FillDT("SELECT connType, addr, COM_port, enabled + 0 FROM ts_devices WHERE idDevice > @b ORDER BY idDevice", before).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
 
             ' edited: renamed, entry only, disabled
             SelectNode(f, "Ingresso")
@@ -333,7 +334,7 @@ Public Class DevicesPageJobsTests
                         End If
                     End Sub)
             Assert.Equal({$"{zk.devName} [{zk.devNum}]"}, seen)
-            Assert.Equal("0", Row("SELECT COUNT(*) FROM ts_devices_queue"))
+            Assert.Equal("0", Row("SELECT COUNT(*) FROM ts_devices_queue WHERE idDevice = @d", zk.idDevice))
 
             ' by double click, on a device not reached: Riprova tries again, then the dialog is closed
             Dialogs(Sub() DoubleClick(f, usb.devName),
@@ -354,6 +355,7 @@ Public Class DevicesPageJobsTests
                         If AppFixture.Find(Of Label)(d, "labLog").Text.Contains("In coda") Then AppFixture.Raise(AppFixture.Find(Of Button)(d, "chiudi"), "OnClick", EventArgs.Empty)
                     End Sub)
             Assert.Equal({"frmConnQueue"}, seen.Distinct())
+            ToolKit.mysql.Execute("DELETE FROM ts_devices_queue WHERE idDevice = @d", zk.idDevice)
         Finally
             f.Dispose()
         End Try
@@ -385,7 +387,7 @@ Public Class DevicesPageJobsTests
                                             item.PerformClick()
                                             ' the command runs on a thread of its own, which takes the device's queue and leaves it
                                             Threading.Thread.Sleep(300)
-                                            WaitFor(Function() Row("SELECT COUNT(*) FROM ts_devices_queue") = "0" AndAlso Not devices_shared.occupato_ZK AndAlso Not devices_shared.occupato_AV)
+                                            WaitFor(Function() Row("SELECT COUNT(*) FROM ts_devices_queue WHERE source <> 'altroPC'") = "0" AndAlso Not devices_shared.occupato_ZK AndAlso Not devices_shared.occupato_AV)
                                             Threading.Thread.Sleep(300)
                                         End Sub)
                        End Function
@@ -464,6 +466,24 @@ Public Class DevicesPageJobsTests
             said.Clear()
             run()
             Assert.Equal({"Nessuna operazione in coda"}, said)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+    <Fact>
+    Public Sub J57_SmartSync_switch_stays_closed_while_the_module_is_not_activable()
+        Dim f = Page()
+        Try
+            Assert.False(mdlComune.APP.Mods.SmartSync.Activable)
+            Dim box = Ctl(Of CheckBox)(f, "Chb_SmartSyncActive")
+            Assert.Equal({"False", "SmartSync: Inattivo"}, {box.Visible.ToString, Ctl(Of Label)(f, "Lb_SmartSyncStatus").Text})
+            Dim was = mdlComune.APP.Services.SmartSync.Enabled
+            ' switched on and off: nothing saved, the service not started
+            box.Checked = True
+            box.Checked = False
+            Assert.Equal(was, mdlComune.APP.Services.SmartSync.Enabled)
+            Assert.False(mdlComune.APP.Services.SmartSync.IsRunning)
+            Assert.Equal("SmartSync: Inattivo", Ctl(Of Label)(f, "Lb_SmartSyncStatus").Text)
         Finally
             f.Dispose()
         End Try
