@@ -180,10 +180,11 @@ Public Class DevicesPageJobsTests
     End Sub
 
     ''' <summary>Fills the new-device panel as a user would and saves it; returns the boxes shown.</summary>
-    Private Shared Function Register(f As galnoTo.frmDevices, name As String, type As ts_devices, conn As ts_connection_mode, addr As String, Optional num As Integer = 0) As List(Of String)
+    Private Shared Function Register(f As galnoTo.frmDevices, name As String, type As ts_devices, conn As ts_connection_mode, addr As String, Optional num As Integer = 0, Optional serial As String = "") As List(Of String)
         Click(f, "deviceNuovo")
         Pick(f, "cDevice_modello", CInt(type))
         Pick(f, "cDevice_metodo", CInt(conn))
+        Ctl(Of TextBox)(f, "tb_serial").Text = serial
         Ctl(Of TextBox)(f, "txDevNome").Text = name
         Ctl(Of TextBox)(f, "txDevIndirizzo").Text = addr
         If num > 0 Then Ctl(Of NumericUpDown)(f, "nDevNumTerm").Value = num
@@ -208,6 +209,11 @@ Public Class DevicesPageJobsTests
             ' a LAN device keeps its address; the others none, with COM port 3
             Assert.Equal({$"{CInt(ts_connection_mode.lan)},127.0.0.1,3,1"}.Concat(conns.Select(Function(c) $"{CInt(c)},,3,1")),
                          ToolKit.mysql.FillDT("SELECT connType, addr, COM_port, enabled + 0 FROM ts_devices WHERE idDevice > @b ORDER BY idDevice", before).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
+
+            ' a QVisio needs its serial number, kept in capitals
+            Assert.Equal({"Digitare il serial number (SN)"}, Register(f, "QR", ts_devices.QVisio, ts_connection_mode.lan, "127.0.0.1"))
+            Assert.Empty(Register(f, "QR", ts_devices.QVisio, ts_connection_mode.lan, "127.0.0.1", serial:=" qv123 "))
+            Assert.Equal("QV123", Row("SELECT serial FROM ts_devices WHERE devName = 'QR'"))
 
             ' edited: renamed, entry only, disabled
             SelectNode(f, "Ingresso")
