@@ -1251,8 +1251,11 @@ Public Class frmMain
                                            End Try
                                        End Sub)
             ' The thread starts once the wait dialog is up (dlgWait starts its Task on Load) and
-            ' closes it when the token is written.
-            dlg_wait.Task = New Task(AddressOf th_token.Start)
+            ' closes it when the token is written; the task ends with the thread.
+            dlg_wait.Task = New Task(Sub()
+                                         th_token.Start()
+                                         th_token.Join()
+                                     End Sub)
             dlg_wait.ShowDialog()
             If pc_token = Nothing OrElse pc_token.Length < 6 Then
                 MessageBox.Show($"Il software non è riuscito a registrare le chiavi necessarie all'esecuzione.{common.NL}{common.NL}Riavviare l'applicativo come amministratore e ritentare", "Avvio fallito", MessageBoxButtons.OK, MessageBoxIcon.Error)
