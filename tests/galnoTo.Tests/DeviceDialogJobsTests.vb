@@ -97,6 +97,40 @@ Public Class DeviceDialogJobsTests
     End Function
 
     <Fact>
+    Public Sub J60_device_users_dialog_sends_a_user_with_his_template_and_deletes_a_user_only_on_the_device()
+        PersonalInfo(True)
+        Dim cancel = False
+        For Each t In {ts_devices.M6, ts_devices.iRIS170}
+            Dim d = NewDevice(t)
+            Dim f = Connected(d)
+            Dim u = Users + port Mod 10, onlyDev = u + 5
+            ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (@u, 1, 'Verdi', 'Anna', 1)", u)
+            Dim tpl As New bioInfo With {.idUser = u, .bioType = If(t = ts_devices.M6, bioType.AV_FP, bioType.CMI_Iris), .bioIndex = 1, .sData1 = "0A0B0C", .sData2 = "0D"}
+            Assert.True(tpl.Save())
+            d.SetUsers(New List(Of CTS_User) From {New CTS_User With {.idUser = onlyDev, .Username = "Bruno"}}, cancel)
+            AppFixture.OnDialog(Of galnoTo.frmDevice_utenti)(AppFixture.Find(Of Button)(f, "TermUtenti"),
+                Function(dlg)
+                    Dim lvDb = AppFixture.Find(Of ListView)(dlg, "lvDatabase"), lvDev = AppFixture.Find(Of ListView)(dlg, "lvTerminale")
+                    lvDb.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = u.ToString).Selected = True
+                    AppFixture.Find(Of Button)(dlg, "bu_invia").PerformClick()
+                    lvDev.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = onlyDev.ToString).Selected = True
+                    Boxes(Sub() AppFixture.Find(Of Button)(dlg, "bu_elimina").PerformClick())
+                    Return Nothing
+                End Function)
+            ' the template went with the user; the deleted user, not in the database, gets no exclusion
+            Dim sent = If(t = ts_devices.M6, d.GetBiometricData(u).Single().sData1, String.Concat(devices_shared.CMI_Client.GetSubject(u.ToString).EnrolTemplate.LeftEyeTemplate.Select(Function(x) x.ToString("X2"))))
+            Assert.Equal("0A0B0C", sent)
+            Dim ids = d.GetUsers(cancel).Select(Function(x) x.idUser)
+            Assert.Contains(u, ids)
+            Assert.DoesNotContain(onlyDev, ids)
+            Assert.Equal(0, CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_areadev_associations WHERE ada_areadev_id = @d AND ada_target_id = @u", d.idDevice, onlyDev)))
+            Assert.True(f.associations_changed)
+            Close(f)
+        Next
+        PersonalInfo(False)
+    End Sub
+
+    <Fact>
     Public Sub J61_biometric_templates_are_downloaded_from_each_family_into_the_database_once_their_use_is_allowed()
         Dim cancel = False
         For Each t In {ts_devices.i985, ts_devices.M6, ts_devices.i955, ts_devices.M6XP, ts_devices.iRIS170}
@@ -193,7 +227,7 @@ Public Class DeviceDialogJobsTests
         Dim Read = Function() keys.Select(Function(k) cmi.GetConfigInt("launcher.auth." & k)).ToArray()
         cmi.SetConfigInt("launcher.auth.takey.f2", 9)
         Boxes(Sub() Click(f, "CMI_Init"), DialogResult.No)
-        Assert.Equal(9, Read()(4))
+        Assert.Equal(9, cmi.GetConfigInt("launcher.auth.takey.f2"))
         ' Yes: no message, the keys set
         Assert.Single(Boxes(Sub() Click(f, "CMI_Init")))
         Assert.Equal({1, 1, 1, 0, 1, 5, 5, 5}, Read())
