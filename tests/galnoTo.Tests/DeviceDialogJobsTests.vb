@@ -189,6 +189,7 @@ Public Class DeviceDialogJobsTests
         ' No keeps everything
         Boxes(Sub() Click(f, "AV_Reset"), DialogResult.No)
         Assert.Equal(2, d.GetUsers(cancel).Count)
+        Assert.Equal("2", AppFixture.Find(Of Label)(f, "labRec").Text)
         Assert.Equal("Reset dispositivo completato", Boxes(Sub() Click(f, "AV_Reset")).Last())
         Assert.Empty(d.GetUsers(cancel))
         Assert.Equal({"0", "0"}, {"labRec", "labUsers"}.Select(Function(n) AppFixture.Find(Of Label)(f, n).Text))
