@@ -32,7 +32,7 @@ Public Class DeviceDialogJobsTests
         Return TS_Device.FromID(id)
     End Function
 
-    ''' <summary>Runs act while every message box is answered with answer (else its first button); returns their texts.</summary>
+    ''' <summary>Runs act while every message box is answered with answer (else its first button), and the personal-data notice with its OK; returns their texts.</summary>
     Private Shared Function Boxes(act As Action, Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
         Dim seen As New List(Of String)
         Using tm As New Timer With {.Interval = 100}
