@@ -979,7 +979,7 @@ Public Class CMI_ConfigMan
                 ' Booleans are stored on the device as integers through SetConfigInt.
                 ' GetSingleConfig reads them back with GetConfigInt and ToBool, so the write and
                 ' read sides must keep this pairing.
-                CModule.Devices.devices_shared.CMI_Client.SetConfigInt(ConfigDict.Item(PropertyName), Prop.ToString.ToInt)
+                CModule.Devices.devices_shared.CMI_Client.SetConfigInt(ConfigDict.Item(PropertyName), Convert.ToInt32(Prop))
             ElseIf Prop.GetType Is GetType(Single) Then
                 ' No property in this class is declared Single, so this branch runs only for a
                 ' Single passed in directly. CType rounds to the nearest integer with halves to

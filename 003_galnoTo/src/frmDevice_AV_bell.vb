@@ -17,9 +17,9 @@ Public Class frmDevice_AV_bell
 
         dgSirena.Enabled = False
 
-        ' Together with the grid's new-row placeholder, this gives rows 0 to 29, matching the 30
-        ' entries of ringInfo.
-        dgSirena.Rows.Add(29)
+        ' Rows 0 to 29, one for each of the 30 entries of ringInfo (the new-row placeholder keeps no
+        ' value).
+        dgSirena.Rows.Add(30)
         Dim ringInfo(29) As CKT_AV.RINGTIME
         ' If the read fails, the grid stays disabled, so the key filters and end-edit cleanup
         ' ignore input and Save stays off.

@@ -315,9 +315,7 @@ Public Class frmDevice_AV_settings
     End Sub
 
     Private Sub DoorAlarmDelay_Click(sender As Object, e As EventArgs) Handles DoorAlarmDelay.Click
-        ' This send goes through devices_shared.AV_old instead of device.AV; the serial still
-        ' comes from device.
-        SetDoorAlarmDelay_sub(devices_shared.AV_old)
+        SetDoorAlarmDelay_sub(device.AV)
     End Sub
     Private Sub SetDoorAlarmDelay_sub(ByVal AV As IAVInterop)
         Dim _pwd As String = txAdminPWD.Text

@@ -314,6 +314,8 @@ Partial Public Class frmDevice_CMI_Settings
                         ' throws. SetValue does not convert, so the value read must already match
                         ' the property's type.
                         ConfigMan.GetType.GetProperty(PN).SetValue(ConfigMan, ConfigMan.GetSingleConfig(PN), Nothing)
+                        ' Mono's bindings do not follow PropertyChanged: the control takes the value read here.
+                        c.DataBindings(0).ReadValue()
                     End If
                 Next
             Next

@@ -7,8 +7,8 @@ Partial Public Class frmDevice_CV_TZ
     Private Sub frmTerm_TZ_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         setDebug.Visible = APP.Debug
         avviato = True 'serve a fare eseguire le istruzioni d O.V.C. soltanto dopo l'avvio della form.
-        oldTZ = 1
-        newTZ = 1
+        oldTZ = numericTZ.Value
+        newTZ = numericTZ.Value
         AggiornaTab()
 
     End Sub
