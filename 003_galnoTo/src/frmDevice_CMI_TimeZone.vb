@@ -65,6 +65,7 @@ Public Class frmDevice_CMI_TimeZone
 
         'Get time shedule from device
         TzMan.GetTimeZoneFromDevice()
+        ShowData()
 
         'Disble save/undo buttons
         Modify_Bu_state(False)
@@ -72,6 +73,16 @@ Public Class frmDevice_CMI_TimeZone
         'Assign handlers
         AssignHandlers()
 
+    End Sub
+
+    ''' <summary>
+    ''' Mono's bindings do not follow PropertyChanged of a nested member: the pickers and the day
+    ''' name take the shown day's values again.
+    ''' </summary>
+    Private Sub ShowData()
+        For Each c As Control In {Dtp1_Start, Dtp1_End, Dtp2_Start, Dtp2_End, Dtp3_Start, Dtp3_End, Dtp4_Start, Dtp4_End, Dtp5_Start, Dtp5_End, Lb_DayName}
+            c.DataBindings(0).ReadValue()
+        Next
     End Sub
 
     Private Sub AssignHandlers()
@@ -111,12 +122,14 @@ Public Class frmDevice_CMI_TimeZone
     Private Sub Bu_NextDay_Click(sender As Object, e As EventArgs) Handles Bu_NextDay.Click
         RemoveHandlers()
         TzMan.NextDay()
+        ShowData()
         AssignHandlers()
     End Sub
 
     Private Sub Bu_PreviousDay_Click(sender As Object, e As EventArgs) Handles Bu_PreviousDay.Click
         RemoveHandlers()
         TzMan.PreviousDay()
+        ShowData()
         AssignHandlers()
     End Sub
 
@@ -129,6 +142,7 @@ Public Class frmDevice_CMI_TimeZone
         For Each tsb As ToolStripButton In Ts_Selection.Items
             If tsb Is sender AndAlso IsNumeric(tsb.Text) AndAlso CInt(tsb.Text) > 0 Then
                 TzMan.SetSchedule(CInt(tsb.Text) - 1)
+                ShowData()
                 tsb.BackColor = Color.CornflowerBlue
             Else
                 tsb.BackColor = ColorDefualt
@@ -150,6 +164,7 @@ Public Class frmDevice_CMI_TimeZone
         ' data is reloaded.
         Bu_Undo.Focus()
         TzMan.GetTimeZoneFromDevice()
+        ShowData()
         ' Disabling comes after the reload, since the reloaded values can raise ValueChanged and
         ' re-enable the buttons.
         Modify_Bu_state(False)

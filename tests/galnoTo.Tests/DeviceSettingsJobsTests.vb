@@ -259,7 +259,7 @@ Public Class DeviceSettingsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J65_access_time_zones_are_written_to_AV_and_CV_devices_and_read_back()
+    Public Sub J65_access_time_zones_are_written_to_AV_CV_and_iris_devices_and_read_back()
         Dim av = Connected(NewDevice(ts_devices.i910))
         Dim said = Boxes(Sub() Dialog(Of galnoTo.frmDevice_AV_TZ)(av, "AV_TZ",
             Sub(z)
@@ -303,6 +303,18 @@ Public Class DeviceSettingsJobsTests
         Dialog(Of galnoTo.frmDevice_CV_TZ)(cv, "CV_SetTZ",
             Sub(z) Assert.Equal({"08:00", "12:00", "14:00", "18:00", "00:00"}, {"lun1in", "lun1out", "lun2in", "lun2out", "lun3in"}.Select(Function(x) C(Of DateTimePicker)(z, x).Text)))
         Close(cv)
+
+        ' the iris terminal's dialog, behind the button the designer hides
+        Dim iris = Connected(NewDevice(ts_devices.iRIS170))
+        Dialog(Of galnoTo.frmDevice_CMI_TimeZone)(iris, "CMI_TZ",
+            Sub(z)
+                Dim p = C(Of DateTimePicker)(z, "Dtp2_End")
+                p.Value = Today.AddHours(7.5)
+                p.DataBindings(0).WriteValue() ' as the picker's focus leaving does
+                Click(z, "Bu_Save")
+            End Sub)
+        Dialog(Of galnoTo.frmDevice_CMI_TimeZone)(iris, "CMI_TZ", Sub(z) Assert.Equal("07:30", C(Of DateTimePicker)(z, "Dtp2_End").Text))
+        Close(iris)
     End Sub
 
     <Fact>
