@@ -60,16 +60,6 @@ Public Class DeviceDialogJobsTests
     Private Shared Sub Click(f As Control, name As String)
         AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
     End Sub
-
-    Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional seconds As Integer = 20)
-        Dim until = Now.AddSeconds(seconds)
-        Do Until cond() OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Assert.True(cond())
-    End Sub
-
     ''' <summary>frmDevice as frmDevices opens it, once its connection has been made; d becomes the connected device.</summary>
     Private Shared Function Connected(ByRef d As IA_Device) As galnoTo.frmDevice
         Dim f As New galnoTo.frmDevice

@@ -37,39 +37,9 @@ Public Class DevicesJobsTests
         Return TS_Device.FromID(id)
     End Function
 
-    ''' <summary>Runs act while every message box is answered with answer (else its first button); returns their texts.</summary>
-    Private Shared Function Boxes(act As Action, Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
-        Dim seen As New List(Of String)
-        Using tm As New Timer With {.Interval = 100}
-            AddHandler tm.Tick, Sub()
-                                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
-                                        Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                        seen.Add(If(fld?.GetValue(box), box.Text))
-                                        Dim bs = box.Controls.OfType(Of Button)()
-                                        ' Mono's box buttons carry no DialogResult: Yes/OK come first, No last
-                                        Dim b = If(answer = DialogResult.No, bs.OrderBy(Function(x) x.Left).Last(), bs.OrderBy(Function(x) x.Left).First())
-                                        b.PerformClick()
-                                    Next
-                                End Sub
-            tm.Start()
-            act()
-        End Using
-        Return seen
-    End Function
-
     Private Shared Sub Click(f As Control, name As String)
         AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
     End Sub
-
-    Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional seconds As Integer = 20)
-        Dim until = Now.AddSeconds(seconds)
-        Do Until cond() OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Assert.True(cond())
-    End Sub
-
     ''' <summary>frmDevice as frmDevices opens it, once its connection has been made.</summary>
     Private Shared Function Connected(d As IA_Device) As galnoTo.frmDevice
         Dim f As New galnoTo.frmDevice
