@@ -81,8 +81,30 @@ Public Class AppCollection
     Implements ICollectionFixture(Of AppFixture)
 End Class
 
-''' <summary>What the device tests wait on and answer, for the test classes that have no variant of their own.</summary>
+''' <summary>What the form tests click, wait on and answer, for the test classes that have no variant of their own.</summary>
 Public Module FormWaits
+    Public Sub Click(f As Control, name As String)
+        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>frmDevice as frmDevices opens it (also as mdlCommon.frmDevice1), once its connection has been made; d becomes the connected device.</summary>
+    Public Function Connected(ByRef d As CModule.Devices.IA_Device) As galnoTo.frmDevice
+        Dim f As New galnoTo.frmDevice
+        AppFixture.SetField(f, "device", d)
+        GetType(galnoTo.frmDevice).Assembly.GetType("galnoTo.mdlCommon").GetField("frmDevice1", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(Nothing, f)
+        f.Show()
+        WaitFor(Function() AppFixture.Find(Of Panel)(f, "pDevBase").Visible)
+        d = DirectCast(AppFixture.Member(f, "device"), CModule.Devices.IA_Device)
+        Return f
+    End Function
+
+    Public Sub Close(f As galnoTo.frmDevice)
+        If Not f.IsDisposed AndAlso f.DialogResult <> DialogResult.OK Then Click(f, "Disconnetti")
+        ' the form closes itself once disconnected (as the dialog it is shown as)
+        WaitFor(Function() f.DialogResult = DialogResult.OK)
+        f.Dispose()
+    End Sub
+
     ''' <summary>Runs act while every message box is answered with answer (else its first button); returns their texts.</summary>
     Public Function Boxes(act As Action, Optional answer As DialogResult = DialogResult.Yes) As List(Of String)
         Dim seen As New List(Of String)

@@ -57,26 +57,6 @@ Public Class DeviceDialogJobsTests
         Return seen
     End Function
 
-    Private Shared Sub Click(f As Control, name As String)
-        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
-    End Sub
-    ''' <summary>frmDevice as frmDevices opens it, once its connection has been made; d becomes the connected device.</summary>
-    Private Shared Function Connected(ByRef d As IA_Device) As galnoTo.frmDevice
-        Dim f As New galnoTo.frmDevice
-        AppFixture.SetField(f, "device", d)
-        f.Show()
-        WaitFor(Function() AppFixture.Find(Of Panel)(f, "pDevBase").Visible)
-        d = DirectCast(AppFixture.Member(f, "device"), IA_Device)
-        Return f
-    End Function
-
-    Private Shared Sub Close(f As galnoTo.frmDevice)
-        Click(f, "Disconnetti")
-        ' the form closes itself once disconnected (as the dialog it is shown as)
-        WaitFor(Function() f.DialogResult = DialogResult.OK)
-        f.Dispose()
-    End Sub
-
     Private Shared Sub PersonalInfo(use As Boolean)
         mdlComune.APP.Advanced.PersonalInfo_use = use
         Assert.True(mdlComune.APP.Advanced.Save())

@@ -57,10 +57,6 @@ Public Class DeviceSettingsJobsTests
         Return seen
     End Function
 
-    Private Shared Sub Click(f As Control, name As String)
-        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
-    End Sub
-
     Private Shared Function C(Of T As Control)(f As Control, name As String) As T
         Return AppFixture.Find(Of T)(f, name)
     End Function
@@ -72,32 +68,6 @@ Public Class DeviceSettingsJobsTests
                                                                      Return True
                                                                  End Function) IsNot Nothing
     End Function
-
-    Private Shared Sub WaitFor(cond As Func(Of Boolean), Optional seconds As Integer = 20)
-        Dim until = Now.AddSeconds(seconds)
-        Do Until cond() OrElse Now > until
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Assert.True(cond())
-    End Sub
-
-    ''' <summary>frmDevice as frmDevices opens it (also as mdlCommon.frmDevice1), once its connection has been made.</summary>
-    Private Shared Function Connected(d As IA_Device) As galnoTo.frmDevice
-        Dim f As New galnoTo.frmDevice
-        AppFixture.SetField(f, "device", d)
-        GetType(galnoTo.frmDevice).Assembly.GetType("galnoTo.mdlCommon").GetField("frmDevice1", Flags).SetValue(Nothing, f)
-        f.Show()
-        WaitFor(Function() C(Of Panel)(f, "pDevBase").Visible)
-        Return f
-    End Function
-
-    Private Shared Sub Close(f As galnoTo.frmDevice)
-        If Not f.IsDisposed AndAlso f.DialogResult <> DialogResult.OK Then Click(f, "Disconnetti")
-        ' the form closes itself once disconnected (as the dialog it is shown as)
-        WaitFor(Function() f.DialogResult = DialogResult.OK)
-        f.Dispose()
-    End Sub
 
     ''' <summary>A field of an object, or a static one of a type, whatever its access.</summary>
     Private Shared Function Field(o As Object, name As String) As Object

@@ -37,25 +37,6 @@ Public Class DevicesJobsTests
         Return TS_Device.FromID(id)
     End Function
 
-    Private Shared Sub Click(f As Control, name As String)
-        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
-    End Sub
-    ''' <summary>frmDevice as frmDevices opens it, once its connection has been made.</summary>
-    Private Shared Function Connected(d As IA_Device) As galnoTo.frmDevice
-        Dim f As New galnoTo.frmDevice
-        AppFixture.SetField(f, "device", d)
-        f.Show()
-        WaitFor(Function() AppFixture.Find(Of Panel)(f, "pDevBase").Visible)
-        Return f
-    End Function
-
-    Private Shared Sub Close(f As galnoTo.frmDevice)
-        Click(f, "Disconnetti")
-        ' the form closes itself once disconnected (as the dialog it is shown as)
-        WaitFor(Function() f.DialogResult = DialogResult.OK)
-        f.Dispose()
-    End Sub
-
     Private Shared Function Clockings(d As IA_Device) As String
         Return String.Join(",", ToolKit.mysql.FillDT("SELECT idUser FROM ts_records WHERE deviceNum = @d ORDER BY idUser", d.devNum).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Function

@@ -61,10 +61,6 @@ Public Class OptionsJobsTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
     End Function
 
-    Private Shared Sub Click(f As Control, name As String)
-        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
-    End Sub
-
     Private Shared Function Options() As galnoTo.frmOptions
         Dim f As New galnoTo.frmOptions
         f.Show()

@@ -58,10 +58,6 @@ Public Class UdiskQrJobsTests
         Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
     End Function
 
-    Private Shared Sub Click(f As Control, name As String)
-        AppFixture.Raise(AppFixture.Find(Of Control)(f, name), "OnClick", EventArgs.Empty)
-    End Sub
-
     Private Shared Function Rows(sql As String, ParamArray p As Object()) As String
         Return String.Join(";", ToolKit.mysql.FillDT(sql, p).Rows.Cast(Of DataRow).Select(Function(r) String.Join(",", r.ItemArray)))
     End Function
