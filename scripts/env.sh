@@ -15,13 +15,14 @@ ensure_mariadb() {
     (mysqld_safe --user=mysql >/dev/null 2>&1 &)
     for i in $(seq 1 60); do mysqladmin ping >/dev/null 2>&1 && break; sleep 1; done
   fi
-  if ! mysqladmin --protocol=tcp -h127.0.0.1 -P3306 -u"$DB_USER" -p"$DB_PASS" ping >/dev/null 2>&1; then
+  # mysqladmin ping answers 0 also when access is denied: the account is checked by a query of its own.
+  if ! mysql --protocol=tcp -h127.0.0.1 -P3306 -u"$DB_USER" -p"$DB_PASS" -N -e 'select 1' >/dev/null 2>&1; then
     mysql -uroot -e "CREATE USER IF NOT EXISTS '$DB_USER'@'127.0.0.1' IDENTIFIED BY '$DB_PASS';
       CREATE USER IF NOT EXISTS '$DB_USER'@'localhost' IDENTIFIED BY '$DB_PASS';
       GRANT ALL ON *.* TO '$DB_USER'@'127.0.0.1' WITH GRANT OPTION;
       GRANT ALL ON *.* TO '$DB_USER'@'localhost' WITH GRANT OPTION; FLUSH PRIVILEGES;" || return 1
   fi
-  mysqladmin --protocol=tcp -h127.0.0.1 -P3306 -u"$DB_USER" -p"$DB_PASS" ping >/dev/null
+  mysql --protocol=tcp -h127.0.0.1 -P3306 -u"$DB_USER" -p"$DB_PASS" -N -e 'select 1' >/dev/null
 }
 
 # Runs a command under Xvfb when there is no display.
