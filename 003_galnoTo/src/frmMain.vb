@@ -322,14 +322,17 @@ Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Clearing the container first means only one page is hosted at a time. The page fills the
-    ''' container through Dock.
+    ''' Hiding the other pages first means only one page shows at a time; they stay in the
+    ''' container, since under Mono a form taken out loses its handle and raises Load again when
+    ''' added back. The page fills the container through Dock.
     ''' </summary>
     Friend Sub FiP(ByRef myForm As Form)
         Try
-            panContainer.Controls.Clear()
+            For Each c As Control In panContainer.Controls
+                c.Hide()
+            Next
             myForm.Size = panContainer.Size
-            panContainer.Controls.Add(myForm)
+            If Not panContainer.Controls.Contains(myForm) Then panContainer.Controls.Add(myForm)
             CurrentPage = myForm.Name
             myForm.Dock = DockStyle.Fill
             myForm.Show()

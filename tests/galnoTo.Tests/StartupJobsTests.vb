@@ -127,6 +127,15 @@ Public Class StartupJobsTests
             Assert.True(Page("frmInfo1").Visible)
             Assert.Equal("Licenza concessa in uso limitato a scopo dimostrativo", AppFixture.Find(Of Label)(Page("frmInfo1"), "la_info_licenza").Text)
             Assert.Contains(mdlComune.APP.GetVersion(False), AppFixture.Find(Of Label)(Page("frmInfo1"), "la_info_ver").Text)
+            ' the menu's pages are left and shown again: the program stays open and each page works
+            For Each l In {"lUserDept", "lOptions", "lDevices", "lUserDept", "lDevices", "lProfiles", "lInfo", "lUserDept"}
+                AppFixture.Raise(AppFixture.Find(Of Label)(main, l), "OnClick", EventArgs.Empty)
+                Application.DoEvents()
+                Assert.False(main.IsDisposed)
+                Assert.Equal(1, main.Controls.Find("panContainer", True)(0).Controls.Cast(Of Control).Count(Function(c) c.Visible))
+            Next
+            Assert.Equal("Ditta di prova", AppFixture.Find(Of TreeView)(Page("frmUserDept1"), "tUtenti").Nodes(0).Text)
+            WaitFor(Function() AppFixture.Find(Of TreeView)(Page("frmDevices1"), "tv_aree").Nodes.Count > 0)
             ' another PC queues an update (Action 2): the next heartbeat closes the program, which removes its rows
             ToolKit.mysql.Execute("INSERT INTO ts_loginstatus VALUES ('altropc', 0, '1.0.0', NOW(), 2)")
             main.GetType().GetMethod("bgKeepMeOnline_ProgressChanged", Flags).Invoke(main, {Nothing, Nothing})
