@@ -130,6 +130,7 @@ Partial Public Class FrmSmartExport
         Bu_CopySchema.Enabled = HasSchema
         Bu_ExportSchema.Enabled = HasSchema
         Bu_Apply.Enabled = HasSchema
+        pa_selected_tp_info.Visible = True
         LoadSelectedTemplate()
     End Sub
 

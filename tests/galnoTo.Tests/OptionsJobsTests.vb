@@ -203,9 +203,9 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J96_SmartExport_opens_in_demo()
+    Public Sub J96_J100_SmartExport_opens_in_demo_with_its_start_button()
         Using f = Options()
-            Dim seen = AppFixture.OnDialog(Of galnoTo.FrmSmartExport)(AppFixture.Find(Of Button)(f, "bu_open_smartexport"), Function(d) d.Visible)
+            Dim seen = AppFixture.OnDialog(Of galnoTo.FrmSmartExport)(AppFixture.Find(Of Button)(f, "bu_open_smartexport"), Function(d) AppFixture.Find(Of Button)(d, "Bu_Apply").Visible)
             Assert.Equal(True, seen)
         End Using
     End Sub
