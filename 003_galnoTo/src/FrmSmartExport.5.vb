@@ -156,7 +156,8 @@ Partial Public Class FrmSmartExport
 
     End Sub
 
-    Private Sub schedule_TextChanged(sender As Object, e As EventArgs) Handles tb_schedule_name.TextChanged, dtp_schedule_when_date.TextChanged, dtp_schedule_when_time.TextChanged
+    ' ValueChanged for the pickers, as Mono's DateTimePicker raises no TextChanged when a date or time is changed.
+    Private Sub schedule_TextChanged(sender As Object, e As EventArgs) Handles tb_schedule_name.TextChanged, dtp_schedule_when_date.ValueChanged, dtp_schedule_when_time.ValueChanged
         save_undo_ON()
     End Sub
 

@@ -313,6 +313,24 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
+    Public Sub J103_a_schedule_s_time_alone_can_be_changed_and_saved()
+        Dim se As New SmartExportManager With {.SchemaName = "Turni " & Tag}
+        se.Save()
+        Dim s As New SmartExport_Schedule With {.name = "Orario " & Tag, .SE_id = se.id_db, .export_when_specific = #11/5/2026 08:00#}
+        s.save()
+        Using f As New galnoTo.FrmSmartExport
+            AppFixture.SetField(f, "ID_UserDept", -1)
+            f.Show()
+            AppFixture.Find(Of TabControl)(f, "Tc_Main").SelectedTab = AppFixture.Find(Of TabPage)(f, "tp_schedule")
+            AppFixture.Find(Of ListView)(f, "lv_schedule").Items(s.id.ToString).Selected = True
+            AppFixture.Find(Of DateTimePicker)(f, "dtp_schedule_when_time").Value = #11/5/2026 09:30#
+            Assert.True(AppFixture.Find(Of Button)(f, "bu_schedule_save").Enabled)
+            Click(f, "bu_schedule_save")
+            Assert.Equal("09:30", CDate(ToolKit.mysql.Scalar($"SELECT exs_when_specific FROM ts_export_schedules WHERE exs_id = {s.id}")).ToString("HH:mm"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J103_schedules_are_saved_but_run_only_with_SmartExport_Pro()
         Call New SmartExportManager With {.SchemaName = "Paghe " & Tag}.Save()
         Using f As New galnoTo.FrmSmartExport
