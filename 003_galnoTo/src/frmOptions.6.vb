@@ -41,6 +41,11 @@ Partial Public Class frmOptions
 
             ' The same controls are rebound on every selection change. Windows Forms rejects a
             ' second binding to the same property, so the old bindings are cleared first.
+            ' Mono leaves a cleared binding listening to its control: it is set to write no more, so the
+            ' next code's values do not go into the code selected before.
+            For Each b As Binding In New Control() {Tb_WorkCode_Desc, Tb_WorkCode_Title, Chb_WorkcodeService, Chb_WCWriteMessages, NuD_WorkCode_Number}.SelectMany(Function(c) c.DataBindings.Cast(Of Binding))
+                b.DataSourceUpdateMode = DataSourceUpdateMode.Never
+            Next
             Tb_WorkCode_Desc.DataBindings.Clear()
             Tb_WorkCode_Title.DataBindings.Clear()
             Chb_WorkcodeService.DataBindings.Clear()

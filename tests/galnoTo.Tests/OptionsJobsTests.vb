@@ -203,6 +203,22 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
+    Public Sub J97_a_new_code_after_a_selected_one_takes_a_free_number()
+        ToolKit.mysql.Execute("INSERT INTO ts_workcodes (WorkCode_Number, WorkCode_Title) VALUES (72, @t)", "Primo " & Tag)
+        Using f = Options()
+            AppFixture.Find(Of TabControl)(f, "tabSettings").SelectedTab = AppFixture.Find(Of TabPage)(f, "tabOptions_workcodes")
+            AppFixture.Find(Of TabControl)(f, "TC_ProjectWorkcodes").SelectedTab = AppFixture.Find(Of TabPage)(f, "TP_PWC_Workcodes")
+            Click(f, "Bu_WorkCode_Refresh")
+            AppFixture.Find(Of ListView)(f, "Lv_WorkCode").Items.Cast(Of ListViewItem).Single(Function(x) x.Text = "Primo " & Tag).Selected = True
+            Click(f, "Bu_WorkCode_Add")
+            AppFixture.Find(Of NumericUpDown)(f, "NuD_WorkCode_Number").Value = 74
+            AppFixture.Find(Of TextBox)(f, "Tb_WorkCode_Title").Text = "Secondo " & Tag
+            Assert.Equal({"Aggiunta a progetto"}, Answering(Sub() Click(f, "Bu_WorkCode_Save"), DialogResult.No))
+            Assert.Equal($"72,Primo {Tag};74,Secondo {Tag}", Rows($"SELECT WorkCode_Number, WorkCode_Title FROM ts_workcodes WHERE WorkCode_Title LIKE '%{Tag}' ORDER BY WorkCode_Number"))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J96_J100_SmartExport_opens_in_demo_with_its_start_button()
         Using f = Options()
             Dim seen = AppFixture.OnDialog(Of galnoTo.FrmSmartExport)(AppFixture.Find(Of Button)(f, "bu_open_smartexport"), Function(d) AppFixture.Find(Of Button)(d, "Bu_Apply").Visible)
