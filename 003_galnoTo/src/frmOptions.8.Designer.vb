@@ -1774,7 +1774,7 @@ Partial Class frmOptions
         Me.La_Plus_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.La_Plus_state_desc.Name = "La_Plus_state_desc"
         Me.La_Plus_state_desc.TabIndex = 151
-        Me.La_Plus_state_desc.Text = ""
+        Me.La_Plus_state_desc.Text = "TimePlus"
         '
         'La_TPro_state
         '
@@ -1790,7 +1790,7 @@ Partial Class frmOptions
         Me.La_TPro_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.La_TPro_state_desc.Name = "La_TPro_state_desc"
         Me.La_TPro_state_desc.TabIndex = 153
-        Me.La_TPro_state_desc.Text = ""
+        Me.La_TPro_state_desc.Text = "TimePro"
         '
         'La_TimePro_scadenza
         '
@@ -1814,7 +1814,7 @@ Partial Class frmOptions
         Me.La_Planner_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.La_Planner_state_desc.Name = "La_Planner_state_desc"
         Me.La_Planner_state_desc.TabIndex = 156
-        Me.La_Planner_state_desc.Text = ""
+        Me.La_Planner_state_desc.Text = "Planner"
         '
         'FlowLayoutPanel2
         '
@@ -1843,7 +1843,7 @@ Partial Class frmOptions
         Me.La_Sync_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.La_Sync_state_desc.Name = "La_Sync_state_desc"
         Me.La_Sync_state_desc.TabIndex = 159
-        Me.La_Sync_state_desc.Text = ""
+        Me.La_Sync_state_desc.Text = "SmartSync"
         '
         'La_SyncPro_state
         '
@@ -1859,7 +1859,7 @@ Partial Class frmOptions
         Me.La_SyncPro_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.La_SyncPro_state_desc.Name = "La_SyncPro_state_desc"
         Me.La_SyncPro_state_desc.TabIndex = 161
-        Me.La_SyncPro_state_desc.Text = ""
+        Me.La_SyncPro_state_desc.Text = "SmartSync Pro"
         '
         'La_SmartSync_scadenza
         '
@@ -1896,7 +1896,7 @@ Partial Class frmOptions
         Me.La_SA_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.La_SA_state_desc.Name = "La_SA_state_desc"
         Me.La_SA_state_desc.TabIndex = 165
-        Me.La_SA_state_desc.Text = ""
+        Me.La_SA_state_desc.Text = "SmartAccess"
         '
         'La_SAPro_state
         '
@@ -1912,7 +1912,7 @@ Partial Class frmOptions
         Me.LA_SAPro_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.LA_SAPro_state_desc.Name = "LA_SAPro_state_desc"
         Me.LA_SAPro_state_desc.TabIndex = 167
-        Me.LA_SAPro_state_desc.Text = ""
+        Me.LA_SAPro_state_desc.Text = "SmartAccess Pro"
         '
         'La_SmartAccess_scadenza
         '
@@ -1949,7 +1949,7 @@ Partial Class frmOptions
         Me.La_SE_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.La_SE_state_desc.Name = "La_SE_state_desc"
         Me.La_SE_state_desc.TabIndex = 171
-        Me.La_SE_state_desc.Text = ""
+        Me.La_SE_state_desc.Text = "SmartExport"
         '
         'La_SEPro_state
         '
@@ -1965,7 +1965,7 @@ Partial Class frmOptions
         Me.La_SEPro_state_desc.Size = New System.Drawing.Size(300, 20)
         Me.La_SEPro_state_desc.Name = "La_SEPro_state_desc"
         Me.La_SEPro_state_desc.TabIndex = 173
-        Me.La_SEPro_state_desc.Text = ""
+        Me.La_SEPro_state_desc.Text = "SmartExport Pro"
         '
         'La_SmartExport_scadenza
         '

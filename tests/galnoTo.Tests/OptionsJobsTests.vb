@@ -170,6 +170,15 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
+    Public Sub J92_the_module_summary_names_the_modules_of_its_marks()
+        Using f = Options()
+            Dim m = mdlComune.APP.Mods
+            Dim names = {"La_Plus", "La_TPro", "La_Planner", "La_Sync", "La_SyncPro", "La_SA", "LA_SAPro", "La_SE", "La_SEPro"}.Select(Function(n) AppFixture.Find(Of Label)(f, n & "_state_desc").Text)
+            Assert.Equal({m.Plus, m.TimePro, m.Planner, m.SmartSync, m.SmartSync_Pro, m.SmartAccess_Basic, m.SmartAccess_Pro, m.SmartExport, m.SmartExport_Pro}.Select(Function(x) x.ModName), names)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J97_work_codes_are_added_checked_and_removed()
         Using f = Options()
             AppFixture.Find(Of TabControl)(f, "tabSettings").SelectedTab = AppFixture.Find(Of TabPage)(f, "tabOptions_workcodes")
