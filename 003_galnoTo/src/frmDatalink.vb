@@ -63,7 +63,7 @@ Public Class frmDatalink
         If i = False Then
             MessageBox.Show("Verificare i parametri inseriti", "Connessione fallita", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            If startVal > 0 Then
+            If startVal Then
                 If MessageBox.Show("Dal prossimo avvio, TimeStudio utilizzerà i nuovi parametri di connessione." & NL & NL & "Continuare?", "Conferma nuovi parametri", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = DialogResult.No Then Exit Sub
             End If
             ' Values are stored trimmed, so spaces at either end of the password are dropped.

@@ -326,6 +326,26 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
+    Public Sub J83_new_connection_settings_are_saved_only_once_confirmed()
+        Dim b As New MySql.Data.MySqlClient.MySqlConnectionStringBuilder(App.Db.ConnectionString)
+        Using f = Options()
+            Dim seen = Answering(Sub() AppFixture.OnDialog(Of galnoTo.frmDatalink)(AppFixture.Find(Of Button)(f, "Options_Generale_dbConn"),
+                Function(d)
+                    AppFixture.Find(Of TextBox)(d, "txServ").Text = b.Server
+                    AppFixture.Find(Of NumericUpDown)(d, "nPort").Value = b.Port
+                    AppFixture.Find(Of TextBox)(d, "txDb").Text = b.Database
+                    AppFixture.Find(Of TextBox)(d, "txUser").Text = b.UserID
+                    AppFixture.Find(Of TextBox)(d, "txPsw").Text = b.Password
+                    Click(d, "CheckConn")
+                    Click(d, "Connect")
+                    Return Nothing
+                End Function), DialogResult.No)
+            Assert.Equal({"Conferma nuovi parametri"}, seen)
+            Assert.NotEqual(b.Database, mdlComune.APP.Database.Name)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub J88_a_file_the_Access_provider_cannot_open_is_refused()
         ' Mono has no Jet/ACE OLE DB provider, so here every file takes this path
         Dim mdb = Path.Combine(App.Root, "vecchio.mdb")
