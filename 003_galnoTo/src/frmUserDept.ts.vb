@@ -547,7 +547,7 @@ Partial Public Class frmUserDept
 
             If STOP_ALL Then Exit Do
 
-            If refreshUtenti > 0 Then
+            If refreshUtenti < 0 Then
                 tickCount -= 100
             End If
 

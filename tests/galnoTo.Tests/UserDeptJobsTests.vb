@@ -119,6 +119,25 @@ Public Class UserDeptJobsTests
         Assert.Equal({tv.BackColor, Color.FromArgb(255, 253, 135)}, {node.BackColor, anna.BackColor})
     End Sub
 
+    <Fact>
+    Public Sub J21_the_presence_icons_follow_a_clocking_at_the_next_30_second_refresh()
+        Dim node = Tree().Nodes.Find(Rossi.id.ToString, True).Single(Function(x) TypeOf x.Tag Is TS_User)
+        Dim bg = CType(AppFixture.Member(f, "bgUtenti_stato"), ComponentModel.BackgroundWorker)
+        Dim Clock = Sub(action As Integer) ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction, logCode, logMode, deviceNum, valid) VALUES (@u, @t, @a, 0, 0, 0, 1)", Rossi.idUser, Now.AddSeconds(-1), action)
+        Clock(1)
+        mdlComune.refreshUtenti = -1 ' what the page's Load leaves once the tree is built
+        bg.RunWorkerAsync()
+        Try
+            WaitFor(Function() node.ImageIndex = 3) ' out
+            Clock(0)
+            FormWaits.WaitFor(Function() node.ImageIndex = 4, 40) ' in, with no refresh asked
+        Finally
+            CModule.tsglobal.STOP_ALL = True
+            WaitFor(Function() Not bg.IsBusy)
+            CModule.tsglobal.STOP_ALL = False
+        End Try
+    End Sub
+
     ''' <summary>Clicks a report button and waits for its load thread to end.</summary>
     Private Sub Load(button As String)
         Dim th = Function() CType(AppFixture.Member(f, "thPresenze"), Threading.Thread)
