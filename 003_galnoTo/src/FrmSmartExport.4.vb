@@ -244,7 +244,7 @@ Partial Public Class FrmSmartExport
 
         'seleziono il reparto di appartenenza dell'utente corrente presente nella lista (può ritornare null)
         If ID_UserDept <> -1 Then
-            Tv_UserSelection.SelectedNode = SerachNodeByValue(Tv_UserSelection, Function(x) x.Name = ID_UserDept) 'if none.. null
+            Tv_UserSelection.SelectedNode = SerachNodeByValue(Tv_UserSelection, Function(x) x.Name = ID_UserDept AndAlso CType(x.Tag, IUserDept).type = Type_UserDept) 'if none.. null
         Else
             Tv_UserSelection.SelectedNode = Tv_UserSelection.Nodes(0)
         End If

@@ -277,6 +277,17 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
+    Public Sub J28_SmartExport_launched_from_a_department_selects_it_not_the_user_of_the_same_id()
+        ' Verdi (in the office) comes before the department of his id (under Prod) in the export's tree.
+        Dim x = CInt(Scalar("SELECT GREATEST(MAX(id), (SELECT MAX(idDept) FROM ts_depts)) + 1 FROM ts_users"))
+        ToolKit.mysql.Execute("INSERT INTO ts_users (id, idUser, idDept, Name_Last, enabled) VALUES (@i, @u, @d, @n, 1)", x, Rossi.idUser + 3, Office, "Verdi" & Tag)
+        ToolKit.mysql.Execute("INSERT INTO ts_depts (idDept, deptName, idUpDept) VALUES (@i, @n, @u)", x, "Mag" & Tag, Prod)
+        f.SEL = New DepartmentTree(True).Find(Function(d) d.IdDept = x)
+        Dim shown = AppFixture.OnDialog(Of galnoTo.FrmSmartExport)(Ctl(Of Button)("bu_rep_smartexport"), Function(d) AppFixture.Find(Of Label)(d, "Lb_UserSelect").Text)
+        Assert.Equal("Reparto Selezionato: Mag" & Tag, shown)
+    End Sub
+
+    <Fact>
     Public Sub J36_J37_absence_reasons_are_listed_and_an_absence_needs_its_description()
         Using l As New galnoTo.frmAssenze_list
             l.Show()
