@@ -80,7 +80,7 @@ Partial Public Class frmUserDept
 
                     ' Records whose subject is not the selected user or department are shown grey
                     ' and listed as not editable.
-                    If rec.subject.id <> ISel.id Then
+                    If rec.subject.id <> ISel.id OrElse rec.subject.type <> ISel.type Then
                         newItem.ForeColor = Drawing.Color.DimGray
                         For Each ss As ListViewItem.ListViewSubItem In newItem.SubItems
                             ss.ForeColor = Drawing.Color.DimGray

@@ -288,6 +288,20 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
+    Public Sub J35_J36_the_absence_a_user_inherits_from_his_department_of_his_own_id_is_the_departments()
+        Dim x = CInt(Scalar("SELECT GREATEST(MAX(id), (SELECT MAX(idDept) FROM ts_depts)) + 1 FROM ts_users"))
+        ToolKit.mysql.Execute("INSERT INTO ts_depts (idDept, deptName, idUpDept) VALUES (@i, @n, @u)", x, "Mag" & Tag, Office)
+        ToolKit.mysql.Execute("INSERT INTO ts_users (id, idUser, idDept, Name_Last, enabled) VALUES (@i, @u, @i, @n, 1)", x, Rossi.idUser + 3, "Verdi" & Tag)
+        ToolKit.mysql.Execute("INSERT INTO ts_schedules_ex (idDeptUser, typeDeptUser, exWhy, exCode, dayStart, exLen_days, exLen_time) VALUES (@i, 0, 'Chiusura', 'CH', @d, 1, -1)", x, Today)
+        f.SEL = New DepartmentTree(True).GetUsers(True).Single(Function(u) u.id = x)
+        Ctl(Of Label)("La_abs_year").Text = Today.Year.ToString
+        AppFixture.CallPrivate(f, "Prepara_TabCal_Assenze")
+        Dim list = Ctl(Of ListView)("lAssenze"), h = list.Handle
+        list.Items(0).Selected = True
+        Assert.Equal({"False", "Registrata su: Mag" & Tag}, {Ctl(Of Button)("Assenze_del").Enabled.ToString, Ctl(Of Label)("Lb_InheritsFrom").Text})
+    End Sub
+
+    <Fact>
     Public Sub J36_J37_absence_reasons_are_listed_and_an_absence_needs_its_description()
         Using l As New galnoTo.frmAssenze_list
             l.Show()
