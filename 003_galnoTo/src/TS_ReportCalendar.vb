@@ -399,6 +399,7 @@ Public Class TS_ReportCalendar
                End If
 
                RepDayRow("Servizio") = RepDay.ServiceTotal
+               TotleTime += RepDay.ServiceTotal
 
                ' Without a valid plan only AssenzeG is set, and the hour columns stay empty.
                If Not ValidatePlan(RepDay) Then

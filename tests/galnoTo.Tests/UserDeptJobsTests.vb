@@ -174,6 +174,20 @@ Public Class UserDeptJobsTests
         Assert.Equal(New Date(2025, 5, 1), Ctl(Of DateTimePicker)("dAl").Value.Date)
     End Sub
 
+    ''' <summary>Rossi's personal report over the page's period (its layout copied as the main window's start does).</summary>
+    Private Function Personal() As CrystalDecisions.CrystalReports.Engine.ReportDocument
+        File.Copy(TestDb.RepoFile("003_galnoTo/src/My/Resources/RptUser.rpt"), CModule.tsglobal.Folder.Report & "RptUser.rpt", True)
+        f.SEL = Rossi
+        Load("bu_report_personal")
+        Return Ctl(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)("crv").ReportSource
+    End Function
+
+    <Fact>
+    Public Sub J39_the_personal_reports_total_is_the_time_worked_in_the_period()
+        ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction, logCode, logMode, deviceNum, valid) VALUES (@u, @t, 1, 0, 0, 0, 1)", Rossi.idUser, Today.AddDays(-1).AddHours(12.5))
+        Assert.Equal("04:  30", Personal().DataDefinition.ParameterFields.Single(Function(p) p.Name = "TotTime").Value)
+    End Sub
+
     <Fact>
     Public Sub J44_a_clocking_added_by_hand_is_saved_with_its_note_and_listed()
         f.SEL = Rossi
