@@ -28,7 +28,7 @@ Partial Public Class frmUserDept
 
     ''' <summary>Excel export of the periodic report (RptPeriodico): the causes of each user, day by day.</summary>
     Friend NotInheritable Class ExcelRepPeriod
-        Public Sub New(FD As CrystalDecisions.Shared.DiskFileDestinationOptions, FileName As String, Report As RptPeriodico)
+        Public Sub New(FD As CrystalDecisions.Shared.DiskFileDestinationOptions, FileName As String, Report As Object)
             Dim state As New ExcelExportState
             state.Owner = ExportOwner(Report)
             state.FilePath = FileName

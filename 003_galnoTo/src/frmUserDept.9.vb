@@ -288,7 +288,7 @@ Partial Public Class frmUserDept
                                 Exit Sub
                             ElseIf Path.GetFileName(CType(crv.ReportSource, ReportDocument).FileName) = "RptPeriodico.rpt" Then
                                 Dim thr As New Thread(Sub()
-                                                          Dim manager As New ExcelRepPeriod(FD, Namefile, DirectCast(crv.ReportSource, RptPeriodico))
+                                                          Dim manager As New ExcelRepPeriod(FD, Namefile, crv.ReportSource)
                                                       End Sub)
                                 Try
                                     thr.Name = "Isoloated thread " & Num

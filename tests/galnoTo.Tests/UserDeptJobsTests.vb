@@ -49,11 +49,17 @@ Public Class UserDeptJobsTests
         AppFixture.Raise(Ctl(Of Control)(name), "OnClick", EventArgs.Empty)
     End Sub
 
-    ''' <summary>Runs act; each message box it shows is read and answered. Returns the texts shown.</summary>
-    Private Shared Function Answering(answer As DialogResult, act As Action) As String
+    ''' <summary>Runs act; each message box it shows is read and answered, a file dialog is given path. Returns the texts shown.</summary>
+    Private Shared Function Answering(answer As DialogResult, act As Action, Optional path As String = Nothing) As String
         Dim seen As String = ""
+        Dim All As Func(Of Control, IEnumerable(Of Control)) = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
         Using tm As New Timer With {.Interval = 50}
             AddHandler tm.Tick, Sub()
+                                    Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible)
+                                    If d IsNot Nothing Then
+                                        All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                        All(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                                    End If
                                     Dim m = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible)
                                     If m Is Nothing Then Return
                                     seen &= m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m) & "|"
@@ -186,6 +192,29 @@ Public Class UserDeptJobsTests
     Public Sub J39_the_personal_reports_total_is_the_time_worked_in_the_period()
         ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction, logCode, logMode, deviceNum, valid) VALUES (@u, @t, 1, 0, 0, 0, 1)", Rossi.idUser, Today.AddDays(-1).AddHours(12.5))
         Assert.Equal("04:  30", Personal().DataDefinition.ParameterFields.Single(Function(p) p.Name = "TotTime").Value)
+    End Sub
+
+    <Fact>
+    Public Sub J42_the_periodic_report_exported_to_Excel_writes_its_rows()
+        File.Copy(TestDb.RepoFile("003_galnoTo/src/My/Resources/RptPeriodico.rpt"), CModule.tsglobal.Folder.Report & "RptPeriodico.rpt", True)
+        GetType(galnoTo.frmUserDept).Assembly.GetType("galnoTo.mdlCommon").GetField("frmUserDept1", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(Nothing, f) ' as frmMain's LoadForms
+        f.SEL = Rossi
+        Load("bu_report_summary")
+        Dim xlsx = Path.Combine(CModule.tsglobal.Folder.Report, "Periodico" & Tag & ".xlsx")
+        Answering(DialogResult.OK, Sub() Click("ButtonExport_EXCEL"), xlsx)
+        WaitFor(Function()
+                    Try ' written and closed by the export's thread
+                        Using File.Open(xlsx, FileMode.Open, FileAccess.Read, FileShare.None)
+                        End Using
+                        Return True
+                    Catch ex As IOException
+                        Return False
+                    End Try
+                End Function)
+        Using p As New OfficeOpenXml.ExcelPackage(New FileInfo(xlsx))
+            Dim ws = p.Workbook.Worksheets(1) ' the period's banners and days, then each user and his causes
+            Assert.Equal({$"Rossi{Tag} Mario ({Rossi.idUser})", "Presenza"}, {ws.Cells(5, 1).Text, ws.Cells(6, 1).Text})
+        End Using
     End Sub
 
     <Fact>
