@@ -195,6 +195,14 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
+    Public Sub J44_a_clockings_note_shown_on_the_report_is_in_its_days_observations()
+        ToolKit.mysql.Execute("INSERT INTO ts_records_extra (idLog, logNote, showNote) SELECT idLog, 'visita medica', 1 FROM ts_records WHERE idUser = @u AND valid = 1", Rossi.idUser)
+        Personal()
+        Dim day = CType(AppFixture.Member(f, "LastReportSource"), DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) CDate(r("Date")) = Today.AddDays(-1))
+        Assert.Equal("[08:00] visita medica", day("Observationi").ToString)
+    End Sub
+
+    <Fact>
     Public Sub J42_the_periodic_report_exported_to_Excel_writes_its_rows()
         File.Copy(TestDb.RepoFile("003_galnoTo/src/My/Resources/RptPeriodico.rpt"), CModule.tsglobal.Folder.Report & "RptPeriodico.rpt", True)
         GetType(galnoTo.frmUserDept).Assembly.GetType("galnoTo.mdlCommon").GetField("frmUserDept1", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(Nothing, f) ' as frmMain's LoadForms

@@ -19,7 +19,7 @@ namespace tscore
             /// <summary>Why each rejected clocking was rejected.</summary>
             public List<string> InvalidRecordMessages = new List<string>();
             public List<string> WorkCodeMessages = new List<string>();
-            /// <summary>The excused absences of the day.</summary>
+            /// <summary>The excused absences of the day and the notes of its clockings marked to show on the report.</summary>
             public List<string> Observations = new List<string>();
         }
 

@@ -171,6 +171,9 @@ namespace tscore
             {
                 r.Corrections.CalculationState = RecordCalculationState.Valid;
                 r.Corrections.Message = null;
+                TS_CalcPeriodDay noted;
+                if (r.ExtraInfo != null && r.ExtraInfo.ShowNote && Period.Days.TryGetValue(r.Day, out noted))
+                    noted.Observations.Observations.Add("[" + r.WriteRecordTime() + "] " + r.ExtraInfo.LogNote);
                 if (r.Valid)
                 {
                     pairing.Add(r);
