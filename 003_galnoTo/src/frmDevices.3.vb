@@ -212,6 +212,7 @@ Partial Public Class frmDevices
 					mysql.Execute(sql.ToString, cn, parms)
 				End If
 
+				GetGlobalDevices(cn) ' the SDK of a family starts with its first device
 				Dim device As IA_Device = TS_Device.FromID(idDevice)
 
 				LoadAreasTreeView(cn, device)

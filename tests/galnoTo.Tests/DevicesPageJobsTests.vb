@@ -337,6 +337,30 @@ Public Class DevicesPageJobsTests
             f.Dispose()
         End Try
     End Sub
+    <Fact>
+    Public Sub J51_J53_a_CV_device_registered_in_the_session_connects_at_once()
+        Dim f = Page()
+        Dim sdk = devices_shared.CV
+        devices_shared.CV = Nothing ' the program started with no CV device
+        Try
+            Assert.Empty(Register(f, "Varco", ts_devices.M3, ts_connection_mode.lan, "127.0.0.1"))
+            Dim seen As New List(Of String)
+            SelectNode(f, "Varco")
+            Dialogs(Sub() Ctl(Of ToolStripMenuItem)(f, "Tsm_Connect").PerformClick(),
+                    Sub(d)
+                        If TypeOf d IsNot galnoTo.frmDevice Then Return
+                        If AppFixture.Find(Of Panel)(d, "pDevBase").Visible Then
+                            seen.Add("connesso") : AppFixture.Raise(AppFixture.Find(Of Button)(d, "Disconnetti"), "OnClick", EventArgs.Empty)
+                        ElseIf AppFixture.Find(Of Button)(d, "Conn_Riprova").Visible Then
+                            seen.Add(AppFixture.Find(Of Label)(d, "labConnectDeviceStatus").Text) : d.Close()
+                        End If
+                    End Sub)
+            Assert.Equal({"connesso"}, seen)
+        Finally
+            If devices_shared.CV Is Nothing Then devices_shared.CV = sdk
+            f.Dispose()
+        End Try
+    End Sub
     ''' <summary>How many times a stand-in terminal (by its port) had its door opened.</summary>
     Private Shared Function DoorOpened(sdk As Type, p As Integer, field As String) As Integer
         Dim ts = CType(sdk.GetField("terminals", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing), Collections.IDictionary)
