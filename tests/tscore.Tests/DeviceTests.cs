@@ -93,6 +93,17 @@ namespace tscore.Tests
         }
 
         [Fact]
+        public void ZK_clockings_keep_the_verify_mode_each_was_read_with()
+        {
+            // verify 1 fingerprint, 15 face
+            Clockings("ZK_STANDIN_RECORDS", "6,2024-03-03 08:00:00,0,1", "6,2024-03-03 09:00:00,1,1", "6,2024-03-03 10:00:00,0,15", "6,2024-03-03 11:00:00,1,1");
+            mdlComune.popola_Dictionary();
+            IA_Device d = AddDevice(ts_devices.i980);
+            Assert.True(d.Connect(false, false));
+            Assert.Equal(new[] { 3, 3, 4, 3 }, d.GetRecords("", true).Select(r => r.logMode));
+        }
+
+        [Fact]
         public void A_clocking_of_no_user_is_dropped_and_keeps_the_terminal_memory()
         {
             Clockings("AV_STANDIN_RECORDS", "8,2024-03-02 08:00:00,0", "0,2024-03-02 09:00:00,0");

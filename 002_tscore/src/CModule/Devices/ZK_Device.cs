@@ -477,14 +477,10 @@ namespace CModule.Devices
                             if (dbg_rec.idUser > 0)
                             {
                                 dbg_rec.SetDirection((ts_directions)idwInOutMode, this);
-                                // logMode is replaced only when the device code is in the
-                                // ZK_logMode table. Otherwise the value set by SetDirection is
-                                // kept.
-                                if (devices_shared.ZK_logMode.ContainsKey(dbg_rec.logMode))
-                                {
-                                    dbg_rec.logMode
-                                        = (int)devices_shared.ZK_logMode[dbg_rec.logMode];
-                                }
+                                // the mode of the verify type just read (dbg_rec still holds the
+                                // previous record's); one the ZK_logMode table lacks is undefined
+                                dbg_rec.logMode = devices_shared.ZK_logMode.ContainsKey(idwVerifyMode)
+                                    ? (int)devices_shared.ZK_logMode[idwVerifyMode] : 0;
                                 // dbg_rec is one object reused for every record, so each stored
                                 // entry must be a clone. Adding it directly would leave every list
                                 // element pointing at the last record read.
