@@ -142,7 +142,7 @@ Public Class frmDevice_utenti
                 If res IsNot Nothing Then
                     For Each u As CTS_User In users
                         QueueAction.Update(cn, u, device.idDevice)
-                        Associa(cn, u.idUser, AssociationType.User)
+                        Associa(cn, u.idUser_db, AssociationType.User)
                     Next
                 End If
                 labStato.Text = "Invio: " & Risultato(res, users.Count)
@@ -169,7 +169,7 @@ Public Class frmDevice_utenti
                     If u.Save(cn, res, True) Then
                         saved += 1
                         QueueAction.Update(cn, u, device.idDevice, True)
-                        Associa(cn, u.idUser, AssociationType.User)
+                        Associa(cn, u.idUser_db, AssociationType.User)
                     End If
                 Next
             End Using
@@ -194,7 +194,7 @@ Public Class frmDevice_utenti
                 Using cn As MySql.Data.MySqlClient.MySqlConnection = ToolKit.mysql.NewCN(True)
                     For Each u As CTS_User In users
                         QueueAction.Remove(cn, u.idUser, device.idDevice)
-                        If db_users.ContainsKey(u.idUser) Then Associa(cn, u.idUser, AssociationType.ExclUser)
+                        If db_users.ContainsKey(u.idUser) Then Associa(cn, db_users(u.idUser).idUser_db, AssociationType.ExclUser)
                     Next
                 End Using
             End If
