@@ -323,14 +323,15 @@ Public Class frmDevice_QVisio_QR
     ''' StartPreview must run before CollectDataForQR because it replaces qr with a new QR_Card, so
     ''' any logo or titles set earlier would be lost.
     ''' </summary>
-    Public Sub PreviewMethod_click()
+    Public Function PreviewMethod_click() As Boolean
         If lw_devices.CheckedItems.Count <= 0 Then
             MessageBox.Show("Nessun dispositivo QR selezionato", "", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            Exit Sub
+            Return False
         End If
         StartPreview()
         CollectDataForQR()
-    End Sub
+        Return True
+    End Function
 
     Public Sub StartPreview()
         Dim DateTimeFrom As Date = (dt_giorno_inizio.Value.Date.AddHours(dt_ore_inizio.Value.Hour)).AddMinutes(dt_min_inizio.Value.Minute)
@@ -449,7 +450,7 @@ Public Class frmDevice_QVisio_QR
     End Sub
 
     Private Sub bu_print_qrcard_Click(sender As Object, e As EventArgs) Handles bu_print_qrcard.Click
-        PreviewMethod_click()
+        If Not PreviewMethod_click() Then Exit Sub
 
         ' The title is remembered only after create_pdf reports success. An unchecked box or an
         ' empty title stores NULL, so the next load starts with a blank title.
@@ -467,7 +468,7 @@ Public Class frmDevice_QVisio_QR
             Exit Sub
         End If
 
-        PreviewMethod_click()
+        If Not PreviewMethod_click() Then Exit Sub
 
         ' Checked users and checked outside addresses are sent together.
         Dim listaDest As New List(Of mail_address)
@@ -615,7 +616,7 @@ Public Class frmDevice_QVisio_QR
             Exit Sub
         End If
 
-        PreviewMethod_click()
+        If Not PreviewMethod_click() Then Exit Sub
 
         Dim mex As New StringBuilder($"Validità QR-Card:{common.NL}")
         mex.Append($" - dal {qr.date_validation_start.ToString("dd/MM/yyyy HH:mm")}{common.NL}")
@@ -636,7 +637,7 @@ Public Class frmDevice_QVisio_QR
         ' Each copy goes through PreviewMethod_click, so every print comes from a newly built
         ' QR_Card rather than one card repeated. The title is saved after each successful copy.
         For x As Decimal = 1 To NUD_DirectPrint.Value
-            PreviewMethod_click()
+            If Not PreviewMethod_click() Then Exit Sub
 
             Dim make_pdf As Boolean = qr.create_pdf(make:=False, direct_print:=True)
             If make_pdf Then

@@ -234,6 +234,9 @@ Public Class UdiskQrJobsTests
             Dim shown = New ZXing.BarcodeReader().Decode(CType(AppFixture.Find(Of PictureBox)(f, "pb_preview").Image, Bitmap)).Text
             Assert.Matches(";h=24;n=3;dev=demo_\w{16};demo=1$", shown)
             Assert.Empty(Boxes(Sub() Click(f, "bu_print_qrcard")))
+            ' then no device: the warning, and the card printed before is neither made again nor its title forgotten
+            Click(f, "bu_dev_desel") : AppFixture.Find(Of CheckBox)(f, "cb_title_remember").Checked = False
+            Assert.Equal("Nessun dispositivo QR selezionato", Boxes(Sub() Click(f, "bu_print_qrcard")).Single())
         End Using
         ' the PDF holds the card recorded with its title: its QR (the 480 x 480 image) reads as the card's content
         Dim card = ToolKit.mysql.FillDT("SELECT code, content FROM ts_qrcards WHERE note = 'Visite'").Rows.Cast(Of DataRow).Single()

@@ -204,11 +204,6 @@ namespace CModule
         /// </summary>
         public bool create_pdf(bool make = true, bool direct_print = false)
         {
-            // a card opens only the devices it names: with none (the dialog warned) there is no card
-            if (devices.Count == 0)
-            {
-                return false;
-            }
             try
             {
                 string folder = string.IsNullOrEmpty(mdlComune.qr_tmpFolder) ? Path.GetTempPath() : mdlComune.qr_tmpFolder;
@@ -306,7 +301,7 @@ namespace CModule
         /// </summary>
         public bool send_mail()
         {
-            if (mailTo == null || mailTo.Count == 0 || devices.Count == 0)
+            if (mailTo == null || mailTo.Count == 0)
             {
                 return false;
             }
