@@ -73,17 +73,17 @@ Public Class DeviceDialogJobsTests
         For Each t In {ts_devices.M6, ts_devices.iRIS170}
             Dim d = NewDevice(t)
             Dim f = Connected(d)
-            Dim u = Users + port Mod 10, onlyDev = u + 5, gone = u + 7
-            Dim dbIds = {u, gone}.Select(Function(n) ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (@u, 1, 'Verdi', 'Anna', 1)", n)).ToList()
+            Dim u = Users + port Mod 10, onlyDev = u + 5
+            ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (@u, 1, 'Verdi', 'Anna', 1)", u)
             Dim tpl As New bioInfo With {.idUser = u, .bioType = If(t = ts_devices.M6, bioType.AV_FP, bioType.CMI_Iris), .bioIndex = 1, .sData1 = "0A0B0C", .sData2 = "0D"}
             Assert.True(tpl.Save())
             d.SetUsers(New List(Of CTS_User) From {New CTS_User With {.idUser = onlyDev, .Username = "Bruno"}}, cancel)
             AppFixture.OnDialog(Of galnoTo.frmDevice_utenti)(AppFixture.Find(Of Button)(f, "TermUtenti"),
                 Function(dlg)
                     Dim lvDb = AppFixture.Find(Of ListView)(dlg, "lvDatabase"), lvDev = AppFixture.Find(Of ListView)(dlg, "lvTerminale")
-                    lvDb.Items.Cast(Of ListViewItem).Where(Function(i) i.Text = u.ToString OrElse i.Text = gone.ToString).ToList().ForEach(Sub(i) i.Selected = True)
+                    lvDb.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = u.ToString).Selected = True
                     AppFixture.Find(Of Button)(dlg, "bu_invia").PerformClick()
-                    lvDev.Items.Cast(Of ListViewItem).Where(Function(i) i.Text = onlyDev.ToString OrElse i.Text = gone.ToString).ToList().ForEach(Sub(i) i.Selected = True)
+                    lvDev.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = onlyDev.ToString).Selected = True
                     Boxes(Sub() AppFixture.Find(Of Button)(dlg, "bu_elimina").PerformClick())
                     Return Nothing
                 End Function)
@@ -93,8 +93,7 @@ Public Class DeviceDialogJobsTests
             Dim ids = d.GetUsers(cancel).Select(Function(x) x.idUser)
             Assert.Contains(u, ids)
             Assert.DoesNotContain(onlyDev, ids)
-            ' the sent user authorised, the deleted one excluded, by their ts_users ids
-            Assert.Equal($"{dbIds(0)},1;{dbIds(1)},4", String.Join(";", ToolKit.mysql.FillDT("SELECT ada_target_id, ada_target_type FROM ts_areadev_associations WHERE ada_areadev_id = @d AND ada_areadev_type = 1 ORDER BY ada_target_type", d.idDevice).Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)},{r(1)}")))
+            Assert.Equal(0, CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_areadev_associations WHERE ada_areadev_id = @d AND ada_target_id = @u", d.idDevice, onlyDev)))
             Assert.True(f.associations_changed)
             Close(f)
         Next

@@ -197,7 +197,7 @@ Public Class LoginDeviceFormsTests
     Public Sub Device_users_are_sent_downloaded_and_deleted_and_the_device_keeps_the_association()
         Dim d = ZkDevice()
         Dim nUser = 7000 + port Mod 1000
-        ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (@u, 1, 'Verdi', 'Anna', 1)", nUser)
+        Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (@u, 1, 'Verdi', 'Anna', 1)", nUser)
         Using f As New galnoTo.frmDevice_utenti(d)
             f.Show()
             Application.DoEvents()
@@ -206,7 +206,7 @@ Public Class LoginDeviceFormsTests
             AppFixture.Find(Of Button)(f, "bu_invia").PerformClick()
             Dim cancel = False
             Assert.Contains(nUser, d.GetUsers(cancel).Select(Function(u) u.idUser))
-            Assert.Equal($"{nUser}:{CInt(AssociationType.User)}", Associations(d))
+            Assert.Equal($"{id}:{CInt(AssociationType.User)}", Associations(d)) ' associations hold ts_users.id
             Assert.Equal(1, CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_devices_users WHERE idDevice = @d AND nUser = @u", d.idDevice, nUser)))
             Assert.True(f.associations_changed)
 
@@ -216,8 +216,8 @@ Public Class LoginDeviceFormsTests
             AppFixture.Find(Of Button)(f, "bu_aggiorna").PerformClick()
             lvDev.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = onlyDev.ToString).Selected = True
             AppFixture.Find(Of Button)(f, "bu_scarica").PerformClick()
-            Assert.Equal(1, CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_users WHERE idUser = @u AND idDept = 1", onlyDev)))
-            Assert.Equal($"{nUser}:{CInt(AssociationType.User)},{onlyDev}:{CInt(AssociationType.User)}", Associations(d))
+            Dim idOnlyDev = CInt(ToolKit.mysql.Scalar("SELECT id FROM ts_users WHERE idUser = @u AND idDept = 1", onlyDev))
+            Assert.Equal($"{id}:{CInt(AssociationType.User)},{idOnlyDev}:{CInt(AssociationType.User)}", Associations(d))
 
             ' deleting asks first; Sì deletes it and excludes the user from the device
             lvDev.SelectedItems.Clear()
@@ -233,7 +233,7 @@ Public Class LoginDeviceFormsTests
                 AppFixture.Find(Of Button)(f, "bu_elimina").PerformClick()
             End Using
             Assert.DoesNotContain(nUser, d.GetUsers(cancel).Select(Function(u) u.idUser))
-            Assert.Equal($"{onlyDev}:{CInt(AssociationType.User)},{nUser}:{CInt(AssociationType.ExclUser)}", Associations(d))
+            Assert.Equal($"{idOnlyDev}:{CInt(AssociationType.User)},{id}:{CInt(AssociationType.ExclUser)}", Associations(d))
             Assert.Equal(0, CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_devices_users WHERE idDevice = @d AND nUser = @u", d.idDevice, nUser)))
         End Using
         d.Disconnect()
