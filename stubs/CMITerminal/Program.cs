@@ -7,9 +7,11 @@
 // CMI_TERMINAL_DATA, with any of the keys
 //   "logs", "subjects", "user-info", "faces", "match-data", "captures" (arrays of the terminal's
 //   JSON records, e.g. {"id":1,"event_type":"Recognition","timestamp":"2026-01-02T08:00:00",
-//   "user_uuid":"7","info":"","additional_data":"Accepted/Iris"}), "config" (array of
+//   "user_uuid":"7","info":"","additional_data":"Accepted/Iris","key":"f1"}), "config" (array of
 //   {"title","string","int","float","bool"}), "files" (object: file name -> base64 content),
 //   "preview" (the /1.0/preview record). A file never written reads as empty.
+// A log's "key" is the function key the person pressed (f1...f5): the log keeps, as "ta_key", the
+// T&A value the terminal has for that key (config launcher.auth.takey.f1...) when it is first read.
 // Settings: HTTP port = first argument, else CMI_TERMINAL_PORT, else 9980 (on 127.0.0.1);
 // CMI_TERMINAL_SERIAL (serial number, default CMI0000001), CMI_TERMINAL_VERSION (default 1.2.34),
 // CMI_TERMINAL_DISCOVERY_PORT (UDP on 127.0.0.1, default 9900; 0 = none).
@@ -483,6 +485,8 @@ namespace CMITerminal
                     logs.RemoveAll(o => (int)o["id"] >= Int(q["min"], 0) && (int)o["id"] <= Int(q["max"], int.MaxValue));
                 return null;
             }
+            foreach (JObject log in logs.Where(o => o["key"] != null && o["ta_key"] == null && config.ContainsKey("launcher.auth.takey." + o["key"])))
+                log["ta_key"] = config["launcher.auth.takey." + log["key"]]["int"];
             IEnumerable<JObject> found = logs.OrderBy(o => (int)o["id"]);
             bool count = action == "count";
             string[] rest = p.Skip(2).ToArray();

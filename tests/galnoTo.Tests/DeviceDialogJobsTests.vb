@@ -22,11 +22,10 @@ Public Class DeviceDialogJobsTests
         End If
     End Sub
 
-    ''' <summary>A device registered in the database on a new stand-in port (the iris terminal on the stand-in's own).</summary>
-    Private Shared Function NewDevice(type As ts_devices) As IA_Device
+    ''' <summary>A device registered in the database on a new stand-in port (the iris terminal on the stand-in's own, unless given).</summary>
+    Private Shared Function NewDevice(type As ts_devices, Optional addr As String = Nothing) As IA_Device
         port += 1
-        Dim addr = "127.0.0.1"
-        If type = ts_devices.iRIS170 Then addr &= ":" & If(Environment.GetEnvironmentVariable("CMI_TERMINAL_PORT"), "9980")
+        If addr Is Nothing Then addr = "127.0.0.1" & If(type = ts_devices.iRIS170, ":" & If(Environment.GetEnvironmentVariable("CMI_TERMINAL_PORT"), "9980"), "")
         Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_devices (devNum, devName, devType, connType, addr, port) VALUES (@n, @name, @t, @c, @a, @p)",
                                                     port, type.ToString, CInt(type), CInt(ts_connection_mode.lan), addr, port)
         Return TS_Device.FromID(id)
@@ -55,6 +54,31 @@ Public Class DeviceDialogJobsTests
             act()
         End Using
         Return seen
+    End Function
+
+    ''' <summary>An iris terminal stand-in of the test's own on a free port, its start file holding json; returns its address.</summary>
+    Private Shared Function Terminal(json As String, ByRef p As Diagnostics.Process) As String
+        Dim data = Path.GetTempFileName(), l As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        File.WriteAllText(data, json)
+        l.Start()
+        Dim tcp = CType(l.LocalEndpoint, Net.IPEndPoint).Port
+        l.Stop()
+        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(dir, "stubs"))
+            dir = Path.GetDirectoryName(dir.TrimEnd("/"c))
+        Loop
+        Dim start As New Diagnostics.ProcessStartInfo("mono", $"""{Path.Combine(dir, "stubs/CMITerminal/bin/Debug/net48/CMITerminal.exe")}"" {tcp} ""{data}""") With {.UseShellExecute = False}
+        start.EnvironmentVariables("CMI_TERMINAL_DISCOVERY_PORT") = "0"
+        p = Diagnostics.Process.Start(start)
+        WaitFor(Function()
+                    Try
+                        Call New Net.Sockets.TcpClient("127.0.0.1", tcp).Close()
+                        Return True
+                    Catch ex As Net.Sockets.SocketException
+                        Return False
+                    End Try
+                End Function)
+        Return "127.0.0.1:" & tcp
     End Function
 
     Private Shared Sub PersonalInfo(use As Boolean)
@@ -187,6 +211,24 @@ Public Class DeviceDialogJobsTests
         ' closing turns the preview off; what the capture brings is taken by no one
         Assert.Equal(AlraTo.Client.Enums.CameraMode.Disabled, cmi.GetCameraMode())
         Close(f)
+    End Sub
+
+    <Fact>
+    Public Sub J68_J58_clockings_of_an_iris_terminal_set_as_a_time_clock_are_downloaded_as_entrances_and_exits()
+        Dim u = Users + 7, p As Diagnostics.Process = Nothing
+        ' F1 and F2 pressed at the terminal, then a clocking with no key
+        Dim Log = Function(id As Integer, h As Integer, key As String) $"{{""id"":{id},""event_type"":""Recognition"",""timestamp"":""2026-01-02T{h:00}:00:00"",""user_uuid"":""{u}""{key}}}"
+        Dim addr = Terminal($"{{""logs"":[{Log(1, 8, ",""key"":""f1""")},{Log(2, 17, ",""key"":""f2""")},{Log(3, 19, "")}]}}", p)
+        Try
+            Dim d = NewDevice(ts_devices.iRIS170, addr)
+            Dim f = Connected(d)
+            Boxes(Sub() Click(f, "CMI_Init"))
+            Boxes(Sub() Click(f, "TermScaricaRecTutte"))
+            Close(f)
+        Finally
+            p.Kill()
+        End Try
+        Assert.Equal({"0", "1", "4"}, ToolKit.mysql.FillDT("SELECT logAction FROM ts_records WHERE idUser = @u ORDER BY logTime", u).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Sub
 
     <Fact>

@@ -14,6 +14,11 @@ namespace AlraTo.Client.Entities
         public String SubjectUID { get; set; }
         public String Info { get; set; }
         public String AdditionalData { get; set; }
+        /// <summary>
+        /// The T&amp;A value of the function key pressed with the clocking (launcher.auth.takey.fN:
+        /// 0 in, 1 out...); null when no key came.
+        /// </summary>
+        public int? TAKey { get; set; }
         public Image MatchedFaceImage { get; set; }
     }
 }

@@ -397,6 +397,7 @@ namespace AlraTo.Client.Operators
 			log.SubjectUID = logEntry.SubjectUID;
 			log.Info = logEntry.Info;
 			log.AdditionalData = logEntry.AdditionalData;
+			log.TAKey = logEntry.TAKey;
 			// Null or empty image strings leave MatchedFaceImage unset.
 			if (logEntry.MatchedFaceImage != null && logEntry.MatchedFaceImage.Length > 0)
 			{

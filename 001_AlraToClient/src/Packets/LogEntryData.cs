@@ -29,6 +29,9 @@ namespace AlraTo.Client.Packets
 		[DataMember(Name = "additional_data")]
 		public string AdditionalData { get; set; }
 
+		[DataMember(Name = "ta_key")]
+		public int? TAKey { get; set; }
+
 		/// <summary>
 		/// The matched face image travels as a string inside the log entry.
 		/// </summary>

@@ -226,7 +226,7 @@ namespace CModule.Devices
                     rec.idUser = idUser;
                     rec.logCode = 0;
                     rec.logTime = log.Timestamp;
-                    rec.SetDirection(ts_directions.OpenDoor, this);
+                    rec.SetDirection((ts_directions)(log.TAKey ?? (int)ts_directions.OpenDoor), this);
                     rec.logMode = (int)TS_RecordMode.Iris;
                     Ret.Add(rec);
                 }
