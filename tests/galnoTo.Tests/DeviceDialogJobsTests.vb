@@ -214,6 +214,15 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     <Fact>
+    Public Sub J53_the_connected_iris_terminal_shows_its_serial()
+        Dim d = NewDevice(ts_devices.iRIS170)
+        Dim f = Connected(d)
+        Dim sn = AppFixture.Find(Of Label)(f, "labSN").Text
+        Close(f)
+        Assert.Equal(If(Environment.GetEnvironmentVariable("CMI_TERMINAL_SERIAL"), "CMI0000001"), sn)
+    End Sub
+
+    <Fact>
     Public Sub J68_J58_clockings_of_an_iris_terminal_set_as_a_time_clock_are_downloaded_as_entrances_and_exits()
         Dim u = Users + 7, p As Diagnostics.Process = Nothing
         ' F1 and F2 pressed at the terminal, then a clocking with no key

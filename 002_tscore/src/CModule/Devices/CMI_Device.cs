@@ -164,6 +164,7 @@ namespace CModule.Devices
                 info = new TS_Device_info(devType);
                 info.strVendor = "CMI";
                 info.strmodello = devType.ToString();
+                info.strserial = CMI.SerialNumber ?? "";
                 info.strFW = CMI.GetVersion() ?? "";
                 info.iRec = CMI.GetLogCount();
                 info.iUsers = CMI.GetAllUserList().Count;
