@@ -144,7 +144,7 @@ Public Class DeviceDialogJobsTests
                     d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.AVCOM_FP, .bioIndex = 2, .sData1 = "0A0B0C"})
                     want = {"6:2"} : button = "AVCom_BioDL"
                 Case ts_devices.iRIS170
-                    d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.CMI_Face, .bioIndex = 0, .sData1 = "0;60;3;0.9;0;10;50;0.1;0.8|0A0B0C|0D0E:"})
+                    d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.CMI_Face, .bioIndex = 0, .sData1 = "0;60;3;0.9;1;10;50;0.1;0.8|0A0B0C|0D0E:"})
                     d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.CMI_Iris, .bioIndex = 1, .sData1 = "0A0B", .sData2 = "0C"})
                     d.SetBiometricData(New bioInfo With {.idUser = u, .bioType = bioType.CMI_Iris, .bioIndex = 2, .sData1 = "0D0E", .sData2 = "0F"})
                     want = {"4:0", "5:1", "5:2"} : button = "CMI_BioDL" : said = "iride: "
@@ -162,7 +162,9 @@ Public Class DeviceDialogJobsTests
             Assert.Equal(String.Join(",", want), Bio(u))
             If t = ts_devices.iRIS170 Then
                 Assert.Equal({"0A0B|0C", "0D0E|0F"}, ToolKit.mysql.FillDT("SELECT CONCAT(sData1, '|', sData2) FROM ts_users_bio WHERE idUser = @u AND bioType = 5 ORDER BY bioIndex", u).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
-                Assert.EndsWith("|0A0B0C|0D0E:", ToolKit.mysql.Scalar("SELECT sData1 FROM ts_users_bio WHERE idUser = @u AND bioType = 4", u).ToString)
+                Dim face = ToolKit.mysql.Scalar("SELECT sData1 FROM ts_users_bio WHERE idUser = @u AND bioType = 4", u).ToString
+                Assert.EndsWith("|0A0B0C|0D0E:", face)
+                Assert.Equal("1", face.Split(";"c)(4)) ' the LED state
             End If
             Close(f)
         Next

@@ -207,7 +207,6 @@ namespace AlraTo.Client.Operators
             faceData.FaceRightEyeX = face.FaceRightEyeX;
             faceData.FaceRoll = face.FaceRoll;
             faceData.FaceScore = face.FaceScore;
-            // The LED state is copied only in this converter.
             faceData.FaceLEDState = face.FaceLEDState;
 
             if (face.EnrolFaceFeature != null && face.EnrolFaceFeature != null)
@@ -220,8 +219,7 @@ namespace AlraTo.Client.Operators
 
         private Face ConvertFaceData(FaceData faceData)
         {
-            // The size and score fields are narrowed by casts to int and float. FaceLEDState is
-            // not read back.
+            // The size and score fields are narrowed by casts to int and float.
             Face face = new Face()
             {
                 UserID = faceData.UserUUID,
@@ -233,6 +231,7 @@ namespace AlraTo.Client.Operators
                 FaceRightEyeX = faceData.FaceRightEyeX,
                 FaceRoll = (float)faceData.FaceRoll,
                 FaceScore = (float)faceData.FaceScore,
+                FaceLEDState = faceData.FaceLEDState,
                 EnrolFaceFeature = CreateEnrolFaceFeature(faceData.FaceFeature)
             };
 
