@@ -36,6 +36,10 @@ Partial Public Class frmDevice_CMI_Settings
         For Each PN As String In GroupBoundFields(Bu.Parent)
             ConfigMan.GetType.GetProperty(PN).SetValue(ConfigMan, ConfigMan.GetSingleConfig(PN), Nothing)
         Next
+        ' Mono's bindings do not follow PropertyChanged: the controls take the values read here.
+        For Each c As Control In Bu.Parent.Controls
+            If c.DataBindings.Count > 0 Then c.DataBindings(0).ReadValue()
+        Next
         CheckEnabledCheckBoxes()
         GroupButtonsEnabled(Bu.Parent, False)
     End Sub

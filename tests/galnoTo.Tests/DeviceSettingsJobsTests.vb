@@ -229,6 +229,23 @@ Public Class DeviceSettingsJobsTests
     End Sub
 
     <Fact>
+    Public Sub J64_CMI_settings_Ripristina_shows_the_terminal_values_again()
+        Dim d = NewDevice(ts_devices.iRIS170)
+        Dim f = Connected(d)
+        FactorySettings()
+        devices_shared.CMI_Client.SetConfigString("launcher.network.server.syncuri", "/iris-api/sync/")
+        Dim shown As String = Nothing
+        Dialog(Of galnoTo.frmDevice_CMI_Settings)(f, "CMI_Settings",
+            Sub(s)
+                C(Of TextBox)(s, "Tb_ServerSyncUri").Text = "/zzz/"
+                Click(s, "Bu_Server_Revert")
+                shown = C(Of TextBox)(s, "Tb_ServerSyncUri").Text
+            End Sub)
+        Close(f)
+        Assert.Equal("/iris-api/sync/", shown)
+    End Sub
+
+    <Fact>
     Public Sub J65_access_time_zones_are_written_to_AV_CV_and_iris_devices_and_read_back()
         Dim av = Connected(NewDevice(ts_devices.i910))
         Dim said = Boxes(Sub() Dialog(Of galnoTo.frmDevice_AV_TZ)(av, "AV_TZ",
