@@ -9,7 +9,8 @@ exe=003_galnoTo/src/bin/Debug/net48/galnoTo.exe
 if ! grep -q 'galnoTo.vbproj' Security.sln; then
   echo "start.sh: 003_galnoTo does not compile yet (see README.md), so there is no program to start."; exit 1
 fi
-[ -f "$exe" ] || dotnet build Security.sln -nologo -v:q -clp:ErrorsOnly || exit 1
+bash stubs/umxnative/build.sh || exit 1
+[ -f "$exe" ] && [ -f "${exe%/*}/libumxPrevLib64.so" ] || dotnet build Security.sln -nologo -v:q -clp:ErrorsOnly || exit 1
 ensure_mariadb || exit 1
 start_standins
 trap stop_standins EXIT

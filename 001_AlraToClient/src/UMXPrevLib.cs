@@ -177,8 +177,12 @@ namespace AlraTo.Client
         [DllImport(_strlib, CallingConvention = CallingConvention.StdCall)]
         internal static extern int umxc_getLogs(IntPtr handle, string ipaddr, string lock_uid, int page, ref LOG_DATA_COLLECTION retData);
 
+        /// <summary>
+        /// retData is a buffer of 50 LOG_DATA (over 10 MB): Mono marshals an array of them on the
+        /// thread's stack, which overflows, so the caller passes its own buffer.
+        /// </summary>
         [DllImport(_strlib, CallingConvention = CallingConvention.StdCall)]
-        internal static extern int umxc_getLogsPageSection(IntPtr handle, string ipaddr, string lock_uid, int page, [Out, MarshalAs(UnmanagedType.LPArray)] LOG_DATA[] retData, ref LOG_DATA_INFO retInfo);
+        internal static extern int umxc_getLogsPageSection(IntPtr handle, string ipaddr, string lock_uid, int page, IntPtr retData, ref LOG_DATA_INFO retInfo);
 
         [DllImport(_strlib, CallingConvention = CallingConvention.StdCall)]
         internal static extern int umxc_deleteLogByID(IntPtr handle, string ipaddr, string lock_uid, int id);

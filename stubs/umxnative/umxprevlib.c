@@ -6,12 +6,13 @@
  * "<default-password>" until changed), settings, camera mode, door and relay, manual operation,
  * device time and files are kept as written and read back. Serial number and firmware version come
  * from CMI_TERMINAL_SERIAL / CMI_TERMINAL_VERSION (defaults CMI0000001 and 1.2.34), as for the
- * HTTP stand-in in stubs/CMITerminal. Users, subjects, faces, logs, database and firmware upload
- * are not kept: those calls answer 501. Device calls answer HTTP codes (200/201/204, 400 bad
- * login, 401 lock not held, 404 unknown setting/file, 409 lock held by another client), local
- * switches 1. A monitor thread per handle sends the door status (type 5) while the door monitor is
- * on, and a failed heartbeat (type 44, ret 401) once the lock was taken from it, through the
- * registered EVENT_MSG callback.
+ * HTTP stand-in in stubs/CMITerminal. The user list and the logs read empty; users, subjects,
+ * faces, database and firmware upload are not kept: those calls answer 501. The terminal is also
+ * on the USB cable: a USB connection (port usb0 listed, any port named) reaches it. Device calls
+ * answer HTTP codes (200/201/204, 400 bad login, 401 lock not held, 404 unknown setting/file, 409
+ * lock held by another client), local switches 1. A monitor thread per handle sends the door
+ * status (type 5) while the door monitor is on, and a failed heartbeat (type 44, ret 401) once the
+ * lock was taken from it, through the registered EVENT_MSG callback.
  */
 #include <pthread.h>
 #include <stdio.h>
@@ -36,6 +37,7 @@ typedef struct { char cardData[126]; } CARD_DATA;
 typedef struct { int count; unsigned char HasMore; int statusCode; } LOG_DATA_INFO;
 typedef struct { char usb[5]; } USB_PORT;
 typedef struct { USB_PORT usb_list[10]; int count; } USB_DEVICE_LIST;
+typedef struct { int count; int hasMore; } USER_DATA_INFO;
 typedef struct { int cbSize, type, httpMethod; char address[24]; char connectionUid[256]; void *data, *retData; int ret; } EVENT_MSG;
 typedef void (*event_cb)(EVENT_MSG msg);
 
@@ -45,7 +47,7 @@ typedef struct { int index; char uuid[64]; char *file; } stored_file;
 typedef struct {
     pthread_t thread; int running, free_on_exit;
     event_cb callback;
-    int door_on, door_interval, heartbeat_on, heartbeat_interval, match_on, preview_on, tcp_preview, ssl, mode;
+    int door_on, door_interval, heartbeat_on, heartbeat_interval, match_on, preview_on, tcp_preview, ssl, mode, usb;
     char lock_uid[64]; char address[24];
 } handle_t;
 
@@ -386,6 +388,13 @@ EXPORT int umxc_deleteLogsFromTo(handle_t *h, const char *ip, const char *uid, i
 EXPORT int umxc_deleteLogs(handle_t *h, const char *ip, const char *uid) { ENTER(uid); LEAVE(200); }
 EXPORT int umxc_setVacuumService(handle_t *h, const char *ip, const char *uid) { ENTER(uid); LEAVE(200); }
 EXPORT int umxc_setVacuumServiceLog(handle_t *h, const char *ip, const char *uid) { ENTER(uid); LEAVE(200); }
+EXPORT int umxc_getUsersPageSection(handle_t *h, const char *ip, const char *uid, int page, void *users, USER_DATA_INFO *info)
+{
+    ENTER(uid);
+    info->count = 0;
+    info->hasMore = 0;
+    LEAVE(200);
+}
 EXPORT int umxc_getSubjectRecordVersion(handle_t *h, const char *ip, const char *uid, int *version) { ENTER(uid); *version = 0; LEAVE(200); }
 
 NOT_KEPT(umxc_getLogs)
@@ -393,18 +402,18 @@ NOT_KEPT(umxc_getSubject) NOT_KEPT(umxc_getSubjects) NOT_KEPT(umxc_getSubjectLis
 NOT_KEPT(umxc_updateSubject) NOT_KEPT(umxc_addSubject) NOT_KEPT(umxc_deleteSubject) NOT_KEPT(umxc_isExistIrisTemplate)
 NOT_KEPT(umxc_matchTemplate)
 NOT_KEPT(umxc_getFacesByUUID) NOT_KEPT(umxc_getFaces) NOT_KEPT(umxc_addFace) NOT_KEPT(umxc_updateFace) NOT_KEPT(umxc_deleteFace)
-NOT_KEPT(umxc_getUserList) NOT_KEPT(umxc_getUsersPageSection) NOT_KEPT(umxc_addUser) NOT_KEPT(umxc_addUserInfo)
+NOT_KEPT(umxc_getUserList) NOT_KEPT(umxc_addUser) NOT_KEPT(umxc_addUserInfo)
 NOT_KEPT(umxc_getUserInfoByUUID) NOT_KEPT(umxc_getUserInfoByCard) NOT_KEPT(umxc_getUserInfosPageSection)
 NOT_KEPT(umxc_updateUserInfo) NOT_KEPT(umxc_deleteUserInfo)
 NOT_KEPT(umxc_getUserAuthPeriod) NOT_KEPT(umxc_setUserAuthPeriod) NOT_KEPT(umxc_updateUserAuthPeriod) NOT_KEPT(umxc_deleteUserAuthPeriod)
 NOT_KEPT(umxc_uploadFW) NOT_KEPT(umxc_getDatabaseSize) NOT_KEPT(umxc_getDatabase) NOT_KEPT(umxc_setDatabase)
 
-/* No terminal pushes to a server here, and no USB terminal is attached. */
+/* No terminal pushes to a server here; the one terminal is on the USB cable too. */
 EXPORT int umxc_startServerPush(handle_t *h, int port, void *cb) { return 1; }
-EXPORT int umxc_isUsbConnected(handle_t *h) { return 0; }
-EXPORT int umxc_connectUsbDevice(handle_t *h, const char *device) { return 0; }
-EXPORT int umxc_reconnectUsbDevice(handle_t *h) { return 0; }
-EXPORT int umxc_getUsbDeviceList(USB_DEVICE_LIST *list) { list->count = 0; return 1; }
+EXPORT int umxc_isUsbConnected(handle_t *h) { return h->usb; }
+EXPORT int umxc_connectUsbDevice(handle_t *h, const char *device) { h->usb = 1; return 1; }
+EXPORT int umxc_reconnectUsbDevice(handle_t *h) { return h->usb; }
+EXPORT int umxc_getUsbDeviceList(USB_DEVICE_LIST *list) { copy(list->usb_list[0].usb, "usb0", sizeof list->usb_list[0].usb); list->count = 1; return 1; }
 EXPORT void umxc_free(void *data) { free(data); }
 
 /* Discovery: the stand-in terminal is not on the network, so a search finds nothing. */

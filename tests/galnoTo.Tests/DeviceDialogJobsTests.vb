@@ -23,11 +23,11 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     ''' <summary>A device registered in the database on a new stand-in port (the iris terminal on the stand-in's own, unless given).</summary>
-    Private Shared Function NewDevice(type As ts_devices, Optional addr As String = Nothing) As IA_Device
+    Private Shared Function NewDevice(type As ts_devices, Optional addr As String = Nothing, Optional conn As ts_connection_mode = ts_connection_mode.lan) As IA_Device
         port += 1
         If addr Is Nothing Then addr = "127.0.0.1" & If(type = ts_devices.iRIS170, ":" & If(Environment.GetEnvironmentVariable("CMI_TERMINAL_PORT"), "9980"), "")
         Dim id = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_devices (devNum, devName, devType, connType, addr, port) VALUES (@n, @name, @t, @c, @a, @p)",
-                                                    port, type.ToString, CInt(type), CInt(ts_connection_mode.lan), addr, port)
+                                                    port, type.ToString, CInt(type), CInt(conn), addr, port)
         Return TS_Device.FromID(id)
     End Function
 
@@ -222,6 +222,18 @@ Public Class DeviceDialogJobsTests
         Dim sn = AppFixture.Find(Of Label)(f, "labSN").Text
         Close(f)
         Assert.Equal(If(Environment.GetEnvironmentVariable("CMI_TERMINAL_SERIAL"), "CMI0000001"), sn)
+    End Sub
+
+    <Fact>
+    Public Sub J53_J58_an_iris_terminal_on_the_USB_cable_connects_through_the_native_client_and_downloads()
+        ' as the devices page stores it: no address off the LAN
+        Dim d = NewDevice(ts_devices.iRIS170, "", ts_connection_mode.USB_Cable)
+        Dim f = Connected(d)
+        Dim type = devices_shared.CMI_Client.ClientType
+        Dim said = Boxes(Sub() Click(f, "TermScaricaRecTutte"))
+        Close(f)
+        Assert.Equal(AlraTo.Client.ClientType.UMX_C_Wrapper, type)
+        Assert.Contains("Nuove registrazione acquisite :  0 ", said.Single())
     End Sub
 
     <Fact>

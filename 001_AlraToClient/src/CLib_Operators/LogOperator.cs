@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Drawing;
 using System.IO;
+using System.Runtime.InteropServices;
 using AlraTo.Client.Entities;
 using AlraTo.Client.Enums;
 using AlraTo.Client.Events;
@@ -188,27 +189,35 @@ namespace AlraTo.Client.CLib_Operators
             List<AlraTo.Client.Entities.Log> returnValue = new List<AlraTo.Client.Entities.Log>();
             int pageSection = 1;
 
-            LOG_DATA[] logDatas = new LOG_DATA[50];
+            int size = Marshal.SizeOf(typeof(LOG_DATA));
+            IntPtr logDatas = Marshal.AllocHGlobal(size * 50);
             LOG_DATA_INFO logDataInfo = new LOG_DATA_INFO();
 
-            do
+            try
             {
-                int result = UMXPrevLib.umxc_getLogsPageSection(
-                        PrevHandle,
-                        IPAddress,
-                        LockUID,
-                        pageSection,
-                        logDatas,
-                        ref logDataInfo);
-                _lockingConnection.HandleException(result);
-                for (int i = 0; i < logDataInfo.count; i++)
+                do
                 {
-                    returnValue.Add(ConvertLogClass(logDatas[i]));
-                }
-                // The page number advances after each copy. Without it the same page would be
-                // fetched again for as long as HasMore stays set.
-                pageSection++;
-            } while (logDataInfo.HasMore);
+                    int result = UMXPrevLib.umxc_getLogsPageSection(
+                            PrevHandle,
+                            IPAddress,
+                            LockUID,
+                            pageSection,
+                            logDatas,
+                            ref logDataInfo);
+                    _lockingConnection.HandleException(result);
+                    for (int i = 0; i < logDataInfo.count; i++)
+                    {
+                        returnValue.Add(ConvertLogClass((LOG_DATA)Marshal.PtrToStructure(logDatas + i * size, typeof(LOG_DATA))));
+                    }
+                    // The page number advances after each copy. Without it the same page would be
+                    // fetched again for as long as HasMore stays set.
+                    pageSection++;
+                } while (logDataInfo.HasMore);
+            }
+            finally
+            {
+                Marshal.FreeHGlobal(logDatas);
+            }
             return returnValue;
         }
 

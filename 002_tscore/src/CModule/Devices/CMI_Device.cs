@@ -25,9 +25,11 @@ namespace CModule.Devices
         {
             get
             {
-                if (devices_shared.CMI_Client == null)
+                // a terminal on the USB cable is reached through the native client (UMXClient_C) only
+                ClientType type = connType == ts_connection_mode.usb_cable ? ClientType.UMX_C_Wrapper : ClientType.UMX_Native;
+                if (devices_shared.CMI_Client == null || devices_shared.CMI_Client.ClientType != type)
                 {
-                    devices_shared.CMI_Client = new UMXClient();
+                    devices_shared.CMI_Client = (IUMXClient)new ClientFactory().Client(type);
                 }
                 return devices_shared.CMI_Client;
             }

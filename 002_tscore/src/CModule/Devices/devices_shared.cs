@@ -30,7 +30,7 @@ namespace CModule.Devices
         public static CKT_AV_Old AV_old;
         public static CZKEM ZK;
         public static Thread thZK;
-        public static UMXClient CMI_Client;
+        public static IUMXClient CMI_Client;
         public static TCVIOACCESS_COM CV;
 
 
