@@ -35,18 +35,18 @@ while read name class; do
   # native stand-in's callback thread): that assembly runs once more. Failed tests are not rerun.
   # Mono's unload of the tests' domain can also hang after the last test (its timer thread, aborted
   # while sorting its timers, loops for ever): a run still there a minute after "Finished:" is ended
-  # and counts as such a crash.
+  # and counts as such a crash, as does a run not done in 5 minutes (each takes under one; a device
+  # dialog's close was seen, rarely, to hang on a loaded machine).
   for try in 1 2 3; do
     : >"$out"
     (n=0; while sleep 5; do grep -q '^  Finished:' "$out" && n=$((n+5)); [ $n -ge 60 ] && exec pkill -f "^mono .*$out.xml"; done) &
     watch=$!
-    run_gui timeout 1200 mono "$runner" "$dll" -noshadow -parallel none ${class:+-class "$class"} -xml "$out.xml" </dev/null 2>&1 | tee "$out"
+    run_gui timeout 300 mono "$runner" "$dll" -noshadow -parallel none ${class:+-class "$class"} -xml "$out.xml" </dev/null 2>&1 | tee "$out"
     code=${PIPESTATUS[0]}
     kill $watch 2>/dev/null
     t=$(grep -oE 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+' "$out" | tail -1)
     [ -n "$t" ] && break
-    [ "$code" -eq 124 ] && { echo "test.sh: $name did not finish within 20 minutes"; break; }
-    echo "test.sh: $name ended without a summary (runtime crash); running it again"
+    echo "test.sh: $name ended without a summary (runtime crash or hang, exit $code); running it again"
   done
   [ "$code" -eq 0 ] || rc=1
   if [ -z "$t" ]; then failed=$((failed+1)); rc=1; continue; fi
