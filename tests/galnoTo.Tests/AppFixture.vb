@@ -52,18 +52,21 @@ Public Class AppFixture
     ''' closed. Returns what look returned (Nothing when no such dialog opened).
     ''' </summary>
     Public Shared Function OnDialog(Of T As Form)(button As Control, look As Func(Of T, Object)) As Object
-        Dim seen As Object = Nothing
+        Dim seen As Object = Nothing, shown As T = Nothing
         Using tm As New Timer With {.Interval = 100}
             AddHandler tm.Tick, Sub()
                                     Dim dlg = Application.OpenForms.OfType(Of T).FirstOrDefault()
                                     If dlg Is Nothing OrElse Not dlg.Visible Then Return
                                     tm.Stop()
+                                    shown = dlg
                                     seen = look(dlg)
                                     dlg.Close()
                                 End Sub
             tm.Start()
             Raise(button, "OnClick", EventArgs.Empty)
         End Using
+        ' a closed modal dialog is not disposed; left to the finalizer, it throws as the tests' domain unloads
+        shown?.Dispose()
         Return seen
     End Function
 
