@@ -128,6 +128,17 @@ Public Module FormWaits
         Return seen
     End Function
 
+    ''' <summary>A control and every control inside it.</summary>
+    Public Function All(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    ''' <summary>Mono's file dialog (DialogForm) is given path and its Open or Save is clicked.</summary>
+    Public Sub AnswerFileDialog(d As Form, path As String)
+        All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+        All(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
+    End Sub
+
     Public Sub WaitFor(cond As Func(Of Boolean), Optional seconds As Integer = 20)
         Dim until = Now.AddSeconds(seconds)
         Do Until cond() OrElse Now > until

@@ -46,8 +46,7 @@ Public Class OptionsJobsTests
                                                 seen.Add(d.Text)
                                                 d.DialogResult = answer
                                             Case "DialogForm"
-                                                All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                                All(d).OfType(Of Button).First(Function(b) b.Text = "&Open" OrElse b.Text = "&Save" OrElse b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                                                AnswerFileDialog(d, path)
                                         End Select
                                     Next
                                 End Sub
@@ -55,10 +54,6 @@ Public Class OptionsJobsTests
             act()
         End Using
         Return seen
-    End Function
-
-    Private Shared Function All(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
     End Function
 
     Private Shared Function Options() As galnoTo.frmOptions

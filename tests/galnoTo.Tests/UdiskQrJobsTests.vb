@@ -43,8 +43,7 @@ Public Class UdiskQrJobsTests
                                             ' Mono's box buttons carry no DialogResult: Yes/OK come first
                                             box.Controls.OfType(Of Button)().OrderBy(Function(x) x.Left).First().PerformClick()
                                         ElseIf box.GetType().Name = "DialogForm" Then
-                                            All(box).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
-                                            All(box).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Open" OrElse b.Text.Replace("&", "") = "Save").PerformClick()
+                                            AnswerFileDialog(box, file)
                                         End If
                                     Next
                                 End Sub
@@ -52,10 +51,6 @@ Public Class UdiskQrJobsTests
             act()
         End Using
         Return seen
-    End Function
-
-    Private Shared Function All(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
     End Function
 
     Private Shared Function Rows(sql As String, ParamArray p As Object()) As String

@@ -52,14 +52,10 @@ Public Class UserDeptJobsTests
     ''' <summary>Runs act; each message box it shows is read and answered, a file dialog is given path. Returns the texts shown.</summary>
     Private Shared Function Answering(answer As DialogResult, act As Action, Optional path As String = Nothing) As String
         Dim seen As String = ""
-        Dim All As Func(Of Control, IEnumerable(Of Control)) = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(All(x)))
         Using tm As New Timer With {.Interval = 50}
             AddHandler tm.Tick, Sub()
                                     Dim d = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible)
-                                    If d IsNot Nothing Then
-                                        All(d).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                                        All(d).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
-                                    End If
+                                    If d IsNot Nothing Then AnswerFileDialog(d, path)
                                     Dim m = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible)
                                     If m Is Nothing Then Return
                                     seen &= m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m) & "|"
