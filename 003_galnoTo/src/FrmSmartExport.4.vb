@@ -488,7 +488,7 @@ Partial Public Class FrmSmartExport
 
                 SmartExportManager.ImportFromFile(k.FileName)
             Catch ex As Exception
-                If New IO.FileInfo(k.FileName).Extension = "tss" Then
+                If New IO.FileInfo(k.FileName).Extension = ".tss" Then
                     MessageBox.Show("Il file selezionato non è uno schema compatibile Smart Export", "", MessageBoxButtons.OK,
                                     MessageBoxIcon.Exclamation)
                 Else

@@ -112,7 +112,7 @@ Partial Public Class FrmSmartExport
         For Each dr As DataRow In mysql.FillDT("SELECT tp_id, tp_name, tp_default FROM ts_export_templates ORDER BY tp_name").Rows
             Dim it As New ListViewItem(dr("tp_name").ToString)
             it.Name = dr("tp_id").ToString
-            If CInt(dr("tp_default")) = 1 Then
+            If CBool(dr("tp_default")) Then
                 it.Font = New Font(lw_templates.Font, FontStyle.Bold)
                 If id_sel = -1 Then ToSelect = it
             End If

@@ -1754,6 +1754,7 @@ Partial Class frmOptions
         Me.FlowLayoutPanel1.Controls.Add(Me.La_TimePro_scadenza)
         Me.FlowLayoutPanel1.Controls.Add(Me.La_Planner_state)
         Me.FlowLayoutPanel1.Controls.Add(Me.La_Planner_state_desc)
+        Me.FlowLayoutPanel1.SetFlowBreak(Me.La_TimePro_scadenza, True)
         Me.FlowLayoutPanel1.Location = New System.Drawing.Point(8, 8)
         Me.FlowLayoutPanel1.Size = New System.Drawing.Size(920, 80)
         Me.FlowLayoutPanel1.Name = "FlowLayoutPanel1"
@@ -1762,39 +1763,39 @@ Partial Class frmOptions
         '
         'La_Plus_state
         '
-        Me.La_Plus_state.Location = New System.Drawing.Point(8, 8)
-        Me.La_Plus_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_Plus_state.Location = New System.Drawing.Point(3, 0)
+        Me.La_Plus_state.Size = New System.Drawing.Size(20, 20)
         Me.La_Plus_state.Name = "La_Plus_state"
         Me.La_Plus_state.TabIndex = 150
         Me.La_Plus_state.Text = ""
         '
         'La_Plus_state_desc
         '
-        Me.La_Plus_state_desc.Location = New System.Drawing.Point(314, 8)
-        Me.La_Plus_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.La_Plus_state_desc.Location = New System.Drawing.Point(29, 0)
+        Me.La_Plus_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.La_Plus_state_desc.Name = "La_Plus_state_desc"
         Me.La_Plus_state_desc.TabIndex = 151
         Me.La_Plus_state_desc.Text = "TimePlus"
         '
         'La_TPro_state
         '
-        Me.La_TPro_state.Location = New System.Drawing.Point(620, 8)
-        Me.La_TPro_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_TPro_state.Location = New System.Drawing.Point(285, 0)
+        Me.La_TPro_state.Size = New System.Drawing.Size(20, 20)
         Me.La_TPro_state.Name = "La_TPro_state"
         Me.La_TPro_state.TabIndex = 152
         Me.La_TPro_state.Text = ""
         '
         'La_TPro_state_desc
         '
-        Me.La_TPro_state_desc.Location = New System.Drawing.Point(8, 34)
-        Me.La_TPro_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.La_TPro_state_desc.Location = New System.Drawing.Point(311, 0)
+        Me.La_TPro_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.La_TPro_state_desc.Name = "La_TPro_state_desc"
         Me.La_TPro_state_desc.TabIndex = 153
         Me.La_TPro_state_desc.Text = "TimePro"
         '
         'La_TimePro_scadenza
         '
-        Me.La_TimePro_scadenza.Location = New System.Drawing.Point(314, 34)
+        Me.La_TimePro_scadenza.Location = New System.Drawing.Point(567, 0)
         Me.La_TimePro_scadenza.Size = New System.Drawing.Size(300, 20)
         Me.La_TimePro_scadenza.Name = "La_TimePro_scadenza"
         Me.La_TimePro_scadenza.TabIndex = 154
@@ -1802,16 +1803,16 @@ Partial Class frmOptions
         '
         'La_Planner_state
         '
-        Me.La_Planner_state.Location = New System.Drawing.Point(620, 34)
-        Me.La_Planner_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_Planner_state.Location = New System.Drawing.Point(3, 20)
+        Me.La_Planner_state.Size = New System.Drawing.Size(20, 20)
         Me.La_Planner_state.Name = "La_Planner_state"
         Me.La_Planner_state.TabIndex = 155
         Me.La_Planner_state.Text = ""
         '
         'La_Planner_state_desc
         '
-        Me.La_Planner_state_desc.Location = New System.Drawing.Point(8, 60)
-        Me.La_Planner_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.La_Planner_state_desc.Location = New System.Drawing.Point(29, 20)
+        Me.La_Planner_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.La_Planner_state_desc.Name = "La_Planner_state_desc"
         Me.La_Planner_state_desc.TabIndex = 156
         Me.La_Planner_state_desc.Text = "Planner"
@@ -1831,39 +1832,39 @@ Partial Class frmOptions
         '
         'La_Sync_state
         '
-        Me.La_Sync_state.Location = New System.Drawing.Point(8, 8)
-        Me.La_Sync_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_Sync_state.Location = New System.Drawing.Point(3, 0)
+        Me.La_Sync_state.Size = New System.Drawing.Size(20, 20)
         Me.La_Sync_state.Name = "La_Sync_state"
         Me.La_Sync_state.TabIndex = 158
         Me.La_Sync_state.Text = ""
         '
         'La_Sync_state_desc
         '
-        Me.La_Sync_state_desc.Location = New System.Drawing.Point(314, 8)
-        Me.La_Sync_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.La_Sync_state_desc.Location = New System.Drawing.Point(29, 0)
+        Me.La_Sync_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.La_Sync_state_desc.Name = "La_Sync_state_desc"
         Me.La_Sync_state_desc.TabIndex = 159
         Me.La_Sync_state_desc.Text = "SmartSync"
         '
         'La_SyncPro_state
         '
-        Me.La_SyncPro_state.Location = New System.Drawing.Point(620, 8)
-        Me.La_SyncPro_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_SyncPro_state.Location = New System.Drawing.Point(285, 0)
+        Me.La_SyncPro_state.Size = New System.Drawing.Size(20, 20)
         Me.La_SyncPro_state.Name = "La_SyncPro_state"
         Me.La_SyncPro_state.TabIndex = 160
         Me.La_SyncPro_state.Text = ""
         '
         'La_SyncPro_state_desc
         '
-        Me.La_SyncPro_state_desc.Location = New System.Drawing.Point(8, 34)
-        Me.La_SyncPro_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.La_SyncPro_state_desc.Location = New System.Drawing.Point(311, 0)
+        Me.La_SyncPro_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.La_SyncPro_state_desc.Name = "La_SyncPro_state_desc"
         Me.La_SyncPro_state_desc.TabIndex = 161
         Me.La_SyncPro_state_desc.Text = "SmartSync Pro"
         '
         'La_SmartSync_scadenza
         '
-        Me.La_SmartSync_scadenza.Location = New System.Drawing.Point(314, 34)
+        Me.La_SmartSync_scadenza.Location = New System.Drawing.Point(567, 0)
         Me.La_SmartSync_scadenza.Size = New System.Drawing.Size(300, 20)
         Me.La_SmartSync_scadenza.Name = "La_SmartSync_scadenza"
         Me.La_SmartSync_scadenza.TabIndex = 162
@@ -1884,39 +1885,39 @@ Partial Class frmOptions
         '
         'La_SA_state
         '
-        Me.La_SA_state.Location = New System.Drawing.Point(8, 8)
-        Me.La_SA_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_SA_state.Location = New System.Drawing.Point(3, 0)
+        Me.La_SA_state.Size = New System.Drawing.Size(20, 20)
         Me.La_SA_state.Name = "La_SA_state"
         Me.La_SA_state.TabIndex = 164
         Me.La_SA_state.Text = ""
         '
         'La_SA_state_desc
         '
-        Me.La_SA_state_desc.Location = New System.Drawing.Point(314, 8)
-        Me.La_SA_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.La_SA_state_desc.Location = New System.Drawing.Point(29, 0)
+        Me.La_SA_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.La_SA_state_desc.Name = "La_SA_state_desc"
         Me.La_SA_state_desc.TabIndex = 165
         Me.La_SA_state_desc.Text = "SmartAccess"
         '
         'La_SAPro_state
         '
-        Me.La_SAPro_state.Location = New System.Drawing.Point(620, 8)
-        Me.La_SAPro_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_SAPro_state.Location = New System.Drawing.Point(285, 0)
+        Me.La_SAPro_state.Size = New System.Drawing.Size(20, 20)
         Me.La_SAPro_state.Name = "La_SAPro_state"
         Me.La_SAPro_state.TabIndex = 166
         Me.La_SAPro_state.Text = ""
         '
         'LA_SAPro_state_desc
         '
-        Me.LA_SAPro_state_desc.Location = New System.Drawing.Point(8, 34)
-        Me.LA_SAPro_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.LA_SAPro_state_desc.Location = New System.Drawing.Point(311, 0)
+        Me.LA_SAPro_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.LA_SAPro_state_desc.Name = "LA_SAPro_state_desc"
         Me.LA_SAPro_state_desc.TabIndex = 167
         Me.LA_SAPro_state_desc.Text = "SmartAccess Pro"
         '
         'La_SmartAccess_scadenza
         '
-        Me.La_SmartAccess_scadenza.Location = New System.Drawing.Point(314, 34)
+        Me.La_SmartAccess_scadenza.Location = New System.Drawing.Point(567, 0)
         Me.La_SmartAccess_scadenza.Size = New System.Drawing.Size(300, 20)
         Me.La_SmartAccess_scadenza.Name = "La_SmartAccess_scadenza"
         Me.La_SmartAccess_scadenza.TabIndex = 168
@@ -1937,39 +1938,39 @@ Partial Class frmOptions
         '
         'La_SE_state
         '
-        Me.La_SE_state.Location = New System.Drawing.Point(8, 8)
-        Me.La_SE_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_SE_state.Location = New System.Drawing.Point(3, 0)
+        Me.La_SE_state.Size = New System.Drawing.Size(20, 20)
         Me.La_SE_state.Name = "La_SE_state"
         Me.La_SE_state.TabIndex = 170
         Me.La_SE_state.Text = ""
         '
         'La_SE_state_desc
         '
-        Me.La_SE_state_desc.Location = New System.Drawing.Point(314, 8)
-        Me.La_SE_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.La_SE_state_desc.Location = New System.Drawing.Point(29, 0)
+        Me.La_SE_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.La_SE_state_desc.Name = "La_SE_state_desc"
         Me.La_SE_state_desc.TabIndex = 171
         Me.La_SE_state_desc.Text = "SmartExport"
         '
         'La_SEPro_state
         '
-        Me.La_SEPro_state.Location = New System.Drawing.Point(620, 8)
-        Me.La_SEPro_state.Size = New System.Drawing.Size(300, 20)
+        Me.La_SEPro_state.Location = New System.Drawing.Point(285, 0)
+        Me.La_SEPro_state.Size = New System.Drawing.Size(20, 20)
         Me.La_SEPro_state.Name = "La_SEPro_state"
         Me.La_SEPro_state.TabIndex = 172
         Me.La_SEPro_state.Text = ""
         '
         'La_SEPro_state_desc
         '
-        Me.La_SEPro_state_desc.Location = New System.Drawing.Point(8, 34)
-        Me.La_SEPro_state_desc.Size = New System.Drawing.Size(300, 20)
+        Me.La_SEPro_state_desc.Location = New System.Drawing.Point(311, 0)
+        Me.La_SEPro_state_desc.Size = New System.Drawing.Size(250, 20)
         Me.La_SEPro_state_desc.Name = "La_SEPro_state_desc"
         Me.La_SEPro_state_desc.TabIndex = 173
         Me.La_SEPro_state_desc.Text = "SmartExport Pro"
         '
         'La_SmartExport_scadenza
         '
-        Me.La_SmartExport_scadenza.Location = New System.Drawing.Point(314, 34)
+        Me.La_SmartExport_scadenza.Location = New System.Drawing.Point(567, 0)
         Me.La_SmartExport_scadenza.Size = New System.Drawing.Size(300, 20)
         Me.La_SmartExport_scadenza.Name = "La_SmartExport_scadenza"
         Me.La_SmartExport_scadenza.TabIndex = 174

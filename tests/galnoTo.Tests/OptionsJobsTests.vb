@@ -34,9 +34,10 @@ Public Class OptionsJobsTests
 
     ''' <summary>
     ''' Runs act while every message box or file dialog that opens is answered: a message box with
-    ''' answer, a file dialog with the file path. Returns the captions of the message boxes.
+    ''' answer, a file dialog with the file path. Returns the captions of the message boxes; texts,
+    ''' if given, gets their messages.
     ''' </summary>
-    Private Shared Function Answering(act As Action, Optional answer As DialogResult = DialogResult.OK, Optional path As String = Nothing) As List(Of String)
+    Private Shared Function Answering(act As Action, Optional answer As DialogResult = DialogResult.OK, Optional path As String = Nothing, Optional texts As List(Of String) = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Using tm As New Timer With {.Interval = 50}
             AddHandler tm.Tick, Sub()
@@ -44,6 +45,7 @@ Public Class OptionsJobsTests
                                         Select Case d.GetType().Name
                                             Case "MessageBoxForm"
                                                 seen.Add(d.Text)
+                                                texts?.Add(CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(d)))
                                                 d.DialogResult = answer
                                             Case "DialogForm"
                                                 AnswerFileDialog(d, path)
@@ -170,6 +172,11 @@ Public Class OptionsJobsTests
             Dim m = mdlComune.APP.Mods
             Dim names = {"La_Plus", "La_TPro", "La_Planner", "La_Sync", "La_SyncPro", "La_SA", "LA_SAPro", "La_SE", "La_SEPro"}.Select(Function(n) AppFixture.Find(Of Label)(f, n & "_state_desc").Text)
             Assert.Equal({m.Plus, m.TimePro, m.Planner, m.SmartSync, m.SmartSync_Pro, m.SmartAccess_Basic, m.SmartAccess_Pro, m.SmartExport, m.SmartExport_Pro}.Select(Function(x) x.ModName), names)
+            ' each mark stands on its name's row, just before it
+            For Each n In {"La_Plus", "La_TPro", "La_Planner", "La_Sync", "La_SyncPro", "La_SA", "LA_SAPro", "La_SE", "La_SEPro"}
+                Dim mark = AppFixture.Find(Of Label)(f, n.Replace("LA_", "La_") & "_state"), desc = AppFixture.Find(Of Label)(f, n & "_state_desc")
+                Assert.True(mark.Top = desc.Top AndAlso mark.Right <= desc.Left AndAlso desc.Left - mark.Right < 10, $"{n}: {mark.Bounds} {desc.Bounds}")
+            Next
         End Using
     End Sub
 
@@ -274,13 +281,26 @@ Public Class OptionsJobsTests
             Dim count = Function() CInt(ToolKit.mysql.Scalar("SELECT COUNT(*) FROM ts_export_templates"))
             Click(f, "bu_schema_save")
             Dim before = count()
+            ' set as default, the schema opens bold and selected before one first by name
+            ToolKit.mysql.Execute("INSERT INTO ts_export_templates (tp_name) VALUES ('0 primo')")
+            Click(f, "Bu_DefaultSchema")
+            Dim id = CType(AppFixture.Member(f, "SmartExport"), SmartExportManager).id_db.ToString
+            Using again As New galnoTo.FrmSmartExport
+                AppFixture.SetField(again, "ID_UserDept", -1)
+                again.Show()
+                Dim sel = AppFixture.Find(Of ListView)(again, "lw_templates").SelectedItems.Cast(Of ListViewItem).Single()
+                Assert.Equal({id, "True"}, {sel.Name, sel.Font.Bold.ToString})
+            End Using
+            ToolKit.mysql.Execute("DELETE FROM ts_export_templates WHERE tp_name = '0 primo'")
             Dim tss = Path.Combine(dir, "schema.tss"), bad = Path.Combine(dir, "bad.tss")
             Answering(Sub() Click(f, "Bu_ExportSchema"), path:=tss)
             Assert.Contains("Ore presenza periodo", File.ReadAllText(tss))
             Answering(Sub() Click(f, "Bu_ImportSchema"), path:=tss)
             Assert.Equal(before + 1, count())
             File.WriteAllText(bad, "nessuno schema")
-            Assert.Equal(1, Answering(Sub() Click(f, "Bu_ImportSchema"), path:=bad).Count)
+            Dim texts As New List(Of String)
+            Answering(Sub() Click(f, "Bu_ImportSchema"), path:=bad, texts:=texts)
+            Assert.Equal({"Il file selezionato non è uno schema compatibile Smart Export"}, texts)
             Assert.Equal(before + 1, count())
         End Using
     End Sub
