@@ -172,7 +172,8 @@ Public Class OptionsJobsTests
             Dim m = mdlComune.APP.Mods
             Dim names = {"La_Plus", "La_TPro", "La_Planner", "La_Sync", "La_SyncPro", "La_SA", "LA_SAPro", "La_SE", "La_SEPro"}.Select(Function(n) AppFixture.Find(Of Label)(f, n & "_state_desc").Text)
             Assert.Equal({m.Plus, m.TimePro, m.Planner, m.SmartSync, m.SmartSync_Pro, m.SmartAccess_Basic, m.SmartAccess_Pro, m.SmartExport, m.SmartExport_Pro}.Select(Function(x) x.ModName), names)
-            ' each mark stands on its name's row, just before it
+            ' each mark stands on its name's row, just before it, also with the expiry of a licensed TimePro shown
+            AppFixture.Find(Of Label)(f, "La_TimePro_scadenza").Visible = True
             For Each n In {"La_Plus", "La_TPro", "La_Planner", "La_Sync", "La_SyncPro", "La_SA", "LA_SAPro", "La_SE", "La_SEPro"}
                 Dim mark = AppFixture.Find(Of Label)(f, n.Replace("LA_", "La_") & "_state"), desc = AppFixture.Find(Of Label)(f, n & "_state_desc")
                 Assert.True(mark.Top = desc.Top AndAlso mark.Right <= desc.Left AndAlso desc.Left - mark.Right < 10, $"{n}: {mark.Bounds} {desc.Bounds}")
