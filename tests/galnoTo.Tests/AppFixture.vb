@@ -114,8 +114,7 @@ Public Module FormWaits
         Using tm As New Timer With {.Interval = 100}
             AddHandler tm.Tick, Sub()
                                     For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible).ToList()
-                                        Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                        seen.Add(If(fld?.GetValue(box), box.Text))
+                                        seen.Add(MessageText(box))
                                         Dim bs = box.Controls.OfType(Of Button)()
                                         ' Mono's box buttons carry no DialogResult: Yes/OK come first, No last
                                         Dim b = If(answer = DialogResult.No, bs.OrderBy(Function(x) x.Left).Last(), bs.OrderBy(Function(x) x.Left).First())
@@ -126,6 +125,11 @@ Public Module FormWaits
             act()
         End Using
         Return seen
+    End Function
+
+    ''' <summary>The message of Mono's message box (MessageBoxForm), else the form's caption.</summary>
+    Public Function MessageText(box As Form) As String
+        Return CStr(If(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)?.GetValue(box), box.Text))
     End Function
 
     ''' <summary>A control and every control inside it.</summary>

@@ -44,8 +44,7 @@ Public Class DeviceSettingsJobsTests
                                             bs.Single(Function(x) x.Text = "OK").PerformClick()
                                             Continue For
                                         End If
-                                        Dim fld = box.GetType().GetField("msgbox_text", Flags)
-                                        seen.Add(If(fld?.GetValue(box), box.Text))
+                                        seen.Add(MessageText(box))
                                         ' Mono's box buttons carry no DialogResult: Yes/OK come first, No/Cancel last
                                         Dim b = If(answer = DialogResult.No, bs.OrderBy(Function(x) x.Left).Last(), bs.OrderBy(Function(x) x.Left).First())
                                         b.PerformClick()

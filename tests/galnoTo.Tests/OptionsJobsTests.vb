@@ -45,7 +45,7 @@ Public Class OptionsJobsTests
                                         Select Case d.GetType().Name
                                             Case "MessageBoxForm"
                                                 seen.Add(d.Text)
-                                                texts?.Add(CStr(d.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(d)))
+                                                texts?.Add(MessageText(d))
                                                 d.DialogResult = answer
                                             Case "DialogForm"
                                                 AnswerFileDialog(d, path)

@@ -38,8 +38,7 @@ Public Class UdiskQrJobsTests
             AddHandler tm.Tick, Sub()
                                     For Each box In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible).ToList()
                                         If box.GetType().Name = "MessageBoxForm" Then
-                                            Dim fld = box.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                            seen.Add(If(fld?.GetValue(box), box.Text))
+                                            seen.Add(MessageText(box))
                                             ' Mono's box buttons carry no DialogResult: Yes/OK come first
                                             box.Controls.OfType(Of Button)().OrderBy(Function(x) x.Left).First().PerformClick()
                                         ElseIf box.GetType().Name = "DialogForm" Then

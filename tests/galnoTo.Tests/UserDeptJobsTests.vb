@@ -58,7 +58,7 @@ Public Class UserDeptJobsTests
                                     If d IsNot Nothing Then AnswerFileDialog(d, path)
                                     Dim m = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = "MessageBoxForm" AndAlso x.Visible)
                                     If m Is Nothing Then Return
-                                    seen &= m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m) & "|"
+                                    seen &= MessageText(m) & "|"
                                     m.DialogResult = answer
                                 End Sub
             tm.Start()
