@@ -66,7 +66,7 @@ namespace AlraTo.Client
                 ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12;
                 ServicePointManager.ServerCertificateValidationCallback = delegate (object sender, X509Certificate certificate, X509Chain chain, SslPolicyErrors sslPolicyErrors)
                 {
-                    if (certificate.Subject == "E=sales@device-vendor.example, CN=\"Device Vendor Co., Ltd.\", O=\"Device Vendor Co., Ltd.\", L=Sample-si, S=Sample-do, C=KR")
+                    if (sslPolicyErrors == SslPolicyErrors.None || certificate.Subject == "E=sales@device-vendor.example, CN=\"Device Vendor Co., Ltd.\", O=\"Device Vendor Co., Ltd.\", L=Sample-si, S=Sample-do, C=KR")
                     {
                         return true;
                     }
