@@ -78,13 +78,19 @@ namespace AlraTo.Client.CLib_Operators
                        
             // Counts whole seconds with one-second sleeps. The check is strictly greater, so a
             // 3-second timeout fires after about 4 seconds.
-            while (this.IsRunTimeout)
+            while (this.IsRunTimeout && this.TimeoutThread == Thread.CurrentThread)
             {
                 if (second > timeOut)
                 {
                     // This runs on the timeout thread, so StopReadCard, and then the event
                     // handler, are called off the caller's thread.
-                    this.StopReadCard();
+                    try
+                    {
+                        this.StopReadCard();
+                    }
+                    catch (Exception)
+                    {
+                    }
 
                     // Call event handler to notice the caller thread
                     if (this.onCardReadTimedOut != null)
