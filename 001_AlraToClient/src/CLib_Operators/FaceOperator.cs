@@ -78,12 +78,12 @@ namespace AlraTo.Client.CLib_Operators
             faceData.faceRoll = face.FaceRoll;
             faceData.faceScore = face.FaceScore;
             faceData.faceLEDState = face.FaceLEDState;
-            if (face.EnrolFaceFeature != null && face.EnrolFaceFeature != null)
+            if (face.EnrolFaceFeature != null && face.EnrolFaceFeature.FaceFeature != null)
             {
-                // The feature buffer is always 8193 bytes, and BlockCopy throws ArgumentException
-                // if the source array is shorter.
+                // The feature buffer is always 8193 bytes; a shorter source feature leaves the
+                // remaining bytes zero.
                 faceData.faceFeature = new byte[8193];
-                System.Buffer.BlockCopy(face.EnrolFaceFeature.FaceFeature, 0, faceData.faceFeature, 0, 8193);
+                System.Buffer.BlockCopy(face.EnrolFaceFeature.FaceFeature, 0, faceData.faceFeature, 0, System.Math.Min(face.EnrolFaceFeature.FaceFeature.Length, 8193));
             }
 
             return faceData;
