@@ -149,8 +149,8 @@ namespace AlraTo.Client.CLib_Operators
         }
 
         /// <summary>
-        /// The buffer is fixed at 50 entries, and only logDataInfo.count of them are read. A count
-        /// above 50 would index past the array, so callers should keep count within that size.
+        /// The buffer holds at least 50 entries and grows to count when more are requested, and
+        /// only logDataInfo.count of them are read.
         /// </summary>
         public List<AlraTo.Client.Entities.Log> GetLatestLogs(int count)
         {
@@ -158,7 +158,7 @@ namespace AlraTo.Client.CLib_Operators
 
             List<AlraTo.Client.Entities.Log> returnValue = new List<AlraTo.Client.Entities.Log>();
 
-            LOG_DATA[] logDatas = new LOG_DATA[50];
+            LOG_DATA[] logDatas = new LOG_DATA[Math.Max(count, 50)];
             LOG_DATA_INFO logDataInfo;
             logDataInfo = new LOG_DATA_INFO();
 
@@ -170,7 +170,7 @@ namespace AlraTo.Client.CLib_Operators
                 logDatas,
                 ref logDataInfo);
             _lockingConnection.HandleException(result);
-            for (int i = 0; i < logDataInfo.count; i++)
+            for (int i = 0; i < logDataInfo.count && i < logDatas.Length; i++)
             {
                 returnValue.Add(ConvertLogClass(logDatas[i]));
             }
@@ -444,13 +444,12 @@ namespace AlraTo.Client.CLib_Operators
         }
 
         /// <summary>
-        /// Turns a pushed log record into events. Nothing is raised, not even device events, unless
-        /// a match-log subscriber exists, because this method returns early when onMatchLogHandler
-        /// is null.
+        /// Turns a pushed log record into events. Nothing is raised when no handler of any kind is
+        /// subscribed, because this method returns early in that case.
         /// </summary>
         public void ReceivedLogData(LOG_DATA log)
         {
-            if (onMatchLogHandler == null)
+            if (onMatchLogHandler == null && onAccessEventLogHandler == null && onDeviceEventLogHandler == null)
             {
                 return;
             }
@@ -520,7 +519,10 @@ namespace AlraTo.Client.CLib_Operators
                     // cleared.
                     matchLogEventArgs.SubjectUID = null;
                 }
-                onMatchLogHandler(matchLogEventArgs);
+                if (onMatchLogHandler != null)
+                {
+                    onMatchLogHandler(matchLogEventArgs);
+                }
             }
             else
             {
@@ -614,7 +616,10 @@ namespace AlraTo.Client.CLib_Operators
                 byte[] bmpByteArray = System.Convert.FromBase64String(data.imageData);
                 using (MemoryStream msBmp = new MemoryStream(bmpByteArray))
                 {
-                    returnValue.MatchedFaceImage = Image.FromStream(msBmp);
+                    using (Image streamImage = Image.FromStream(msBmp))
+                    {
+                        returnValue.MatchedFaceImage = new Bitmap(streamImage);
+                    }
                 }
             }
             return returnValue;
