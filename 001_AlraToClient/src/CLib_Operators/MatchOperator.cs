@@ -84,10 +84,9 @@ namespace AlraTo.Client.CLib_Operators
                 // The raw bytes are kept next to the decoded Image, so callers can read the
                 // original bitmap bytes.
                 matchDataEventArgs.LeftEye8bitBmpByteArray = Convert.FromBase64String(leftEyeString);
-                using (MemoryStream bitmap = new MemoryStream(matchDataEventArgs.LeftEye8bitBmpByteArray))
-                {
-                    matchDataEventArgs.LeftEye = Image.FromStream(bitmap);
-                }
+                // Image.FromStream needs its stream open for the life of the image, so none of
+                // these streams is disposed.
+                matchDataEventArgs.LeftEye = Image.FromStream(new MemoryStream(matchDataEventArgs.LeftEye8bitBmpByteArray));
                 // Quality metrics are attached only when the eye image is present, so an absent
                 // eye leaves the metrics null.
                 matchDataEventArgs.LeftEyeImageQualityMetrics = new ImageQualityMetrics(
@@ -100,10 +99,7 @@ namespace AlraTo.Client.CLib_Operators
             if (!String.IsNullOrEmpty(rightEyeString))
             {
                 matchDataEventArgs.RightEye8bitBmpByteArray = Convert.FromBase64String(rightEyeString);
-                using (MemoryStream bitmap = new MemoryStream(matchDataEventArgs.RightEye8bitBmpByteArray))
-                {
-                    matchDataEventArgs.RightEye = Image.FromStream(bitmap);
-                }
+                matchDataEventArgs.RightEye = Image.FromStream(new MemoryStream(matchDataEventArgs.RightEye8bitBmpByteArray));
                 matchDataEventArgs.RightEyeImageQualityMetrics = new ImageQualityMetrics(
                     matchData.rightEyeUsableIrisArea,
                     matchData.rightEyeQualityScore,
@@ -120,20 +116,14 @@ namespace AlraTo.Client.CLib_Operators
             if (!String.IsNullOrEmpty(irisOffFaceString))
             {
                 matchDataEventArgs.IrisOffFace24bitBmpByteArray = Convert.FromBase64String(irisOffFaceString);
-                using (MemoryStream bitmap = new MemoryStream(matchDataEventArgs.IrisOffFace24bitBmpByteArray))
-                {
-                    matchDataEventArgs.IrisOffFace = Image.FromStream(bitmap);
-                }
+                matchDataEventArgs.IrisOffFace = Image.FromStream(new MemoryStream(matchDataEventArgs.IrisOffFace24bitBmpByteArray));
             }
 
             String farOffFaceString = UMXUtil.GetString(matchData.farOffFace);
             if (!String.IsNullOrEmpty(farOffFaceString))
             {
                 matchDataEventArgs.FarOffFace24bitBmpByteArray = Convert.FromBase64String(farOffFaceString);
-                using (MemoryStream bitmap = new MemoryStream(matchDataEventArgs.FarOffFace24bitBmpByteArray))
-                {
-                    matchDataEventArgs.FarOffFace = Image.FromStream(bitmap);
-                }
+                matchDataEventArgs.FarOffFace = Image.FromStream(new MemoryStream(matchDataEventArgs.FarOffFace24bitBmpByteArray));
                 // Feature info and the feature itself are set only when the matching face image
                 // exists. The same rule holds for all four face captures.
                 matchDataEventArgs.FarOffFaceFeatureInfo = new FaceFeatureInfo(
@@ -152,10 +142,7 @@ namespace AlraTo.Client.CLib_Operators
             if (!String.IsNullOrEmpty(farOnFaceString))
             {
                 matchDataEventArgs.FarOnFace8bitBmpByteArray = Convert.FromBase64String(farOnFaceString);
-                using (MemoryStream bitmap = new MemoryStream(matchDataEventArgs.FarOnFace8bitBmpByteArray))
-                {
-                    matchDataEventArgs.FarOnFace = Image.FromStream(bitmap);
-                }
+                matchDataEventArgs.FarOnFace = Image.FromStream(new MemoryStream(matchDataEventArgs.FarOnFace8bitBmpByteArray));
                 matchDataEventArgs.FarOnFaceFeatureInfo = new FaceFeatureInfo(
                     matchData.farOnFaceEyeWidth,
                     matchData.farOnFaceFeatureSize,
@@ -172,10 +159,7 @@ namespace AlraTo.Client.CLib_Operators
             if (!String.IsNullOrEmpty(nearOffFaceString))
             {
                 matchDataEventArgs.NearOffFace24bitBmpByteArray = Convert.FromBase64String(nearOffFaceString);
-                using (MemoryStream bitmap = new MemoryStream(matchDataEventArgs.NearOffFace24bitBmpByteArray))
-                {
-                    matchDataEventArgs.NearOffFace = Image.FromStream(bitmap);
-                }
+                matchDataEventArgs.NearOffFace = Image.FromStream(new MemoryStream(matchDataEventArgs.NearOffFace24bitBmpByteArray));
                 matchDataEventArgs.NearOffFaceFeatureInfo = new FaceFeatureInfo(
                     matchData.nearOffFaceEyeWidth,
                     matchData.nearOffFaceFeatureSize,
@@ -192,10 +176,7 @@ namespace AlraTo.Client.CLib_Operators
             if (!String.IsNullOrEmpty(nearOnFaceString))
             {
                 matchDataEventArgs.NearOnFace8bitBmpByteArray = Convert.FromBase64String(nearOnFaceString);
-                using (MemoryStream bitmap = new MemoryStream(matchDataEventArgs.NearOnFace8bitBmpByteArray))
-                {
-                    matchDataEventArgs.NearOnFace = Image.FromStream(bitmap);
-                }
+                matchDataEventArgs.NearOnFace = Image.FromStream(new MemoryStream(matchDataEventArgs.NearOnFace8bitBmpByteArray));
                 matchDataEventArgs.NearOnFaceFeatureInfo = new FaceFeatureInfo(
                     matchData.nearOnFaceEyeWidth,
                     matchData.nearOnFaceFeatureSize,
