@@ -445,10 +445,9 @@ namespace AlraTo.Client.CLib_Operators
             {
                 // A face with no feature leaves faceFeature null.
                 faceData.faceFeature = new byte[8193];
-                // Exactly 8193 bytes are copied, so a source feature shorter than 8193 bytes makes
-                // BlockCopy throw ArgumentException.
+                // Up to 8193 bytes are copied. A shorter source feature leaves the remaining bytes zero.
                 System.Buffer.BlockCopy(face.EnrolFaceFeature.FaceFeature, 0, faceData.faceFeature, 0,
-                                        8193);
+                                        System.Math.Min(face.EnrolFaceFeature.FaceFeature.Length, 8193));
             }
 
             return faceData;
