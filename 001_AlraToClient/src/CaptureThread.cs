@@ -362,13 +362,9 @@ namespace AlraTo.Client
 
             try
             {
-                using (MemoryStream ms = new MemoryStream(arr))
-                {
-                    // Image.FromStream needs its stream kept open for the life of the image. Here
-                    // the stream is disposed on return, so the image is used after its source
-                    // stream is closed.
-                    return Image.FromStream(ms);
-                }
+                // Image.FromStream needs its stream kept open for the life of the image, so
+                // the stream is not disposed here and stays with the image.
+                return Image.FromStream(new MemoryStream(arr));
             }
             catch
             {
@@ -412,7 +408,7 @@ namespace AlraTo.Client
                 if (_imageData) _captureCompletedEventArgs.CaptureData.RightEye = generateImageFromByteArr(tmp);
                 _captureCompletedEventArgs.CaptureData.RightEyeImageQualityMetrics = new ImageQualityMetrics(
                     biometricData.RightEyeUsableIrisArea, biometricData.RightEyeQualityScore, biometricData.RightEyeQualityOk);
-                _captureCompletedEventArgs.CaptureData.RightEyeDuplicateUUID = biometricData.LeftEyeDuplicateUUID;
+                _captureCompletedEventArgs.CaptureData.RightEyeDuplicateUUID = biometricData.RightEyeDuplicateUUID;
             }
 
             _captureCompletedEventArgs.CaptureData.EnrolTemplate = CreateEnrolTemplate(
