@@ -63,9 +63,8 @@ namespace AlraTo.Client
                     while (!worker.CancellationPending)
                     {
                         byte[] file_data;
-                        // Any remainder smaller than a full chunk, including zero, makes this the
-                        // final send.
-                        if ((fileSize - readContLength) >= REST_UPLOAD_BUFFER_SIZE)
+                        // A remainder of at most one chunk makes this the final send.
+                        if ((fileSize - readContLength) > REST_UPLOAD_BUFFER_SIZE)
                         {
                             bytes_to_read = REST_UPLOAD_BUFFER_SIZE;
                             // ****** IMPORTANT: must re-create the buffer !!! ******
@@ -102,7 +101,7 @@ namespace AlraTo.Client
                             readContLength = readContLength + REST_UPLOAD_BUFFER_SIZE;
                             // fileSize / 100 is integer division; for example 1000000 / 100 =
                             // 10000, so after one chunk 786432 / 10000 = 78 percent.
-                            int progressBarReadStatus = readContLength / (fileSize / 100);
+                            int progressBarReadStatus = fileSize < 100 ? 100 : readContLength / (fileSize / 100);
                             ProgressStatusEvent(progressBarReadStatus > 100 ? 100 : progressBarReadStatus);
 
                             if (notTheLast == false)
@@ -126,6 +125,10 @@ namespace AlraTo.Client
 
                             // A short pause between chunk sends.
                             Thread.Sleep(10);
+                        }
+                        else if (!notTheLast)
+                        {
+                            break;
                         }
                     }
                 }
