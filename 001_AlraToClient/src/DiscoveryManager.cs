@@ -80,7 +80,6 @@ namespace AlraTo.Client
                     // listening goes on.
                     if (bytes.Length != System.Runtime.InteropServices.Marshal.SizeOf(typeof(DISCOVERY_MSG)))
                     {
-                        StartListening();
                         return;
                     }
 
@@ -92,7 +91,6 @@ namespace AlraTo.Client
                        _searchDevice.Add(recvMsg.ip);
                        OnReceiveMessage(ConvertToDiscoveryMessage(recvMsg));
                     }
-                    StartListening();
                 }
             }
             catch (SocketException e)
@@ -102,6 +100,20 @@ namespace AlraTo.Client
             catch (Exception e)
             {
                 Trace.WriteLine(string.Format("Exception : {0}", e.Message));
+            }
+            finally
+            {
+                try
+                {
+                    if (udp != null)
+                    {
+                        StartListening();
+                    }
+                }
+                catch (Exception ex)
+                {
+                    Trace.WriteLine(string.Format("Exception : {0}", ex.Message));
+                }
             }
         }
 
