@@ -64,8 +64,8 @@ namespace AlraTo.Client
                     while (!worker.CancellationPending)
                     {
                         byte[] file_data;
-                        // A remainder below one chunk, including zero, marks the final send.
-                        if ((fileSize - readContLength) >= REST_UPLOAD_BUFFER_SIZE)
+                        // A remainder of at most one chunk marks the final send.
+                        if ((fileSize - readContLength) > REST_UPLOAD_BUFFER_SIZE)
                         {
                             bytes_to_read = REST_UPLOAD_BUFFER_SIZE;
                             // ****** IMPORTANT: must re-create the buffer !!! ******
@@ -117,7 +117,7 @@ namespace AlraTo.Client
                             readContLength = readContLength + REST_UPLOAD_BUFFER_SIZE;
                             // Unlike the database upload this value is not clamped, so the final
                             // report can exceed 100 before the explicit 100 below.
-                            int progressBarReadStatus = readContLength / (fileSize / 100);
+                            int progressBarReadStatus = fileSize < 100 ? 100 : readContLength / (fileSize / 100);
                             ProgressStatusEvent(progressBarReadStatus);
                             
 
@@ -140,6 +140,10 @@ namespace AlraTo.Client
                             }
 
                             Thread.Sleep(10);
+                        }
+                        else if (!notTheLast)
+                        {
+                            break;
                         }
                     }
                 }
