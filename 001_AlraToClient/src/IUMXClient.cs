@@ -731,7 +731,7 @@ namespace AlraTo.Client
     internal struct USER_DATA_COLLECTION
     {
         [System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst = 50)]
-        public USER_SIMPLE_DATA users;
+        public USER_SIMPLE_DATA[] users;
         public int count;
     }
 
