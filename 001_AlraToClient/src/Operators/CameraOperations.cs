@@ -198,9 +198,8 @@ namespace AlraTo.Client.Operators
             faceData.FaceRoll = face.FaceRoll;
             faceData.FaceScore = face.FaceScore;
 
-            // Both sides of this check test the same reference. FaceLEDState is not copied here,
-            // unlike in FaceOperations.ConvertFace.
-            if (face.EnrolFaceFeature != null && face.EnrolFaceFeature != null)
+            // FaceLEDState is not copied here, unlike in FaceOperations.ConvertFace.
+            if (face.EnrolFaceFeature != null && face.EnrolFaceFeature.FaceFeature != null)
             {
                 faceData.FaceFeature = Convert.ToBase64String(face.EnrolFaceFeature.FaceFeature);
             }
@@ -237,9 +236,9 @@ namespace AlraTo.Client.Operators
 
                 CameraControlResponseData result = _emaLockingConnection.Client.CaptureWideViewImage(_emaLockingConnection.LockUID);
 
-                // Returns true only when Success is true and the status is anything other than
-                // "Started capture". Every other case gives false.
-                if (result.Status != "Started capture" && result.Success == true)
+                // Returns true only when Success is true and the status is "Started capture".
+                // Every other case gives false.
+                if (result.Status == "Started capture" && result.Success == true)
                 {
                     return true;
                 }
@@ -296,24 +295,27 @@ namespace AlraTo.Client.Operators
                     if (previewData.LeftEye.Length != 0)
                     {
                         using (MemoryStream ms = new MemoryStream(Convert.FromBase64String(previewData.LeftEye)))
+                        using (Image img = Image.FromStream(ms))
                         {
-                            preview.LeftEye = Image.FromStream(ms);
+                            preview.LeftEye = new Bitmap(img);
                         }
                     }
 
                     if (previewData.RightEye.Length != 0)
                     {
                         using (MemoryStream ms = new MemoryStream(Convert.FromBase64String(previewData.RightEye)))
+                        using (Image img = Image.FromStream(ms))
                         {
-                            preview.RightEye = Image.FromStream(ms);
+                            preview.RightEye = new Bitmap(img);
                         }
                     }
 
                     if (previewData.FaceImage.Length != 0)
                     {
                         using (MemoryStream ms = new MemoryStream(Convert.FromBase64String(previewData.FaceImage)))
+                        using (Image img = Image.FromStream(ms))
                         {
-                            preview.FaceImage = Image.FromStream(ms);
+                            preview.FaceImage = new Bitmap(img);
                         }
                     }
 
@@ -377,16 +379,18 @@ namespace AlraTo.Client.Operators
                         // decoded twice.
                         preview.FaceOff24bitBmpByteArray = Convert.FromBase64String(selectedFaceCaptureData.FaceOff);
                         using (MemoryStream ms = new MemoryStream(Convert.FromBase64String(selectedFaceCaptureData.FaceOff)))
+                        using (Image img = Image.FromStream(ms))
                         {
-                            preview.FaceOff = Image.FromStream(ms);
+                            preview.FaceOff = new Bitmap(img);
                         }
                     }
 
                     if (selectedFaceCaptureData.FaceOn.Length != 0)
                     {
                         using (MemoryStream ms = new MemoryStream(Convert.FromBase64String(selectedFaceCaptureData.FaceOn)))
+                        using (Image img = Image.FromStream(ms))
                         {
-                            preview.FaceOn = Image.FromStream(ms);
+                            preview.FaceOn = new Bitmap(img);
                         }
                     }
                 }
