@@ -209,7 +209,7 @@ namespace AlraTo.Client.Operators
             faceData.FaceScore = face.FaceScore;
             faceData.FaceLEDState = face.FaceLEDState;
 
-            if (face.EnrolFaceFeature != null && face.EnrolFaceFeature != null)
+            if (face.EnrolFaceFeature != null && face.EnrolFaceFeature.FaceFeature != null)
             {
                 faceData.FaceFeature = Convert.ToBase64String(face.EnrolFaceFeature.FaceFeature);
             }
