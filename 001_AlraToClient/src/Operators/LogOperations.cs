@@ -405,10 +405,8 @@ namespace AlraTo.Client.Operators
 				// not fail the whole log list.
 				try
 				{
-					using (MemoryStream stream = new MemoryStream(Convert.FromBase64String(logEntry.MatchedFaceImage)))
-					{
-						log.MatchedFaceImage = Image.FromStream(stream);
-					}
+					// The stream stays open for the image's lifetime, as Image.FromStream requires.
+					log.MatchedFaceImage = Image.FromStream(new MemoryStream(Convert.FromBase64String(logEntry.MatchedFaceImage)));
 				}
 				catch (Exception)
 				{
