@@ -15,8 +15,8 @@ namespace AlraTo.Client
         /// </summary>
         internal const string _strlib = "umxPrevLib64.dll";
 
-        internal const string UMXC_USE_MODE = "Enrol";
-        internal const string UMXC_ENROL_MODE = "Slave";
+        internal const string UMXC_USE_MODE = "Slave";
+        internal const string UMXC_ENROL_MODE = "Enrol";
         internal const string UMXC_RECOG_MODE = "Recog";
 
         /// <summary>
