@@ -32,12 +32,9 @@ namespace AlraTo.Client
             {
                 return null;
             }
-            // Image.FromStream is read while the stream is still open; the returned image belongs
-            // to the caller.
-            using (var ms = new MemoryStream(arr))
-            {
-                return Image.FromStream(ms);
-            }
+            // Image.FromStream needs the stream to stay open for the image's lifetime, so it is
+            // not disposed here; the returned image belongs to the caller.
+            return Image.FromStream(new MemoryStream(arr));
         }
 
         internal static System.Drawing.Image GetImage(String base64)
@@ -48,10 +45,7 @@ namespace AlraTo.Client
             }
 
             byte[] byteEncoded = Convert.FromBase64String(base64);
-            using (var ms = new MemoryStream(byteEncoded))
-            {
-                return Image.FromStream(ms);
-            }
+            return Image.FromStream(new MemoryStream(byteEncoded));
         }
 
         // Convert String to byte array
