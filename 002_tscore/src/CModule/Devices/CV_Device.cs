@@ -578,8 +578,9 @@ namespace CModule.Devices
                                 string ut_Password = ut.Password.Trim();
 
                                 if (ut_Password == "000000" || ut_Password == "888888" || ut_Password == "FFFFFF") {
-                                    pwd += ut.Password.Trim().Replace("FFFFFF", "");
+                                    pwd = "";
                                 } else {
+                                    pwd = ut_Password;
                                     foreach (char c in pwd.Reverse()) {
                                         if (c != '0') { break; }
                                         pwd = pwd.Substring(0, pwd.Length - 1);
@@ -785,7 +786,7 @@ namespace CModule.Devices
                                 sbyte v_Error = 0;
                                 // se funziona lo inserico nella lista con l'id corretto
                                 this.CV.CVMulti_UserRegistry(0, 1, ref v_Error, ref new_ut, out ret);
-                                if (ret == 0) {
+                                if ((ret == 0) && (v_Error == 0)) {
                                     EReportStatus(DeviceStatusReport.SetUsersUpdate, u.idUser);
 
                                     if (dev_index == -1) {
@@ -804,7 +805,12 @@ namespace CModule.Devices
                                         ut.HexPwd = new_hex_pwd;
                                         aggiornati++;
                                     }
+                                    ret_val.SetSuccess(u);
+                                } else {
+                                    ret_val.SetFailed(u);
                                 }
+                            } else {
+                                ret_val.SetFailed(u);
                             }
 
                         } else {
@@ -816,8 +822,6 @@ namespace CModule.Devices
                         saltati++;
                         ret_val.SetValue(u, e_device_cmd_result.incomplete);
                     }
-
-                    ret_val.SetSuccess(u);
                 }
 
                 if (!StopCommand) {
