@@ -587,11 +587,15 @@ namespace CModule.Devices
 
             #region bg behavior [free resources]
 
-            // The device is re-enabled only for interactive runs without an error. Background runs
-            // never disable it, and after an error it is left as it is.
-            if (!err_generated && !isBackground)
+            // The device is re-enabled for every interactive run, even after an error. Background
+            // runs never disable it.
+            if (!isBackground)
             {
-                ZK.EnableDevice(1, true);       //enable the device
+                try
+                {
+                    ZK.EnableDevice(1, true);       //enable the device
+                }
+                catch { }
             }
             Cursor.Current = Cursors.Default;
 
@@ -950,7 +954,8 @@ namespace CModule.Devices
 
                 #region bg behavior [free resources]
 
-                // When an exception occurs, this line is skipped and the device stays disabled.
+                // When an exception occurs, this line is skipped and the catch below re-enables the
+                // device.
                 ZK.EnableDevice(1, true);
                 #endregion
 
@@ -968,6 +973,11 @@ namespace CModule.Devices
             catch (Exception err)
             {
                 Console.WriteLine("[Ex]ZK->Upload: " + err.Message);
+                try
+                {
+                    ZK.EnableDevice(1, true);
+                }
+                catch { }
                 EReportStatus(DeviceStatusReport.Error, err.Message, Ret.CountSuccess);
             }
 
@@ -1050,6 +1060,11 @@ namespace CModule.Devices
             catch (Exception err)
             {
                 Console.WriteLine("[Ex]ZK->Delete: " + err.Message);
+                try
+                {
+                    ZK.EnableDevice(1, true);
+                }
+                catch { }
                 EReportStatus(DeviceStatusReport.Error, err.Message, Ret.CountSuccess);
             }
 
@@ -1107,6 +1122,7 @@ namespace CModule.Devices
                     _r.AddRange(GetBiometricData(UserID));
                 }
             }
+            ZK.EnableDevice(1, true);
             return _r;
         }
 
