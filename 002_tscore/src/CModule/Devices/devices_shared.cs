@@ -304,12 +304,12 @@ namespace CModule.Devices
             {
                 for (int i = 0; i < users.Count; i++)
                 {
-                    // Duplicate user ids keep only the first; drows keeps the index in users,
-                    // which matches the index in rows only while no duplicate came earlier.
+                    // Duplicate user ids keep only the first; drows keeps the index of the
+                    // user's row in rows.
                     if (!this.drows.ContainsKey(users[i].idUser))
                     {
                         this.rows.Add(new device_cmd_result_row(command, users[i].idUser));
-                        this.drows.Add(users[i].idUser, i);
+                        this.drows.Add(users[i].idUser, this.rows.Count - 1);
                     }
                 }
             }
