@@ -45,8 +45,9 @@ namespace tscore
         public void FillTree(MySqlConnection cn, ref List<IA_Device> Devices)
         {
             // Clears the index before rebuilding, so old TreeNode links are not kept. TopNodes is
-            // not cleared, so calling this again adds another root.
+            // cleared too, so calling this again replaces the root.
             ClearIndex();
+            this.TopNodes.Clear();
 
             var areas = new List<TS_Area>();
 
