@@ -195,34 +195,43 @@ namespace tscore
         /// </summary>
         public void GetAssociations(MySqlConnection cn, int layer = 0)
         {
-            AuthUsers.Clear();
-            AuthDepartments.Clear();
-            ExclUsers.Clear();
-            ExclDepartments.Clear();
-
-            // Clears only a freshly built temporary list, so it has no effect on the node.
-            AuthItems.Clear();
-
-            var Data = ToolKit.mysql.FillDT(cn, "SELECT * FROM ts_areadev_associations WHERE ada_areadev_id = @id AND ada_areadev_type = @type;", new object[] { id, object_type });
-
-            foreach (System.Data.DataRow r in Data.Rows)
+            bool wasLoading = IsLoading;
+            IsLoading = true;
+            try
             {
-                // Null target type or id becomes -1; rows with an unknown type are skipped, but a
-                // null id with a known type is still added as -1.
-                var AssocType = ToolKit.common.IsDBNullOrNothing(r["ada_target_type"]) ? -1 : r.Field<int>("ada_target_type");
-                var aID = ToolKit.common.IsDBNullOrNothing(r["ada_target_id"]) ? -1 : r.Field<int>("ada_target_id");
+                AuthUsers.Clear();
+                AuthDepartments.Clear();
+                ExclUsers.Clear();
+                ExclDepartments.Clear();
 
-                switch (AssocType)
+                // Clears only a freshly built temporary list, so it has no effect on the node.
+                AuthItems.Clear();
+
+                var Data = ToolKit.mysql.FillDT(cn, "SELECT * FROM ts_areadev_associations WHERE ada_areadev_id = @id AND ada_areadev_type = @type;", new object[] { id, object_type });
+
+                foreach (System.Data.DataRow r in Data.Rows)
                 {
-                    case (int) AssociationType.User: AuthUsers.Add(aID); break;
-                    case (int)AssociationType.Department: AuthDepartments.Add(aID); break;
-                    case (int)AssociationType.ExclUser: ExclUsers.Add(aID); break;
-                    case (int)AssociationType.ExclDepartment: ExclDepartments.Add(aID); break;
-                    default: break;
-                }
-            }
+                    // Null target type or id becomes -1; rows with an unknown type are skipped, but a
+                    // null id with a known type is still added as -1.
+                    var AssocType = ToolKit.common.IsDBNullOrNothing(r["ada_target_type"]) ? -1 : r.Field<int>("ada_target_type");
+                    var aID = ToolKit.common.IsDBNullOrNothing(r["ada_target_id"]) ? -1 : r.Field<int>("ada_target_id");
 
-            _IsAssociationsChanged = false;
+                    switch (AssocType)
+                    {
+                        case (int) AssociationType.User: AuthUsers.Add(aID); break;
+                        case (int)AssociationType.Department: AuthDepartments.Add(aID); break;
+                        case (int)AssociationType.ExclUser: ExclUsers.Add(aID); break;
+                        case (int)AssociationType.ExclDepartment: ExclDepartments.Add(aID); break;
+                        default: break;
+                    }
+                }
+
+                _IsAssociationsChanged = false;
+            }
+            finally
+            {
+                IsLoading = wasLoading;
+            }
         }
     }
 
