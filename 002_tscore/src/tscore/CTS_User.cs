@@ -229,16 +229,16 @@ namespace tscore
         /// Init user against DATABASE user ID
         /// </summary>
         /// <param name="UserID">User No.</param>
-        public CTS_User(int UserID)
+        public CTS_User(int UserID) : this()
         {
             LoadUserFromDB(UserID);
         }
 
-        public CTS_User(int UserID, bool idDB)
+        public CTS_User(int UserID, bool idDB) : this()
         {
             LoadUserFromDB(UserID, idDB);
         }
-        public CTS_User(int UserID, bool idDB, MySqlConnection cn)
+        public CTS_User(int UserID, bool idDB, MySqlConnection cn) : this()
         {
             LoadUserFromDB(UserID, idDB, cn);
         }
@@ -374,7 +374,7 @@ namespace tscore
         {
             get
             {
-                // Returns null for user number 0; UserHash then joins that null, which throws.
+                // Returns null for user number 0; UserHash then returns null as well.
                 if (this.idUser == 0)
                     return null;
 
@@ -394,7 +394,7 @@ namespace tscore
         {
             get
             {
-                var ret = string.Join("", UserHashStrings);
+                var ret = string.Join("", UserHashStrings ?? new List<string>());
                 if (string.IsNullOrWhiteSpace(ret))
                     return null;
                 // The user number is put in front of the joined fields, so the same data under a
