@@ -24,7 +24,8 @@ namespace tscore
                     isDisposed = true;
                 }
                 isExecuting = false;
-            }, null, WaitTime, Period);
+            }, null, Timeout.Infinite, Timeout.Infinite);
+            timer.Change(WaitTime, Period);
         }
         
         /// <summary>
