@@ -336,15 +336,15 @@ namespace tscore
 
             if (ExtraData.HasFlag(RecordExtraInformation.GetExtra) && !common.IsDBNullOrNothing(record_dr["ExtraID"]))
             {
-                ExtraInfo = new TS_Record_extra(record_dr.GetInt32("ExtraID"), idLog, record_dr.GetString("LogNote"), record_dr.GetBoolean("ShowNote"));
+                ExtraInfo = new TS_Record_extra(record_dr.GetInt32("ExtraID"), idLog, common.IsDBNullOrNothing(record_dr["LogNote"]) ? null : record_dr.GetString("LogNote"), record_dr.GetBoolean("ShowNote"));
             }
             if (ExtraData.HasFlag(RecordExtraInformation.GetGeo) && !common.IsDBNullOrNothing(record_dr["GeoID"]))
             {
                 GeoInfo = new ts_geoloc
                 {
-                    Accuracy = record_dr.GetString("accuracy"),
-                    Longitude = record_dr.GetString("longitude"),
-                    Latitude = record_dr.GetString("latitude"),
+                    Accuracy = common.IsDBNullOrNothing(record_dr["accuracy"]) ? null : record_dr.GetString("accuracy"),
+                    Longitude = common.IsDBNullOrNothing(record_dr["longitude"]) ? null : record_dr.GetString("longitude"),
+                    Latitude = common.IsDBNullOrNothing(record_dr["latitude"]) ? null : record_dr.GetString("latitude"),
                     id = record_dr.GetInt32("GeoID"),
                     idLog = idLog
                 };
