@@ -56,6 +56,11 @@ namespace ToolKit
             return _text;
         }
 
+        public override string ToString()
+        {
+            return _text;
+        }
+
         public ComboElement(string _Text, T _Value)
         {
             Text = _Text;
