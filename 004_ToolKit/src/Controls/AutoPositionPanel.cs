@@ -281,7 +281,7 @@ namespace ToolKit.Controls
 
 						// Each child is centred vertically on the row line through the cell
 						// centre.
-						ControlToAdd.Location = new Point(X, FirstControlPosition.Y - (ControlToAdd.Height / 2));
+						ControlToAdd.Location = new Point(Direction == FlowDirection.LeftToRight ? X : X - ControlToAdd.Width, FirstControlPosition.Y - (ControlToAdd.Height / 2));
 
 						if (Direction == FlowDirection.LeftToRight) X += ControlToAdd.Width + ChildrenPadding.Right; else X -= ControlToAdd.Width + ChildrenPadding.Left;
 					}
@@ -296,7 +296,7 @@ namespace ToolKit.Controls
 
 						Control ControlToAdd = GroupC.Controls[J];
 
-						ControlToAdd.Location = new Point(FirstControlPosition.X - (ControlToAdd.Width / 2), Y);
+						ControlToAdd.Location = new Point(FirstControlPosition.X - (ControlToAdd.Width / 2), Direction == FlowDirection.TopDown ? Y : Y - ControlToAdd.Height);
 						if (Direction == FlowDirection.TopDown) Y += ControlToAdd.Height + ChildrenPadding.Bottom; else Y -= ControlToAdd.Height + ChildrenPadding.Top;
 					}
 				}
