@@ -292,9 +292,11 @@ namespace ToolKit.Controls
 			String RawValue = textBox.Text;
 			String Writable = "";
 			Boolean Negative = false;
+			Boolean HasColon = RawValue.IndexOf(':') >= 0;
 
-			// Keeps a leading '-' and the digits, and inserts the separator before the last two
-			// characters. Input is expected in zero-padded form: "09:30" gives "09.30".
+			// Keeps a leading '-' and the digits, and inserts the separator at the ':' if there is
+			// one: "09:30" gives "09.30", "100:00" gives "100.00". Without one, the input is
+			// expected in zero-padded form and the separator goes before the last two characters.
 			for (Int32 i = 0; RawValue.Length > i; i++)
 			{
 				if (i == 0 && RawValue[i] == '-')
@@ -304,7 +306,7 @@ namespace ToolKit.Controls
 					continue;
 				}
 
-				if (Negative && i == (Digits - 1) || !Negative && i == (Digits - 2))
+				if (HasColon ? RawValue[i] == ':' : Negative && i == (Digits - 1) || !Negative && i == (Digits - 2))
 					Writable += DecimalSeparator;
 
 				if (char.IsDigit(RawValue[i]))
