@@ -44,6 +44,11 @@ namespace ToolKit.Tests
             Assert.Equal("08:15", t.Text);
             t.DownButton();
             Assert.Equal("08:00", t.Text);
+
+            // The week total (Digits 5): typed hours are read up to the ':', whatever their width.
+            var week = new TimeUpDown { Digits = 5, Maximum = 10079 };
+            week.Text = "8:00";
+            Assert.Equal("08:00", week.Text);
         }
     }
 }

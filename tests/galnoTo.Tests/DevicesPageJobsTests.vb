@@ -273,6 +273,14 @@ Public Class DevicesPageJobsTests
         Finally
             f.Dispose()
         End Try
+        ' back on the page, the area loaded with its saved associations has nothing to save
+        f = Page()
+        Try
+            SelectNode(f, "Reparto")
+            Assert.False(Ctl(Of Button)(f, "Bu_Assoc_Save").Enabled)
+        Finally
+            f.Dispose()
+        End Try
     End Sub
     ''' <summary>Runs act while step is called, every tick, with the visible device dialog or connection queue; boxes answered.</summary>
     Private Shared Sub Dialogs(act As Action, [step] As Action(Of Form))

@@ -185,6 +185,18 @@ namespace tscore.Tests
         }
 
         [Fact]
+        public void CV_users_keep_their_PIN_and_one_with_neither_card_nor_PIN_is_not_counted_as_sent()
+        {
+            IA_Device d = AddDevice(ts_devices.M3);
+            Assert.True(d.Connect(false, false));
+            bool stop = false;
+            var users = new List<CTS_User> { new CTS_User { idUser = 7, Username = "Rossi", Card = "123456", Pwd = "1234" }, new CTS_User { idUser = 8, Username = "Verdi" } };
+            Assert.Equal(1, d.SetUsers(users, ref stop).CountSuccess);
+            CTS_User back = d.GetUsers(ref stop).Single();
+            Assert.Equal(new object[] { 7, "123456", "1234" }, new object[] { back.idUser, back.Card, back.Pwd });
+        }
+
+        [Fact]
         public void Queue_actions_bring_the_device_users_in_line_with_the_enabled_users()
         {
             foreach (int n in new[] { 1, 2 })
