@@ -90,7 +90,7 @@ Public Class DeviceDialogJobsTests
     End Function
 
     <Fact>
-    Public Sub J60_device_users_dialog_sends_a_user_with_his_template_and_deletes_a_user_only_on_the_device()
+    Public Sub device_users_dialog_sends_a_user_with_his_template_and_deletes_a_user_only_on_the_device()
         PersonalInfo(True)
         Dim cancel = False
         For Each t In {ts_devices.M6, ts_devices.iRIS170}
@@ -124,7 +124,7 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     <Fact>
-    Public Sub J61_biometric_templates_are_downloaded_from_each_family_into_the_database_once_their_use_is_allowed()
+    Public Sub biometric_templates_are_downloaded_from_each_family_into_the_database_once_their_use_is_allowed()
         Dim cancel = False
         For Each t In {ts_devices.i985, ts_devices.M6, ts_devices.i955, ts_devices.M6XP, ts_devices.iRIS170}
             Dim d = NewDevice(t)
@@ -171,7 +171,7 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     <Fact>
-    Public Sub J62_AV_reset_erases_clockings_and_users_and_sets_the_defaults()
+    Public Sub AV_reset_erases_clockings_and_users_and_sets_the_defaults()
         Dim file = Path.GetTempFileName()
         IO.File.WriteAllLines(file, {"51,2020-01-02 08:00:00", "52,2020-01-02 08:01:00"})
         Environment.SetEnvironmentVariable("AV_STANDIN_RECORDS", file)
@@ -196,7 +196,7 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     <Fact>
-    Public Sub J69_enrolment_dialog_behind_the_hidden_button_puts_the_camera_in_preview_and_starts_a_capture()
+    Public Sub enrolment_dialog_behind_the_hidden_button_puts_the_camera_in_preview_and_starts_a_capture()
         Dim d = NewDevice(ts_devices.iRIS170)
         Dim f = Connected(d)
         Dim cmi = devices_shared.CMI_Client
@@ -215,7 +215,7 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     <Fact>
-    Public Sub J53_the_connected_iris_terminal_shows_its_serial()
+    Public Sub the_connected_iris_terminal_shows_its_serial()
         Dim d = NewDevice(ts_devices.iRIS170)
         Dim f = Connected(d)
         Dim sn = AppFixture.Find(Of Label)(f, "labSN").Text
@@ -224,7 +224,7 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     <Fact>
-    Public Sub J53_J58_an_iris_terminal_on_the_USB_cable_connects_through_the_native_client_and_downloads()
+    Public Sub an_iris_terminal_on_the_USB_cable_connects_through_the_native_client_and_downloads()
         ' as the devices page stores it: no address off the LAN
         Dim d = NewDevice(ts_devices.iRIS170, "", ts_connection_mode.USB_Cable)
         Dim f = Connected(d)
@@ -236,7 +236,7 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     <Fact>
-    Public Sub J68_J58_clockings_of_an_iris_terminal_set_as_a_time_clock_are_downloaded_as_entrances_and_exits()
+    Public Sub clockings_of_an_iris_terminal_set_as_a_time_clock_are_downloaded_as_entrances_and_exits()
         Dim u = Users + 7, p As Diagnostics.Process = Nothing
         ' F1 and F2 pressed at the terminal, then a clocking with no key
         Dim Log = Function(id As Integer, h As Integer, key As String) $"{{""id"":{id},""event_type"":""Recognition"",""timestamp"":""2026-01-02T{h:00}:00:00"",""user_uuid"":""{u}""{key}}}"
@@ -254,7 +254,7 @@ Public Class DeviceDialogJobsTests
     End Sub
 
     <Fact>
-    Public Sub J68_iris_terminal_is_set_as_a_time_clock_and_the_hidden_interface_and_push_set_ups_reach_it()
+    Public Sub iris_terminal_is_set_as_a_time_clock_and_the_hidden_interface_and_push_set_ups_reach_it()
         Dim d = NewDevice(ts_devices.iRIS170)
         Dim f = Connected(d)
         Dim cmi = devices_shared.CMI_Client

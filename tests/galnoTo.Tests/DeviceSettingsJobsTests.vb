@@ -97,7 +97,7 @@ Public Class DeviceSettingsJobsTests
     End Function
 
     <Fact>
-    Public Sub J63_AV_network_parameters_are_written_to_the_device_and_read_back()
+    Public Sub AV_network_parameters_are_written_to_the_device_and_read_back()
         Dim d = NewDevice(ts_devices.i910)
         Dim f = Connected(d)
         ' No at the warning opens nothing
@@ -134,7 +134,7 @@ Public Class DeviceSettingsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J64_AV_options_are_written_to_the_device_and_read_back()
+    Public Sub AV_options_are_written_to_the_device_and_read_back()
         Dim d = NewDevice(ts_devices.M6P)
         Dim f = Connected(d)
         Dim said As List(Of String) = Nothing
@@ -187,7 +187,7 @@ Public Class DeviceSettingsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J63_J64_CMI_settings_are_written_to_the_terminal_and_read_back()
+    Public Sub CMI_settings_are_written_to_the_terminal_and_read_back()
         Dim d = NewDevice(ts_devices.iRIS170)
         Dim f = Connected(d)
         FactorySettings()
@@ -228,7 +228,7 @@ Public Class DeviceSettingsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J64_CMI_settings_Ripristina_shows_the_terminal_values_again()
+    Public Sub CMI_settings_Ripristina_shows_the_terminal_values_again()
         Dim d = NewDevice(ts_devices.iRIS170)
         Dim f = Connected(d)
         FactorySettings()
@@ -245,7 +245,7 @@ Public Class DeviceSettingsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J65_access_time_zones_are_written_to_AV_CV_and_iris_devices_and_read_back()
+    Public Sub access_time_zones_are_written_to_AV_CV_and_iris_devices_and_read_back()
         Dim av = Connected(NewDevice(ts_devices.i910))
         Dim said = Boxes(Sub() Dialog(Of galnoTo.frmDevice_AV_TZ)(av, "AV_TZ",
             Sub(z)
@@ -304,7 +304,7 @@ Public Class DeviceSettingsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J66_bell_schedules_are_written_to_AV_and_ZK_devices_and_read_back()
+    Public Sub bell_schedules_are_written_to_AV_and_ZK_devices_and_read_back()
         Dim av = Connected(NewDevice(ts_devices.i910))
         Dim said = Boxes(Sub() Dialog(Of galnoTo.frmDevice_AV_bell)(av, "AV_Bell",
             Sub(b)
@@ -350,7 +350,7 @@ Public Class DeviceSettingsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J67_CV_relay_timings_admin_card_and_anti_passback_are_set_on_the_device()
+    Public Sub CV_relay_timings_admin_card_and_anti_passback_are_set_on_the_device()
         Dim d = NewDevice(ts_devices.M3)
         Dim f = Connected(d)
         Dialog(Of galnoTo.frmDevice_CV_relay)(f, "CV_SetRelè",

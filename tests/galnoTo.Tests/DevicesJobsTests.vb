@@ -42,7 +42,7 @@ Public Class DevicesJobsTests
     End Function
 
     <Fact>
-    Public Sub J58_J59_clockings_are_downloaded_from_each_family_then_cleared_on_the_device()
+    Public Sub clockings_are_downloaded_from_each_family_then_cleared_on_the_device()
         For Each t In {ts_devices.i980, ts_devices.M6P, ts_devices.i910, ts_devices.M4XP, ts_devices.M3}
             Dim d = NewDevice(t)
             Dim f = Connected(d)
@@ -63,7 +63,7 @@ Public Class DevicesJobsTests
     End Sub
 
     <Fact>
-    Public Sub J55_clockings_are_downloaded_from_all_the_devices_given()
+    Public Sub clockings_are_downloaded_from_all_the_devices_given()
         Dim devs As New List(Of IA_Device) From {NewDevice(ts_devices.i985), NewDevice(ts_devices.M6XP)}
         Using f As New galnoTo.frmDeviceSync(devs, ESyncAction.DownloadData)
             f.Show()

@@ -82,7 +82,7 @@ Public Class DevicesPageJobsTests
     End Sub
 
     <Fact>
-    Public Sub J49_areas_and_devices_are_shown_with_their_reachability()
+    Public Sub areas_and_devices_are_shown_with_their_reachability()
         Dim area = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_areas (tsa_name, tsa_parent_id) VALUES ('Magazzino', 0)")
         Dim lan = NewDevice(ts_devices.i980, area:=area)
         Dim usb = NewDevice(ts_devices.M6P, ts_connection_mode.USB_Cable)
@@ -111,7 +111,7 @@ Public Class DevicesPageJobsTests
     End Sub
 
     <Fact>
-    Public Sub J50_areas_are_created_renamed_undone_and_deleted()
+    Public Sub areas_are_created_renamed_undone_and_deleted()
         Dim f = Page()
         Try
             Click(f, "Bu_CreateSubAreas")
@@ -163,7 +163,7 @@ Public Class DevicesPageJobsTests
     End Function
 
     <Fact>
-    Public Sub J51_devices_are_registered_on_each_connection_edited_and_deleted()
+    Public Sub devices_are_registered_on_each_connection_edited_and_deleted()
         Dim before = CInt(ToolKit.mysql.Scalar("SELECT COALESCE(MAX(idDevice), 0) FROM ts_devices"))
         Dim f = Page()
         Try
@@ -227,7 +227,7 @@ Public Class DevicesPageJobsTests
     End Function
 
     <Fact>
-    Public Sub J52_users_and_departments_are_included_excluded_and_inherited_per_area_and_device()
+    Public Sub users_and_departments_are_included_excluded_and_inherited_per_area_and_device()
         Dim prod = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_depts (deptName, idUpDept) VALUES ('Produzione', 1)")
         Dim rossi = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (5201, @d, 'Rossi', 'Mario', 1)", prod)
         Dim bianchi = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_users (idUser, idDept, Name_Last, Name_First, Enabled) VALUES (5202, @d, 'Bianchi', 'Anna', 1)", prod)
@@ -301,7 +301,7 @@ Public Class DevicesPageJobsTests
     End Sub
 
     <Fact>
-    Public Sub J53_a_device_is_connected_from_the_page_retried_when_unreachable_and_disconnected()
+    Public Sub a_device_is_connected_from_the_page_retried_when_unreachable_and_disconnected()
         Dim zk = NewDevice(ts_devices.i980)
         Dim usb = NewDevice(ts_devices.i985, ts_connection_mode.USB_Cable)
         Dim f = Page()
@@ -346,7 +346,7 @@ Public Class DevicesPageJobsTests
         End Try
     End Sub
     <Fact>
-    Public Sub J51_J53_a_CV_device_registered_in_the_session_connects_at_once()
+    Public Sub a_CV_device_registered_in_the_session_connects_at_once()
         Dim f = Page()
         Dim sdk = devices_shared.CV
         devices_shared.CV = Nothing ' the program started with no CV device
@@ -377,7 +377,7 @@ Public Class DevicesPageJobsTests
     End Function
 
     <Fact>
-    Public Sub J54_the_door_is_opened_from_the_menu_on_ZK_and_AV_not_offered_on_CV()
+    Public Sub the_door_is_opened_from_the_menu_on_ZK_and_AV_not_offered_on_CV()
         Dim zk = NewDevice(ts_devices.i980)
         Dim av = NewDevice(ts_devices.M6P)
         Dim usb = NewDevice(ts_devices.i985, ts_connection_mode.USB_Cable)
@@ -420,7 +420,7 @@ Public Class DevicesPageJobsTests
     End Function
 
     <Fact>
-    Public Sub J56_users_of_an_area_are_uploaded_to_its_devices_after_the_biometric_consent()
+    Public Sub users_of_an_area_are_uploaded_to_its_devices_after_the_biometric_consent()
         ' only this test's devices take part
         ToolKit.mysql.Execute("UPDATE ts_devices SET enabled = 0")
         Dim dept = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_depts (deptName, idUpDept) VALUES ('Squadra', 1)")
@@ -480,7 +480,7 @@ Public Class DevicesPageJobsTests
         End Try
     End Sub
     <Fact>
-    Public Sub J57_SmartSync_switch_stays_closed_while_the_module_is_not_activable()
+    Public Sub SmartSync_switch_stays_closed_while_the_module_is_not_activable()
         Dim f = Page()
         Try
             Assert.False(mdlComune.APP.Mods.SmartSync.Activable)

@@ -1,7 +1,7 @@
 Imports CModule
 Imports tscore
 
-''' <summary>The profiles page, the options page and SmartExport (jobs J77-J104), run in Demo as the free trial runs them.</summary>
+''' <summary>The profiles page, the options page and SmartExport, run in Demo as the free trial runs them.</summary>
 <Collection("App")>
 Public Class OptionsJobsTests
     Implements IDisposable
@@ -70,7 +70,7 @@ Public Class OptionsJobsTests
     End Function
 
     <Fact>
-    Public Sub J77_profiles_show_the_administrator_and_refuse_saving_in_demo()
+    Public Sub profiles_show_the_administrator_and_refuse_saving_in_demo()
         Using f As New galnoTo.frmProfiles
             f.Show()
             f.popola_lw_profiles()
@@ -87,7 +87,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J78_cloud_profiles_without_SmartAccess_open_the_module_page()
+    Public Sub cloud_profiles_without_SmartAccess_open_the_module_page()
         Using f As New galnoTo.frmProfiles
             f.Show()
             Assert.NotNull(AppFixture.OnDialog(Of galnoTo.dlgProfiloCreato)(AppFixture.Find(Of Button)(f, "bu_profili_remoti"), Function(d) d))
@@ -95,7 +95,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J79_J82_a_backup_restores_into_the_same_rows()
+    Public Sub a_backup_restores_into_the_same_rows()
         Dim cs = ToolKit.mysql.ConnectionString
         ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last) VALUES (9101, 1, 'Rossi'), (9102, 1, 'Bianchi')")
         ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction) VALUES (9101, '2026-11-02 08:00', 0), (9101, '2026-11-02 17:00', 1), (9102, '2026-11-02 09:00', 0)")
@@ -120,7 +120,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J81_J84_to_J87_J99_settings_are_stored_and_read_back()
+    Public Sub settings_are_stored_and_read_back()
         Using f = Options()
             AppFixture.CallPrivate(f, "Disegna_Settings")
             AppFixture.Find(Of RadioButton)(f, "rDatabase_autoDump_off").Checked = True
@@ -146,7 +146,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J89_to_J95_module_status_shows_and_module_jobs_stay_closed_without_a_licence()
+    Public Sub module_status_shows_and_module_jobs_stay_closed_without_a_licence()
         Using f = Options()
             ' module status: TimePro shows as demo, SmartSync as not active
             Assert.Equal({"in demo", "-"}, {AppFixture.Find(Of Label)(f, "labPlus_ModuleState").Text, AppFixture.Find(Of Label)(f, "labSmartSync_ModuleState").Text})
@@ -167,7 +167,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J92_the_module_summary_names_the_modules_of_its_marks()
+    Public Sub the_module_summary_names_the_modules_of_its_marks()
         Using f = Options()
             Dim m = mdlComune.APP.Mods
             Dim names = {"La_Plus", "La_TPro", "La_Planner", "La_Sync", "La_SyncPro", "La_SA", "LA_SAPro", "La_SE", "La_SEPro"}.Select(Function(n) AppFixture.Find(Of Label)(f, n & "_state_desc").Text)
@@ -182,7 +182,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J97_work_codes_are_added_checked_and_removed()
+    Public Sub work_codes_are_added_checked_and_removed()
         Using f = Options()
             AppFixture.Find(Of TabControl)(f, "tabSettings").SelectedTab = AppFixture.Find(Of TabPage)(f, "tabOptions_workcodes")
             AppFixture.Find(Of TabControl)(f, "TC_ProjectWorkcodes").SelectedTab = AppFixture.Find(Of TabPage)(f, "TP_PWC_Workcodes")
@@ -215,7 +215,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J97_a_new_code_after_a_selected_one_takes_a_free_number()
+    Public Sub a_new_code_after_a_selected_one_takes_a_free_number()
         ToolKit.mysql.Execute("INSERT INTO ts_workcodes (WorkCode_Number, WorkCode_Title) VALUES (72, @t)", "Primo " & Tag)
         Using f = Options()
             AppFixture.Find(Of TabControl)(f, "tabSettings").SelectedTab = AppFixture.Find(Of TabPage)(f, "tabOptions_workcodes")
@@ -231,7 +231,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J96_J100_SmartExport_opens_in_demo_with_its_start_button()
+    Public Sub SmartExport_opens_in_demo_with_its_start_button()
         Using f = Options()
             Dim seen = AppFixture.OnDialog(Of galnoTo.FrmSmartExport)(AppFixture.Find(Of Button)(f, "bu_open_smartexport"), Function(d) AppFixture.Find(Of Button)(d, "Bu_Apply").Visible)
             Assert.Equal(True, seen)
@@ -239,7 +239,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J100_to_J102_an_export_schema_writes_each_user_and_his_period_hours_and_travels_as_tss()
+    Public Sub an_export_schema_writes_each_user_and_his_period_hours_and_travels_as_tss()
         Dim u = New Random().Next(100000, 999999)
         ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, idDept, Name_Last, enabled) VALUES (@u, 1, 'Rossi', 1)", u)
         ' in 08:00, out 12:00, in 13:00, out 17:30: 8 h 30 worked
@@ -307,7 +307,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J98_projects_are_created_renamed_and_deleted()
+    Public Sub projects_are_created_renamed_and_deleted()
         Using f = Options()
             AppFixture.Find(Of TabControl)(f, "tabSettings").SelectedTab = AppFixture.Find(Of TabPage)(f, "tabOptions_workcodes")
             Dim tree = AppFixture.Find(Of TreeView)(f, "Tv_ProjectSelection")
@@ -330,7 +330,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J83_J104_database_connection_and_export_logs_open()
+    Public Sub database_connection_and_export_logs_open()
         Using f = Options()
             Assert.NotNull(AppFixture.OnDialog(Of galnoTo.frmDatalink)(AppFixture.Find(Of Button)(f, "Options_Generale_dbConn"), Function(d) d))
         End Using
@@ -342,7 +342,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J83_new_connection_settings_are_saved_only_once_confirmed()
+    Public Sub new_connection_settings_are_saved_only_once_confirmed()
         Dim b As New MySql.Data.MySqlClient.MySqlConnectionStringBuilder(App.Db.ConnectionString)
         Using f = Options()
             Dim seen = Answering(Sub() AppFixture.OnDialog(Of galnoTo.frmDatalink)(AppFixture.Find(Of Button)(f, "Options_Generale_dbConn"),
@@ -362,7 +362,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J88_a_file_the_Access_provider_cannot_open_is_refused()
+    Public Sub a_file_the_Access_provider_cannot_open_is_refused()
         ' Mono has no Jet/ACE OLE DB provider, so here every file takes this path
         Dim mdb = Path.Combine(App.Root, "vecchio.mdb")
         File.WriteAllText(mdb, "non un database")
@@ -374,7 +374,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J103_a_schedule_s_time_alone_can_be_changed_and_saved()
+    Public Sub a_schedule_s_time_alone_can_be_changed_and_saved()
         Dim se As New SmartExportManager With {.SchemaName = "Turni " & Tag}
         se.Save()
         Dim s As New SmartExport_Schedule With {.name = "Orario " & Tag, .SE_id = se.id_db, .export_when_specific = #11/5/2026 08:00#}
@@ -392,7 +392,7 @@ Public Class OptionsJobsTests
     End Sub
 
     <Fact>
-    Public Sub J103_schedules_are_saved_but_run_only_with_SmartExport_Pro()
+    Public Sub schedules_are_saved_but_run_only_with_SmartExport_Pro()
         Call New SmartExportManager With {.SchemaName = "Paghe " & Tag}.Save()
         Using f As New galnoTo.FrmSmartExport
             AppFixture.SetField(f, "ID_UserDept", -1)

@@ -4,7 +4,7 @@ Imports MySql.Data.MySqlClient
 Imports tscore
 
 ''' <summary>
-''' The start-up and background jobs (J01-J11, J14, J19, J20; J105-J107 after start) through frmMain itself,
+''' The start-up and background jobs through frmMain itself,
 ''' as the program starts it: the main form's default instance is shown and its dialogs are answered as a user would.
 ''' </summary>
 <Collection("App")>
@@ -60,7 +60,7 @@ Public Class StartupJobsTests
     Private Shared Sub Answer(f As Form, psw As String)
         Select Case f.GetType().Name
             Case "frmAttiva"
-                ' a licence key the activation server refuses (J04), then the free trial (J05)
+                ' a licence key the activation server refuses, then the free trial
                 For Each k In {"tKey1", "tKey2", "tKey3"}
                     AppFixture.Find(Of TextBox)(f, k).Text = "1234"
                 Next
@@ -120,7 +120,7 @@ Public Class StartupJobsTests
             Assert.Equal("Ditta di prova", q("SELECT deptName FROM ts_depts WHERE idDept = 1"))
             Assert.Equal(CInt(mdlComune.APP.GetVersion(True)), CInt(q("SELECT MAX(Ver) FROM ts_updates WHERE Extra = 0")))
             Assert.Equal(1, CInt(q("SELECT COUNT(*) FROM ts_loginstatus WHERE Action = 1")))
-            ' the info page tells the demo licence and the version (J107); the support menu stays hidden (J105, J106)
+            ' the info page tells the demo licence and the version; the support menu stays hidden
             Dim main As Form = MyForms.GetType().GetProperty("frmMain").GetValue(MyForms)
             Assert.False(AppFixture.Find(Of Label)(main, "lSupport").Visible)
             AppFixture.Raise(AppFixture.Find(Of Label)(main, "lInfo"), "OnClick", EventArgs.Empty)

@@ -74,7 +74,7 @@ Public Class UdiskQrJobsTests
     End Function
 
     <Fact>
-    Public Sub J70_clockings_of_a_ZK_attlog_file_are_imported()
+    Public Sub clockings_of_a_ZK_attlog_file_are_imported()
         Dim d = NewDevice(ts_devices.i980)
         ' n_attlog.dat: user, time, terminal, state, verify mode, work code; a bad time is skipped, a line without CR LF never read
         Dim file = Path.Combine(Dir, "1_attlog.dat")
@@ -95,7 +95,7 @@ Public Class UdiskQrJobsTests
     End Sub
 
     <Fact>
-    Public Sub J70_clockings_of_an_AV_KQ_file_are_imported()
+    Public Sub clockings_of_an_AV_KQ_file_are_imported()
         Dim d = NewDevice(ts_devices.M6P)
         ' .KQ: record count (3 bytes), then 14 bytes a clocking: user (5), seconds from 2000-01-01 (4),
         ' backup code (1), direction (1), work code (3), all most significant byte first
@@ -131,7 +131,7 @@ Public Class UdiskQrJobsTests
     End Sub
 
     <Fact>
-    Public Sub J71_users_of_a_ZK_user_file_are_imported()
+    Public Sub users_of_a_ZK_user_file_are_imported()
         Dim d = NewDevice(ts_devices.i985)
         ' 7302 is known: his surname stays, his terminal name and card come from the file
         ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, Username, Name_Last, Card) VALUES (7302, 'old', 'Neri', '5')")
@@ -157,7 +157,7 @@ Public Class UdiskQrJobsTests
     End Sub
 
     <Fact>
-    Public Sub J72_a_ZK_user_file_is_built_from_a_file_and_the_database_users()
+    Public Sub a_ZK_user_file_is_built_from_a_file_and_the_database_users()
         ' the company department, as the first start makes it (frmAzienda)
         ToolKit.mysql.Execute("INSERT IGNORE INTO ts_depts (idDept, deptName, idUpDept) VALUES (1, 'Ditta', 0)")
         ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, Username, Name_Last, Card, Pwd, isAdmin, tzGroup) VALUES (7403, 'Gialli', 'Gialli', '777', '9', 1, 2)")
@@ -211,7 +211,7 @@ Public Class UdiskQrJobsTests
     End Function
 
     <Fact>
-    Public Sub J73_QR_cards_are_previewed_and_printed_to_PDF_with_their_title_remembered()
+    Public Sub QR_cards_are_previewed_and_printed_to_PDF_with_their_title_remembered()
         Using f = QrCards()
             Dim devs = AppFixture.Find(Of ListView)(f, "lw_devices")
             Assert.Equal("Virtual QVisio Demo Unit", devs.CheckedItems.Cast(Of ListViewItem).Single().Text)
@@ -243,7 +243,7 @@ Public Class UdiskQrJobsTests
     End Sub
 
     <Fact>
-    Public Sub J74_J75_J76_QR_mail_direct_print_and_custom_logo_stay_closed_in_the_trial()
+    Public Sub QR_mail_direct_print_and_custom_logo_stay_closed_in_the_trial()
         ' a custom logo chosen before stays unused without Plus
         ToolKit.mysql.Execute("UPDATE ts_settings SET Val1 = '1' WHERE Cod = 7")
         Assert.False(mdlComune.APP.Mods.Plus.Active)

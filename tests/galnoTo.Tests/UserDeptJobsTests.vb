@@ -105,7 +105,7 @@ Public Class UserDeptJobsTests
     End Function
 
     <Fact>
-    Public Sub J21_J22_tree_lists_departments_with_their_users_and_the_search_marks_name_or_card()
+    Public Sub tree_lists_departments_with_their_users_and_the_search_marks_name_or_card()
         Dim tv = Tree()
         Dim node = tv.Nodes.Find(Rossi.id.ToString, True).Single(Function(x) TypeOf x.Tag Is TS_User)
         Assert.Equal({"Uff" & Tag, $"Rossi{Tag} Mario [{Rossi.idUser}]"}, {node.Parent.Text, node.Text})
@@ -122,7 +122,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J21_the_presence_icons_follow_a_clocking_at_the_next_30_second_refresh()
+    Public Sub the_presence_icons_follow_a_clocking_at_the_next_30_second_refresh()
         Dim node = Tree().Nodes.Find(Rossi.id.ToString, True).Single(Function(x) TypeOf x.Tag Is TS_User)
         Dim bg = CType(AppFixture.Member(f, "bgUtenti_stato"), ComponentModel.BackgroundWorker)
         Dim Clock = Sub(action As Integer) ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction, logCode, logMode, deviceNum, valid) VALUES (@u, @t, @a, 0, 0, 0, 1)", Rossi.idUser, Now.AddSeconds(-1), action)
@@ -154,7 +154,7 @@ Public Class UserDeptJobsTests
     End Function
 
     <Fact>
-    Public Sub J38_clockings_list_shows_the_period_and_the_invalid_ones_only_when_asked()
+    Public Sub clockings_list_shows_the_period_and_the_invalid_ones_only_when_asked()
         f.SEL = Rossi
         Ctl(Of CheckBox)("Chb_Invalidato").Checked = False
         Load("bu_report_listview")
@@ -185,13 +185,13 @@ Public Class UserDeptJobsTests
     End Function
 
     <Fact>
-    Public Sub J39_the_personal_reports_total_is_the_time_worked_in_the_period()
+    Public Sub the_personal_reports_total_is_the_time_worked_in_the_period()
         ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction, logCode, logMode, deviceNum, valid) VALUES (@u, @t, 1, 0, 0, 0, 1)", Rossi.idUser, Today.AddDays(-1).AddHours(12.5))
         Assert.Equal("04:  30", Personal().DataDefinition.ParameterFields.Single(Function(p) p.Name = "TotTime").Value)
     End Sub
 
     <Fact>
-    Public Sub J44_a_clockings_note_shown_on_the_report_is_in_its_days_observations()
+    Public Sub a_clockings_note_shown_on_the_report_is_in_its_days_observations()
         ToolKit.mysql.Execute("INSERT INTO ts_records_extra (idLog, logNote, showNote) SELECT idLog, 'visita medica', 1 FROM ts_records WHERE idUser = @u AND valid = 1", Rossi.idUser)
         Personal()
         Dim day = CType(AppFixture.Member(f, "LastReportSource"), DataSet).Tables(0).Rows.Cast(Of DataRow).Single(Function(r) CDate(r("Date")) = Today.AddDays(-1))
@@ -199,7 +199,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J42_the_periodic_report_exported_to_Excel_writes_its_rows()
+    Public Sub the_periodic_report_exported_to_Excel_writes_its_rows()
         File.Copy(TestDb.RepoFile("003_galnoTo/src/My/Resources/RptPeriodico.rpt"), CModule.tsglobal.Folder.Report & "RptPeriodico.rpt", True)
         GetType(galnoTo.frmUserDept).Assembly.GetType("galnoTo.mdlCommon").GetField("frmUserDept1", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).SetValue(Nothing, f) ' as frmMain's LoadForms
         f.SEL = Rossi
@@ -222,7 +222,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J44_a_clocking_added_by_hand_is_saved_with_its_note_and_listed()
+    Public Sub a_clocking_added_by_hand_is_saved_with_its_note_and_listed()
         f.SEL = Rossi
         Load("bu_report_listview")
         Dim msg = ""
@@ -245,7 +245,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J45_J46_convert_and_invalidate_change_the_clocking_and_its_history_lists_the_versions()
+    Public Sub convert_and_invalidate_change_the_clocking_and_its_history_lists_the_versions()
         f.SEL = Rossi
         Load("bu_report_listview")
         Dim list = Ctl(Of ListView)("lPresenze"), lh = list.Handle
@@ -262,7 +262,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J23_a_new_user_is_saved_in_the_chosen_department_and_a_number_in_use_is_refused()
+    Public Sub a_new_user_is_saved_in_the_chosen_department_and_a_number_in_use_is_refused()
         Dim tv = Tree()
         tv.SelectedNode = tv.Nodes.Find(Prod.ToString, True).First(Function(n) TypeOf n.Tag Is TS_Department)
         Click("Utenti_nuovo")
@@ -280,7 +280,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J24_J25_departments_are_created_named_and_their_users_moved_or_handed_up_on_delete()
+    Public Sub departments_are_created_named_and_their_users_moved_or_handed_up_on_delete()
         Dim tv = Tree()
         tv.SelectedNode = tv.Nodes.Find(Office.ToString, True).First(Function(n) TypeOf n.Tag Is TS_Department)
         Click("rep_nuovo")
@@ -307,7 +307,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J26_J27_department_exports_list_its_users_and_who_is_in_today()
+    Public Sub department_exports_list_its_users_and_who_is_in_today()
         ToolKit.mysql.Execute("INSERT INTO ts_records (idUser, logTime, logAction, logCode, logMode, deviceNum, valid) VALUES (@u, NOW(), 0, 0, 0, 0, 1)", Bianchi.idUser)
         f.SEL = New DepartmentTree(True).Find(Function(d) d.IdDept = Office)
         Dim Sheet = Function() As String()
@@ -324,7 +324,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J28_SmartExport_launched_from_a_department_selects_it_not_the_user_of_the_same_id()
+    Public Sub SmartExport_launched_from_a_department_selects_it_not_the_user_of_the_same_id()
         ' Verdi (in the office) comes before the department of his id (under Prod) in the export's tree.
         Dim x = CInt(Scalar("SELECT GREATEST(MAX(id), (SELECT MAX(idDept) FROM ts_depts)) + 1 FROM ts_users"))
         ToolKit.mysql.Execute("INSERT INTO ts_users (id, idUser, idDept, Name_Last, enabled) VALUES (@i, @u, @d, @n, 1)", x, Rossi.idUser + 3, Office, "Verdi" & Tag)
@@ -335,7 +335,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J35_J36_the_absence_a_user_inherits_from_his_department_of_his_own_id_is_the_departments()
+    Public Sub the_absence_a_user_inherits_from_his_department_of_his_own_id_is_the_departments()
         Dim x = CInt(Scalar("SELECT GREATEST(MAX(id), (SELECT MAX(idDept) FROM ts_depts)) + 1 FROM ts_users"))
         ToolKit.mysql.Execute("INSERT INTO ts_depts (idDept, deptName, idUpDept) VALUES (@i, @n, @u)", x, "Mag" & Tag, Office)
         ToolKit.mysql.Execute("INSERT INTO ts_users (id, idUser, idDept, Name_Last, enabled) VALUES (@i, @u, @i, @n, 1)", x, Rossi.idUser + 3, "Verdi" & Tag)
@@ -349,7 +349,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J36_J37_absence_reasons_are_listed_and_an_absence_needs_its_description()
+    Public Sub absence_reasons_are_listed_and_an_absence_needs_its_description()
         Using l As New galnoTo.frmAssenze_list
             l.Show()
             AppFixture.Find(Of Button)(l, "Nuovo").PerformClick()
@@ -372,7 +372,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J34_hours_typed_in_a_timetable_segment_reach_the_segment()
+    Public Sub hours_typed_in_a_timetable_segment_reach_the_segment()
         Using frm As New Form, uc As New galnoTo.UC_TimeSegment
             frm.Controls.Add(uc)
             frm.Show()
@@ -391,7 +391,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J29_a_users_templates_are_listed_and_deleted()
+    Public Sub a_users_templates_are_listed_and_deleted()
         For i = 0 To 1
             ToolKit.mysql.Execute("INSERT INTO ts_users_bio (idUser, bioType, bioIndex, sData1) VALUES (@u, 0, @i, 'A1B2')", Rossi.idUser, i)
         Next
@@ -404,7 +404,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J47_a_clocking_with_a_position_shows_the_map_button_and_one_without_says_so()
+    Public Sub a_clocking_with_a_position_shows_the_map_button_and_one_without_says_so()
         Dim idLog = Scalar("SELECT idLog FROM ts_records WHERE idUser = @u AND valid = 1", Rossi.idUser)
         ToolKit.mysql.Execute("INSERT INTO ts_records_geoloc (idLog, latitude, longitude, accuracy) VALUES (@l, '45.46', '9.19', '20')", idLog)
         ToolKit.mysql.Execute("INSERT INTO ts_records_geoloc (idLog, latitude, longitude, accuracy) VALUES ((SELECT MAX(idLog) FROM ts_records WHERE idUser = @u AND valid = 0), '', '', '')", Rossi.idUser)
@@ -421,7 +421,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J48_custom_rounding_of_a_user_is_saved_as_his_rule()
+    Public Sub custom_rounding_of_a_user_is_saved_as_his_rule()
         Tree()
         f.SEL = Rossi
         f.GetType().GetMethod("popola_tabUtente_regole", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {Rossi})
@@ -431,7 +431,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J30_a_fingerprint_read_by_the_usb_scanner_is_saved_in_the_chosen_slot()
+    Public Sub a_fingerprint_read_by_the_usb_scanner_is_saved_in_the_chosen_slot()
         Dim scan = Path.GetTempFileName()
         File.WriteAllText(scan, String.Concat(Enumerable.Repeat("A1B2C3D4E5F60718", 64)))
         Environment.SetEnvironmentVariable("CKT_AV_BIO_SCAN", scan)
@@ -473,7 +473,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J33_a_users_plan_is_created_edited_and_deleted_over_the_inherited_one()
+    Public Sub a_users_plan_is_created_edited_and_deleted_over_the_inherited_one()
         Dim tt = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_timetables (timeName) VALUES (@n)", "Orario" & Tag)
         ToolKit.mysql.Execute("INSERT INTO ts_schedules (idTime, idDeptUser, typeDeptUser, startDate, endDate) VALUES (@t, @d, 0, @s, @e)", tt, Office, New Date(Today.Year, 1, 1), New Date(Today.Year, 12, 31))
         Tree()
@@ -511,7 +511,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J31_the_QR_card_button_needs_a_local_face_device_and_a_valid_mail_and_opens_the_cards_for_the_user()
+    Public Sub the_QR_card_button_needs_a_local_face_device_and_a_valid_mail_and_opens_the_cards_for_the_user()
         ToolKit.mysql.Execute("UPDATE ts_users SET email = IF(id = @r, 'rossi.example.com', 'anna@example.com') WHERE id IN (@r, @b)", Rossi.id, Bianchi.id)
         Dim users = New DepartmentTree(True).GetUsers(True)
         Dim mario = users.Single(Function(u) u.id = Rossi.id), anna = users.Single(Function(u) u.id = Bianchi.id)
@@ -531,7 +531,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J33_the_plans_pop_up_names_the_timetable_the_plan_was_changed_to()
+    Public Sub the_plans_pop_up_names_the_timetable_the_plan_was_changed_to()
         Dim tt = {"Giorno", "Notte"}.Select(Function(n) ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_timetables (timeName) VALUES (@n)", n & Tag)).ToArray()
         ToolKit.mysql.Execute("INSERT INTO ts_schedules (idTime, idDeptUser, typeDeptUser, startDate, endDate) VALUES (@t, @u, 1, @s, @e)", tt(0), Rossi.id, New Date(Today.Year, 1, 1), New Date(Today.Year, 12, 31))
         Tree()
@@ -552,7 +552,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J33_a_timetable_changed_from_a_plan_warns_of_the_other_users_plans_on_it()
+    Public Sub a_timetable_changed_from_a_plan_warns_of_the_other_users_plans_on_it()
         Dim tt As New TS_TimeTable With {.Name = "Turno" & Tag}
         tt.AddSegment(New TS_TimeSegment(SegmentType.TimeWithPauseSegment))
         tt.Segments(0).Days(DayOfWeek.Monday).ServiceChunk.Duration = TimeSpan.FromHours(8)
@@ -573,7 +573,7 @@ Public Class UserDeptJobsTests
     End Sub
 
     <Fact>
-    Public Sub J33_a_timetable_deleted_from_a_new_plan_is_not_saved_in_it()
+    Public Sub a_timetable_deleted_from_a_new_plan_is_not_saved_in_it()
         Dim tt = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_timetables (timeName, partialFlexAmount) VALUES (@n, 60)", "Via" & Tag)
         Tree()
         f.SEL = Rossi
