@@ -357,7 +357,6 @@ namespace CModule.Devices
                 = tsglobal.Iapp.shortcut_smartsync_clearafter;
             BGW_controller MyBackgroundWorker =
                 new BGW_controller(tsglobal.bgDownload_ZK);
-            bool err_generated = false;
             try
             {
                 int TMachineNumber = 0,
@@ -553,7 +552,6 @@ namespace CModule.Devices
             }
             catch (AccessViolationException ex)
             {
-                err_generated = true;
                 System.Console.WriteLine("dlRecord_ZK [" + addr + "] " + devicename_for_log + " eccezione generata: " + ex.Message);
                 if (!isBackground)
                 {
@@ -573,7 +571,6 @@ namespace CModule.Devices
             }
             catch (Exception ex)
             {
-                err_generated = true;
                 System.Console.WriteLine("dlRecord_ZK [" + addr + "] " + devicename_for_log + " eccezione generata: " + ex.Message);
                 if (!isBackground)
                 {
