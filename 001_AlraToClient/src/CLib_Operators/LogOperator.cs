@@ -158,7 +158,7 @@ namespace AlraTo.Client.CLib_Operators
 
             List<AlraTo.Client.Entities.Log> returnValue = new List<AlraTo.Client.Entities.Log>();
 
-            LOG_DATA[] logDatas = new LOG_DATA[Math.Max(count, 50)];
+            LOG_DATA[] logDatas = new LOG_DATA[Math.Max(count, UMXSize.UMXC_MAX_SIZE_LOG_COUNT)];
             LOG_DATA_INFO logDataInfo;
             logDataInfo = new LOG_DATA_INFO();
 
@@ -235,7 +235,7 @@ namespace AlraTo.Client.CLib_Operators
 
             int pageSection = 1;
 
-            LOG_DATA[] logDatas = new LOG_DATA[50];
+            LOG_DATA[] logDatas = new LOG_DATA[UMXSize.UMXC_MAX_SIZE_LOG_COUNT];
             LOG_DATA_INFO logDataInfo = new LOG_DATA_INFO();
 
             do
