@@ -4,8 +4,8 @@ Imports ToolKit
 
 ''' <summary>
 ''' Edits SelectedObject.AttachSums.Operations in place. Each step's NextOperation holds the symbol
-''' of that step's own type ("+", "-" or "=") while another step follows it, and is emptied when its
-''' follower is removed.
+''' of that step's own type ("+", "-" or "=") while another step follows it, and is emptied when it
+''' becomes the last step.
 ''' </summary>
 Public Class ArithmeticViewer
     Public Delegate Sub ArithmaticChangedEventHandler(sender As Object, EventArgs As ArithmaticEventArgs)
@@ -324,6 +324,7 @@ Public Class ArithmeticViewer
                     End If
                 Next
             ElseIf TypeOf Oper.Obj2_Original Is String Then
+                Tb_StaticText.Text = Oper.Obj2_Original
                 For Each ObjItem In Cb_RightObject.Items
                     If DirectCast(ObjItem, ComboElement(Of LoopType)).Value = -1 Then
                         Cb_RightObject.SelectedItem = ObjItem
@@ -385,7 +386,7 @@ Public Class ArithmeticViewer
                 lv_OperationsList.Items(lv_OperationsList.Items.Count - 1).Tag = indivConditional
             Next
             lv_OperationsList.EndUpdate()
-            If lv_OperationsList.Items.Count > OldIndex And OldIndex > 0 Then
+            If lv_OperationsList.Items.Count > OldIndex And OldIndex >= 0 Then
                 lv_OperationsList.Items(OldIndex).Selected = True
             End If
         End If
@@ -464,7 +465,7 @@ Public Class ArithmeticViewer
     Private Sub ChangeSelectedLabel()
         Lb_SelectedItem.Text = "Oggetto Selezionato: Nuovo Operazione"
         For Each listviewItem As ListViewItem In lv_OperationsList.Items
-            If AttachedToListView Then Lb_SelectedItem.Text = String.Format("Oggetto Selezionato: {0} ({1})", CurrentOperation.Name, listviewItem.Index + 1)
+            If AttachedToListView Then Lb_SelectedItem.Text = String.Format("Oggetto Selezionato: {0} ({1})", CurrentOperation.Name, OperationIndex + 1)
         Next
     End Sub
 
@@ -535,21 +536,22 @@ Public Class ArithmeticViewer
 
             End If
 
-            RefreshListView()
-            RaiseEvent EnableSave(Me, New EventArgs)
-            CurrentOperation = Nothing
-            UpdateButtonStates(ConV_ButtonState.None)
-            AttachedToListView = False
         End If
+        RefreshListView()
+        RaiseEvent EnableSave(Me, New EventArgs)
+        CurrentOperation = Nothing
+        UpdateButtonStates(ConV_ButtonState.None)
+        AttachedToListView = False
     End Sub
 
     Private Sub Bu_StateRemove()
+        If lv_OperationsList.SelectedItems.Count < 1 Then Exit Sub
         ' Anything other than No proceeds; with YesNo buttons that means Yes.
         If MessageBox.Show("Rimuovere la condizione selezionata?", "", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) <> DialogResult.No Then
-            ' The predecessor's NextOperation is cleared. Example: removing index 2 of 3 clears it
-            ' on index 1.
+            ' The predecessor's NextOperation is cleared when the removed step was the last.
+            ' Example: removing index 2 of 3 clears it on index 1.
             Dim NewIndex As Integer = lv_OperationsList.SelectedItems(0).Index - 1
-            If NewIndex >= 0 Then
+            If NewIndex >= 0 AndAlso NewIndex + 1 = SelectedObject.AttachSums.Operations.Count - 1 Then
                 SelectedObject.AttachSums.Operations(NewIndex).NextOperation = ""
             End If
             SelectedObject.AttachSums.Operations.Remove(SelectedObject.AttachSums.Operations(lv_OperationsList.SelectedItems(0).Index))
