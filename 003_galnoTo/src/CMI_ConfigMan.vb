@@ -210,7 +210,7 @@ Public Class CMI_ConfigMan
         End Get
         Set(ByVal value As Integer)
             _FalseAcceptRate = value
-            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("RecogAcceptRate"))
+            RaiseEvent PropertyChanged(Me, New PropertyChangedEventArgs("FalseAcceptRate"))
         End Set
     End Property
     Public Property MinDistance As Integer
