@@ -80,8 +80,8 @@ Public Class ConditionalViewer
 
         'Setta la lista degli operatori 
         Dim itemlist As New System.ComponentModel.BindingList(Of ToolKit.ComboElement(Of Operation))
-        ' Each operator is a single instance owned by its combo item, and choosing it makes that
-        ' instance the current operation.
+        ' Each operator is a single instance owned by its combo item, and choosing it makes a copy
+        ' of that instance the current operation.
         itemlist.Add(New ToolKit.ComboElement(Of Operation)((New OP_Equals).OperationName, New OP_Equals))
         itemlist.Add(New ToolKit.ComboElement(Of Operation)((New OP_NotEquals).OperationName, New OP_NotEquals))
         itemlist.Add(New ToolKit.ComboElement(Of Operation)((New OP_GreaterThan).OperationName, New OP_GreaterThan))
@@ -368,10 +368,17 @@ Public Class ConditionalViewer
     End Sub
     Private Sub Cb_Operator_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
         If Cb_Operator.SelectedIndex > -1 And Not IsNothing(CurrentOperation) Then
-            ' The new current operation is the instance held by the operator combo. The stored
+            ' The new current operation is a copy of the instance held by the operator combo,
+            ' keeping the connector to the next entry. The stored
             ' left and right selections are then replayed into it, so the chosen objects carry
             ' over to the new operator.
-            CurrentOperation = CType(Cb_Operator.SelectedItem, ToolKit.ComboElement(Of Operation)).Value
+            Dim PreviousOperation As Operation = CurrentOperation
+            CurrentOperation = CType(CType(Cb_Operator.SelectedItem, ToolKit.ComboElement(Of Operation)).Value.Clone, Operation)
+            CurrentOperation.NextOperation = PreviousOperation.NextOperation
+            If CurrentOperation.OperatorCount = 3 Then
+                CurrentOperation.Obj3_Original = Tb_OperatorThree.Text
+                CurrentOperation.Obj3_ItemID = -1
+            End If
             Cb_LeftProperty_SelectedIndexChanged(Cb_LeftProperty, New EventArgs)
             Cb_RightProperty_SelectedIndexChanged(Cb_RightProperty, New EventArgs)
 
@@ -431,6 +438,15 @@ Public Class ConditionalViewer
                     Exit For
                 End If
             Next
+
+            Dim isOperatorThreeValues As Boolean = (Oper.OperatorCount = 3)
+            Tb_OperatorThree.Visible = isOperatorThreeValues
+            Lb_mod.Visible = isOperatorThreeValues
+            If isOperatorThreeValues Then
+                RemoveHandler Tb_OperatorThree.TextChanged, AddressOf Tb_OperatorThree_TextChanged
+                Tb_OperatorThree.Text = CStr(Oper.Obj3_Original)
+                AddHandler Tb_OperatorThree.TextChanged, AddressOf Tb_OperatorThree_TextChanged
+            End If
 
             If TypeOf Oper.Obj_Original Is SE_Object Then
 
@@ -492,6 +508,7 @@ Public Class ConditionalViewer
 
 
             ElseIf TypeOf Oper.Obj2_Original Is String Then
+                Tb_StaticText.Text = CType(Oper.Obj2_Original, String)
                 For Each item In Cb_RightObject.Items
                     If CType(item, ToolKit.ComboElement(Of LoopType)).Value = -1 Then
                         Cb_RightObject.SelectedItem = item
@@ -582,7 +599,7 @@ Public Class ConditionalViewer
             Next
             lv_OperationsList.EndUpdate()
 
-            If lv_OperationsList.Items.Count > ItemIndex And ItemIndex > 0 Then
+            If lv_OperationsList.Items.Count > ItemIndex And ItemIndex >= 0 Then
                 lv_OperationsList.Items(ItemIndex).Selected = True
             End If
         End If
@@ -642,7 +659,7 @@ Public Class ConditionalViewer
     End Sub
     Private Sub ChangeSelectedLabel()
         Lb_SelectedItem.Text = "Oggetto Selezionato: Nuovo Operazione"
-        For Each item As ListViewItem In lv_OperationsList.Items
+        For Each item As ListViewItem In lv_OperationsList.SelectedItems
             If AttachedToListView = True Then
                 Lb_SelectedItem.Text = String.Format("Oggetto Selezionato: {0} ({1})", CurrentOperation.Name, item.Index + 1)
             End If
@@ -680,6 +697,11 @@ Public Class ConditionalViewer
                 ' The first row has no predecessor, so there is no connector to choose.
                 If lv_OperationsList.SelectedItems(0).Index > 0 Then
                     Gb_BoolOperators.Visible = True
+                    If SelectedObject.AttachConditonal.Operations.Item(lv_OperationsList.SelectedItems(0).Index - 1).NextOperation = "|" Then
+                        Rb_OR.Checked = True
+                    Else
+                        RB_And.Checked = True
+                    End If
                 Else
                     Gb_BoolOperators.Visible = False
                 End If
@@ -732,22 +754,22 @@ Public Class ConditionalViewer
                 End If
                 SelectedObject.AttachConditonal.Operations.Add(CurrentOperation.Clone)
             End If
-            RefreshListView()
-
-            RaiseEvent EnableSave(Me, New EventArgs)
-
-            CurrentOperation = Nothing
-            UpdateButtonStates(ConV_ButtonState.None)
-            AttachedToListView = False
         End If
+        RefreshListView()
+
+        RaiseEvent EnableSave(Me, New EventArgs)
+
+        CurrentOperation = Nothing
+        UpdateButtonStates(ConV_ButtonState.None)
+        AttachedToListView = False
     End Sub
     Private Sub Bu_StateRemove()
         ' With YesNo buttons, anything but No counts as confirmation.
         If MessageBox.Show("Rimuovere la condizione selezionata?", "", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> DialogResult.No Then
 
-            ' Clears the connector on the entry that pointed to the removed one.
+            ' Clears the connector on the entry that pointed to the removed one when that one was last.
             Dim SetLastOperation As Integer = lv_OperationsList.SelectedItems(0).Index - 1
-            If SetLastOperation >= 0 Then
+            If SetLastOperation >= 0 AndAlso SetLastOperation = SelectedObject.AttachConditonal.Operations.Count - 2 Then
                 SelectedObject.AttachConditonal.Operations.Item(SetLastOperation).NextOperation = ""
             End If
 
@@ -763,6 +785,10 @@ Public Class ConditionalViewer
 
             UpdateButtonStates(ConV_ButtonState.AddAfterFirst)
             RefreshListView()
+            If lv_OperationsList.SelectedItems.Count < 1 Then
+                Bu_Minus.Enabled = False
+                Bu_Modify.Enabled = False
+            End If
             ' After a removal the editor opens on a fresh equality operation that is not tied to a
             ' list row.
             CurrentOperation = New OP_Equals
