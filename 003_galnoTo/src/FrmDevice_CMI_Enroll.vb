@@ -36,9 +36,10 @@ Public Class FrmDevice_CMI_Enroll
 
                 Me.Close()
                 Exit Sub
-            ' Already in preview: returns without attaching the preview handler or drawing a first
+            ' Already in preview: attaches the preview handler and returns without drawing a first
             ' frame.
             Case AlraTo.Client.Enums.CameraMode.Preview
+                AddHandler Devices.devices_shared.CMI_Client.onPreviewImage, AddressOf Me.PreviewImage
                 Exit Sub
         End Select
         'add handler for preview event  
@@ -64,6 +65,7 @@ Public Class FrmDevice_CMI_Enroll
     ''<summary> Switch camera mode to Disabled on closing </summary>
     Private Sub FrmDevice_cmi_enroll_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If Devices.devices_shared.CMI_Client Is Nothing Then Exit Sub
+        RemoveHandler Devices.devices_shared.CMI_Client.onPreviewImage, AddressOf Me.PreviewImage
         ' Only Preview is switched off. A running capture is left untouched by closing the form.
         Select Case Devices.devices_shared.CMI_Client.GetCameraMode()
 
@@ -90,7 +92,15 @@ Public Class FrmDevice_CMI_Enroll
     End Sub
 
     Private Sub PreviewImage(ByVal e As PreviewImageEventArgs)
+        ' Frames come from the capture worker. The picture is swapped on the UI thread, so the old
+        ' one is never disposed while it is being painted.
+        If Me.InvokeRequired Then
+            Me.BeginInvoke(Sub() PreviewImage(e))
+            Exit Sub
+        End If
+        Dim oldImage As Image = Pb_FaceDisplay.Image
         Pb_FaceDisplay.Image = scaleDown(e.FaceIrisCapture.FaceImage, Pb_FaceDisplay.Width, Pb_FaceDisplay.Height)
+        If oldImage IsNot Nothing Then oldImage.Dispose()
     End Sub
 
     ''' <summary>
