@@ -33,6 +33,7 @@ Partial Public Class FrmSmartExport
 
         ' Only the tab pages are dropped; Tc_ObjectSelection itself is reused and re-hosted on the
         ' new "Oggetti" page.
+        DisposeChildren(Tc_ObjectSelection)
         Tc_ObjectSelection.Controls.Clear()
         NewTabControl.Controls.Clear()
         Pa_ObjectSelection.Controls.Clear()
@@ -189,6 +190,7 @@ Partial Public Class FrmSmartExport
 
     Private Sub RefreshRuleViewer()
         If Not IsNothing(Tv_SEObjectView.SelectedNode) AndAlso (TypeOf Tv_SEObjectView.SelectedNode.Tag Is SE_Object Or TypeOf Tv_SEObjectView.SelectedNode.Tag Is SE_Group Or TypeOf Tv_SEObjectView.SelectedNode.Tag Is SE_Loop) Then
+            DisposeChildren(Pa_RuleSelection)
             Pa_RuleSelection.Controls.Clear()
             Dim Ru As New PropertiesViewer
             Pa_RuleSelection.Controls.Add(Ru)
@@ -218,6 +220,7 @@ Partial Public Class FrmSmartExport
                     EnableSmartExportSave()
                 End Sub
         Else
+            DisposeChildren(Pa_RuleSelection)
             Pa_RuleSelection.Controls.Clear()
         End If
     End Sub
@@ -372,10 +375,14 @@ Partial Public Class FrmSmartExport
 
         If Not IsNothing(Tv_SEObjectView.SelectedNode) Then
             If Not IsNothing(LastSelectedNode) Then
+                Dim OldFont As Font = LastSelectedNode.NodeFont
                 LastSelectedNode.NodeFont = New Font(Tv_SEObjectView.Font, FontStyle.Regular)
+                If Not IsNothing(OldFont) AndAlso OldFont IsNot Tv_SEObjectView.Font Then OldFont.Dispose()
             End If
 
+            Dim OldSelFont As Font = Tv_SEObjectView.SelectedNode.NodeFont
             Tv_SEObjectView.SelectedNode.NodeFont = New Font(Tv_SEObjectView.Font, FontStyle.Bold)
+            If Not IsNothing(OldSelFont) AndAlso OldSelFont IsNot Tv_SEObjectView.Font Then OldSelFont.Dispose()
             ' Reassigning the same text makes the node recompute its bounds, so the bold label
             ' isn't clipped at the width measured for the regular font.
             Tv_SEObjectView.SelectedNode.Text = Tv_SEObjectView.SelectedNode.Text
@@ -443,6 +450,12 @@ Partial Public Class FrmSmartExport
     Public Sub BuildTabPage()
         RefreshObjectButtons()
         RefreshRuleViewer()
+    End Sub
+
+    Private Sub DisposeChildren(ByVal Parent As Control)
+        For i As Integer = Parent.Controls.Count - 1 To 0 Step -1
+            Parent.Controls(i).Dispose()
+        Next
     End Sub
 
     ''' <summary>
@@ -513,10 +526,10 @@ Partial Public Class FrmSmartExport
                     End If
                 ElseIf TypeOf Tv_SEObjectView.SelectedNode.Tag Is SE_Conditional_Flow Then
 
-                    Dim ObjParent As SE_Conditional_Flow
+                    Dim ObjParent As SE_Loop
                     ' As for a loop, SelectedLoop is the selected conditional itself, so its
                     ' siblings are in the parent's SeoToLoop.
-                    ObjParent = DirectCast(SmartExport.SelectedLoop.Parent, SE_Conditional_Flow)
+                    ObjParent = DirectCast(SmartExport.SelectedLoop.Parent, SE_Loop)
                     ItemToMove = ObjParent.SeoToLoop.Find(Function(x) (Tv_SEObjectView.SelectedNode.Tag Is x))
                     Index = ObjParent.SeoToLoop.IndexOf(ItemToMove)
                     If Index > 0 Then
