@@ -115,9 +115,12 @@ Partial Public Class FrmSmartExport
                     ' 14:37:00.
                     .export_when_specific = dt.Date.AddHours(tm.Hour).AddMinutes(tm.Minute)
                 Else
-                    ' Other timings use only the day number, in the current month and year. For
+                    ' Other timings use only the day number, in the current month and year, or in
+                    ' the next month when this one is too short for it (that one has 31 days). For
                     ' example, day 12 with time 08:30 gives the 12th of this month at 08:30:00.
-                    .export_when_specific = New Date(Today.Year, Today.Month, nud_schedule_when_day_num.Value, tm.Hour, tm.Minute, 0)
+                    Dim MonthStart As Date = New Date(Today.Year, Today.Month, 1)
+                    If nud_schedule_when_day_num.Value > Date.DaysInMonth(Today.Year, Today.Month) Then MonthStart = MonthStart.AddMonths(1)
+                    .export_when_specific = New Date(MonthStart.Year, MonthStart.Month, nud_schedule_when_day_num.Value, tm.Hour, tm.Minute, 0)
                 End If
             End If
 
