@@ -11,8 +11,8 @@ Public Class frmSmartExport_SchemaSelect
         Public Overrides Function ToString() As String
 
             ' This shows the file name without its extension, so "report.tss" displays as
-            ' "report". IndexOf finds the first occurrence of the extension text.
-            Return File.Name.Remove(File.Name.IndexOf(File.Extension), File.Extension.Length)
+            ' "report". Only the trailing extension text is removed.
+            Return File.Name.Remove(File.Name.Length - File.Extension.Length, File.Extension.Length)
 
         End Function
 
