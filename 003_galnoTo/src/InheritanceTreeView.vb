@@ -42,8 +42,11 @@ Public Class InheritanceTreeView
                     grafx = Nothing
                 End If
 
-                grafx = context.Allocate(Me.CreateGraphics(), New Rectangle(0, 0, Me.Width, Me.Height))
+                Using TargetGraphics As Graphics = Me.CreateGraphics()
+                    grafx = context.Allocate(TargetGraphics, New Rectangle(0, 0, Me.Width, Me.Height))
+                End Using
 
+                If SolidBrushBackColor IsNot Nothing Then SolidBrushBackColor.Dispose()
                 SolidBrushBackColor = New SolidBrush(MyBase.BackColor)
                 ' Clears the whole new buffer so pixels from the previous size don't show
                 ' through.
@@ -73,7 +76,10 @@ Public Class InheritanceTreeView
 
             context = BufferedGraphicsManager.Current
             context.MaximumBuffer = New Size(Me.Width + 1, Me.Height + 1)
-            grafx = context.Allocate(Me.CreateGraphics(), New Rectangle(0, 0, Me.Width, Me.Height))
+            If grafx IsNot Nothing Then grafx.Dispose()
+            Using TargetGraphics As Graphics = Me.CreateGraphics()
+                grafx = context.Allocate(TargetGraphics, New Rectangle(0, 0, Me.Width, Me.Height))
+            End Using
             grafx.Graphics.FillRectangle(SolidBrushBackColor, New Rectangle(0, 0, context.MaximumBuffer.Width, context.MaximumBuffer.Height))
         End If
 
@@ -308,13 +314,13 @@ Public Class InheritanceTreeView
                         ' Every checked node must carry an InheritanceNode in Tag. Otherwise
                         ' the cast throws and the outer Catch leaves the row partly drawn.
                         If CType(e.Node.Tag, InheritanceNode).State = EInheritanceNodeState.AuthExcluded Then
-                            grafx.Graphics.DrawString("ü", BoldCheckFont, New SolidBrush(Color.Navy),
+                            grafx.Graphics.DrawString("ü", BoldCheckFont, Brushes.Navy,
                                                  New Point(CheckBoxRect.X + CheckBoxRect.Width / 2 - TickSize.Width / 2 - 1, CheckBoxRect.Y + CheckBoxRect.Height / 2 - TickSize.Height / 2 + 2))
                         ElseIf CType(e.Node.Tag, InheritanceNode).State = EInheritanceNodeState.Excluded Then
-                            grafx.Graphics.DrawString("Ð", ExclCheckFont, New SolidBrush(Color.Red),
+                            grafx.Graphics.DrawString("Ð", ExclCheckFont, Brushes.Red,
                                                  New Point(CheckBoxRect.X + CheckBoxRect.Width / 2 - TickSize.Width / 2 - 1, CheckBoxRect.Y + CheckBoxRect.Height / 2 - TickSize.Height / 2 + 2))
                         Else
-                            grafx.Graphics.DrawString("ü", CheckFont, New SolidBrush(Color.Gray),
+                            grafx.Graphics.DrawString("ü", CheckFont, Brushes.Gray,
                                               New Point(CheckBoxRect.X + CheckBoxRect.Width / 2 - TickSize.Width / 2, CheckBoxRect.Y + CheckBoxRect.Height / 2 - TickSize.Height / 2 + 2))
                         End If
 
@@ -328,8 +334,8 @@ Public Class InheritanceTreeView
 
                 If e.Node.Text.Length > 0 Then
                     Dim TF As Font = If(e.Node.NodeFont, Font)
-                    Dim FgBrush As SolidBrush = New SolidBrush(If(Not e.Node.ForeColor.IsEmpty, e.Node.ForeColor, ForeColor))
-                    Dim BgBrush As SolidBrush = New SolidBrush(If(Not e.Node.BackColor.IsEmpty, e.Node.BackColor, BackColor))
+                    Using FgBrush As SolidBrush = New SolidBrush(If(Not e.Node.ForeColor.IsEmpty, e.Node.ForeColor, ForeColor))
+                    Using BgBrush As SolidBrush = New SolidBrush(If(Not e.Node.BackColor.IsEmpty, e.Node.BackColor, BackColor))
                     ' Text starts after the check box, a 5 px gap, the 16 px icon slot and
                     ' another 5 px. For example, a box at X = 40 puts the text at 40 + 12 + 5
                     ' + 16 + 5 = 78. The icon slot is reserved even when a node has no image.
@@ -355,6 +361,8 @@ Public Class InheritanceTreeView
                         grafx.Graphics.FillRectangle(BgBrush, NodeRectangle)
                         grafx.Graphics.DrawString(e.Node.Text, TF, FgBrush, StartPointText)
                     End If
+                    End Using
+                    End Using
 
                 End If
             End If
@@ -601,7 +609,8 @@ Public Class InheritanceTreeView
                 Dim NodeToReturn As TreeNode = PopulateInheritanceUserAreaTreeView(SubNode, Associations, AreaDevice, NodeFont, MaleFemaleImages, Rec + 1, NewCheckAllChildren)
                 If NodeToReturn IsNot Nothing Then Return NodeToReturn
             Else
-                tNode.Nodes.Add(PopulateInheritanceUserAreaTreeView(SubNode, Associations, AreaDevice, NodeFont, MaleFemaleImages, Rec + 1, NewCheckAllChildren))
+                Dim ChildNode As TreeNode = PopulateInheritanceUserAreaTreeView(SubNode, Associations, AreaDevice, NodeFont, MaleFemaleImages, Rec + 1, NewCheckAllChildren)
+                If ChildNode IsNot Nothing Then tNode.Nodes.Add(ChildNode)
             End If
         Next
 
@@ -690,7 +699,8 @@ Public Class InheritanceTreeView
                 Dim NodeToReturn As TreeNode = PopulateInheritanceUserProjectTreeView(SubNode, Proj, TreeView, MaleFemaleImages, Rec + 1, NewCheckAllChildren)
                 If NodeToReturn IsNot Nothing Then Return NodeToReturn
             Else
-                tNode.Nodes.Add(PopulateInheritanceUserProjectTreeView(SubNode, Proj, TreeView, MaleFemaleImages, Rec + 1, NewCheckAllChildren))
+                Dim ChildNode As TreeNode = PopulateInheritanceUserProjectTreeView(SubNode, Proj, TreeView, MaleFemaleImages, Rec + 1, NewCheckAllChildren)
+                If ChildNode IsNot Nothing Then tNode.Nodes.Add(ChildNode)
             End If
         Next
 
