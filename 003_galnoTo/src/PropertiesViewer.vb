@@ -79,9 +79,9 @@ Public Class PropertiesViewer
         Main_TbLayOut.Dock = DockStyle.Fill
         Main_TbLayOut.Location = New System.Drawing.Point(0, 0)
         Main_TbLayOut.Name = "Main_TbLayOut"
-        ' Header row plus one per rule and per property plus two. For example, 3 rules and 2
-        ' properties give 7 rows.
-        Main_TbLayOut.RowCount = Rules.Count + ObjectProperties.Count + 2
+        ' Header row plus one per rule plus one shared row for object properties when any exist.
+        ' For example, 3 rules and 2 properties give 5 rows.
+        Main_TbLayOut.RowCount = Rules.Count + If(ObjectProperties.Count > 0, 1, 0) + 1
         Main_TbLayOut.RowStyles.Add(New System.Windows.Forms.RowStyle(System.Windows.Forms.SizeType.Absolute, 30.0!))
 
         ' Row 1 is the 30 px header, and every other row up to RowCount is 80 px. With 7 rows this
