@@ -59,7 +59,7 @@ Public Class TS_ReportCalanderApriPorta
     End Sub
 
     Overrides Sub GenRecords(UserDeptSelection As IUserDept, Date1 As Date, Date2 As Date, Optional ByVal SerializePeriod As Boolean = False)
-        GenRecords(UserDeptSelection, Date1, Date2, RecordDirections.AllDirections, SerializePeriod)
+        GenRecords(UserDeptSelection, Date1, Date2, RecordsToInclude, SerializePeriod)
     End Sub
 
     ''' <summary>
