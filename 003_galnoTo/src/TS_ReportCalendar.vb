@@ -106,11 +106,11 @@ Public Class TS_ReportCalendar
          ' Sorting by idUser after the full name keeps the order stable when names repeat.
          UserList = UserList.OrderBy(Function(x) CType(x, CTS_User).GetFullName).ThenBy(Function(x) x.idUser).ToList
 
+         Dim Temp_userRptId As Integer = 1
          For Each User In UserList
             Dim TempDate As Date = Date1
             Dim Temp_weekOrd As Integer = 1
             Dim Temp_week As Integer = 0
-            Dim Temp_userRptId As Integer = 1
             ' Both ends are included: day 1 to day 7 gives TotalDays 6, so 7 rows. There are no
             ' rows when Date2 is before Date1.
             For k = 0 To (Date2 - Date1).TotalDays
