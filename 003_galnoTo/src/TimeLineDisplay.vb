@@ -15,7 +15,7 @@ Public Class TimeLineDisplay
     Public TimeLine As TS_TimeLine
     Private ForeColorPen As Pen
     Private ForeColorBrush As Brush
-    Private LastResize As Date = Date.UtcNow
+    Private LastResize As Date = Date.MinValue
     Public Sub New(TL As TS_TimeLine)
         TimeLine = TL
         ForeColorPen = New Pen(ForeColor, 3)
@@ -54,7 +54,7 @@ Public Class TimeLineDisplay
         e.Graphics.DrawString("24", Font, ForeColorBrush, PuntoFine)
 
         Dim Minuti As Integer = 1440
-        Dim Tacche As Integer = 0
+        Dim Tacche As Integer = 1
         ' Picks the largest count whose step exceeds 14 px; X_Len 500 gives 24 ticks about 20.8 px
         ' apart.
         If X_Len > base * 2 Then Tacche = 2
@@ -89,9 +89,17 @@ Public Class TimeLineDisplay
 
     End Sub
     Protected Overrides Sub OnResize(e As EventArgs)
+        MyBase.OnResize(e)
         ' 1666666 ticks of 100 ns is about 0.17 s.
         If (Date.UtcNow.Ticks - LastResize.Ticks) > 1666666 Then
             Invalidate()
         End If
+    End Sub
+    Protected Overrides Sub Dispose(disposing As Boolean)
+        If disposing Then
+            ForeColorPen.Dispose()
+            ForeColorBrush.Dispose()
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 End Class
