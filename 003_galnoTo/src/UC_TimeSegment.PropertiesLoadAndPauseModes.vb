@@ -264,7 +264,7 @@ Partial Public Class UC_TimeSegment
                 Pa_Pausa_Inizio.Visible = Segment.Pause_MustHaveStartTime
 
                 'scenario: flessibile + min_durata
-                Pa_Pausa_Minimo.Visible = Not Pa_Pausa_Inizio.Visible
+                Pa_Pausa_Minimo.Visible = Not Segment.Pause_MustHaveStartTime
 
 
                 Pa_Fine.Visible = CBool(Not Segment.TimeIsFlexible)
@@ -309,8 +309,8 @@ Partial Public Class UC_TimeSegment
         ' and max when those are shown, so it heads the whole service group.
         La_Titolo_Servizio.Location = New Point(flp_times.Location.X + Pa_Servizio_Durata.Location.X, La_Titolo_Servizio.Location.Y)
         Dim _width As Integer = Pa_Servizio_Durata.Width
-        If Pa_Servizio_Inizio.Visible Then _width += Pa_Servizio_Inizio.Width + flp_times.Margin.Left + flp_times.Margin.Right
-        If Pa_Servizio_MaxDurata.Visible Then _width += Pa_Servizio_MaxDurata.Width + flp_times.Margin.Left + flp_times.Margin.Right
+        If Pa_Servizio_Inizio.WouldBeVisible Then _width += Pa_Servizio_Inizio.Width + flp_times.Margin.Left + flp_times.Margin.Right
+        If Pa_Servizio_MaxDurata.WouldBeVisible Then _width += Pa_Servizio_MaxDurata.Width + flp_times.Margin.Left + flp_times.Margin.Right
         La_Titolo_Servizio.Width = _width
         La_Titolo_Servizio.Visible = True
     End Sub
