@@ -331,6 +331,8 @@ Partial Public Class UC_TimeSegment
             e.Graphics.DrawLine(borderPen, border.Left, border.Bottom, border.Right, border.Bottom)
             e.Graphics.DrawLine(borderPen, border.Left, border.Bottom, border.Left, border.Top)
         End If
+        borderPen.Dispose()
+        fillBrush.Dispose()
         MyBase.OnPaint(e)
     End Sub
 #End Region
