@@ -24,13 +24,13 @@ Friend Module USB
         ' Every exception is caught here, so the property getter always reaches ReleaseMutex.
         Try
             'creating searcher which searches along the 'win32_usbhub' -> description is HID-compliant device
-            Dim searcher As ManagementClass = New ManagementClass("Win32_USBHub")
-            Dim collection As ManagementObjectCollection = searcher.GetInstances
             Dim _usbDevicesTmp As New List(Of USBDeviceInfo)
+            Using searcher As ManagementClass = New ManagementClass("Win32_USBHub"), collection As ManagementObjectCollection = searcher.GetInstances
 
             For Each device As ManagementObject In collection
                 Dim pnpDeviceId As String = device("deviceid").ToString 'eg.: USB\VID_1234&PID_
                 Dim vidIndex As Integer = pnpDeviceId.IndexOf("VID_")
+                If vidIndex < 0 OrElse pnpDeviceId.IndexOf("PID_") < 0 Then Continue For
 
                 ' For "USB\VID_1234&PID_5678", vidIndex is 4, the remainder starts at 8 and its
                 ' first four characters give "1234".
@@ -44,6 +44,7 @@ Friend Module USB
 
                 _usbDevicesTmp.Add(New USBDeviceInfo(vid, pid, d))
             Next
+            End Using
 
             ' The list is swapped in only after every hub was read, so a failed scan keeps the
             ' previous list.
