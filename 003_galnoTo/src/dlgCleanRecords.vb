@@ -206,7 +206,7 @@ Public Class dlgCleanRecords
 
                 ' Another PC counts as connected if it logged action 1 within the last 30 seconds.
                 If ToolKit.mysql.Scalar("Select * from ts_loginstatus WHERE id_pc <> @TOKEN and (logTime > @maxTime AND Action LIKE '1')", APP.PCTOKEN, Now.AddSeconds(-30)) <> Nothing Then
-                    If MessageBox.Show($"Il database sta per essere pulito{NL}{NL}Tutti gli utenti attualmente connessi verranno disconnessi. Procedere?", "Pulizia del database", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then End
+                    If MessageBox.Show($"Il database sta per essere pulito{NL}{NL}Tutti gli utenti attualmente connessi verranno disconnessi. Procedere?", "Pulizia del database", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Exit Sub
                 End If
 
                 Cursor.Current = Cursors.WaitCursor
