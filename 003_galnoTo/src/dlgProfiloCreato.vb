@@ -11,7 +11,9 @@ Public Class dlgProfiloCreato
     Friend profile As tscore.mdlCloud.ts_web_profile = Nothing   ' profilo da mostrare
 
     ' cloud site url
-    Dim cloud_site As String = "https://www.cloudservices.example?index.php?company=" & HttpUtility.UrlEncode(APP.Account.cod)
+    Dim cloud_site As String = "https://www.cloudservices.example/index.php?company=" & HttpUtility.UrlEncode(APP.Account.cod)
+
+    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
 
 
     ''' <summary>
@@ -23,7 +25,9 @@ Public Class dlgProfiloCreato
         ' imposta l'icona dell'applicazione
         Dim iconHandle As IntPtr = My.Resources.user_export.GetHicon()
         Dim iconFromRes As Icon = Icon.FromHandle(iconHandle)
-        Me.Icon = iconFromRes
+        Me.Icon = CType(iconFromRes.Clone(), Icon)
+        ' user32 exists only on Windows; under Mono the call would throw and stop the load.
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(iconHandle)
 
         ' azienda
         la_codice_azienda.Text = APP.Account.cod
