@@ -27,8 +27,8 @@ Public Class frmConnQueue
 
     Private Sub quit_Click(sender As Object, e As EventArgs) Handles chiudi.Click
 
-        ' Cancellation is only seen between polls. cancelRequest alone decides Abort, even if the
-        ' worker had already reserved resources.
+        ' Cancellation is only seen between polls. Abort is returned only when the worker saw the
+        ' cancel and released what it held.
         bgConnetti.CancelAsync()
         cancelRequest = True
         ' Disabling the button also stops FormClosing from holding back a close.
@@ -166,7 +166,8 @@ Public Class frmConnQueue
 
         'rilascio le risorse se non posso attivare la connessione con device
         ' NOTA: siccome è abilitata la CancellationPending, devo verificare che ci sia ancora un accesso prioritario in coda
-        If dev_occupato AndAlso bgConnetti.CancellationPending Then
+        e.Cancel = bgConnetti.CancellationPending
+        If dev_occupato AndAlso e.Cancel Then
 
             'prima di tutto ... mi cancello dalla coda SEMPRE
             device.DeleteQueue()
@@ -213,8 +214,9 @@ Public Class frmConnQueue
 
     Private Sub bgConnetti_RunWorkerCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bgConnetti.RunWorkerCompleted
 
-        ' Keyed on cancelRequest, not e.Cancelled, because DoWork never sets e.Cancel.
-        If cancelRequest Then
+        ' Keyed on e.Cancelled, which DoWork sets only when it saw the cancel, after releasing what
+        ' it held.
+        If e.Cancelled Then
             'hasCancelled
             Me.DialogResult = DialogResult.Abort
         Else
