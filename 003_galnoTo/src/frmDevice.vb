@@ -85,8 +85,8 @@ Public Class frmDevice
 
   ''' <summary>
   ''' Closing is deferred. The first close is cancelled, and a helper thread polls every 50 ms until
-  ''' bgConnect stops being busy. It then sets DialogResult to OK, which closes the form again. This
-  ''' time the handler lets it through because DialogResult is already OK.
+  ''' bgConnect stops being busy. It then sets DialogResult to OK on the form's thread, which closes
+  ''' the form again. This time the handler lets it through because DialogResult is already OK.
   ''' </summary>
   Private Sub frmDevice_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
     If Not Me.DialogResult = DialogResult.OK Then
@@ -98,7 +98,7 @@ Public Class frmDevice
                                         Thread.Sleep(50)
                                       End While
 
-                                      Me.DialogResult = DialogResult.OK
+                                      Me.Invoke(Sub() Me.DialogResult = DialogResult.OK)
                                       Exit Sub
                                     End Sub)
       bgCloseForm.Start()
@@ -283,7 +283,7 @@ Public Class frmDevice
             "Continuare?", "Cancella Registrazioni", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
 
 
-    ' There is no Exit Sub after this block, so CV devices also go through the generic
+    ' CV devices end at this block and do not go through the generic
     ' count-and-delete below. If the count cannot be read or is zero, the CV part is skipped
     ' without a message.
     If devList_CV.Contains(device.devType) Then
@@ -314,6 +314,7 @@ Public Class frmDevice
         Cursor = Cursors.Default
         MessageBox.Show(ex.Message, "Si è verificato il seguente errore:", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
       End Try
+      Exit Sub
     End If
 
 
@@ -364,9 +365,9 @@ Public Class frmDevice
       End If
       Dim long_input As String = input
       ' The decimal card number is sent as hex, left-padded to 8 digits. For example, 123456
-      ' becomes "1E240" and then "0001E240". Values above 2147483647 make CInt throw, which ends
+      ' becomes "1E240" and then "0001E240". Values above 4294967295 make CUInt throw, which ends
       ' in the Catch below.
-      input = Hex(CInt(input)).ToString
+      input = Hex(CUInt(input)).ToString
       While input.Length < 8 '<- in HEX!
         input = "0" & input
       End While
@@ -606,7 +607,10 @@ Public Class frmDevice
       If fp > 0 Then MessageBox.Show("Dati biometrici rilevati sul dispositivo: " & fp & NL &
                                      "Dati biometrici correttamente trasferiti su DB: " & conta_utenti,
                                      "Operazione completata", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
-    Catch
+    Catch ex As Exception
+      Console.WriteLine("EX AV_BioDL: " & ex.Message)
+      Cursor = Cursors.Default
+      MessageBox.Show(ex.Message, "Si è verificato il seguente errore:", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Try
 
 
@@ -763,7 +767,7 @@ Public Class frmDevice
             conta_face += 1
           End If
 
-          If Not IsNothing(AllSubject_byUser.EnrolTemplate) Then
+          If Not IsNothing(AllSubject_byUser) AndAlso Not IsNothing(AllSubject_byUser.EnrolTemplate) Then
             If Not IsNothing(AllSubject_byUser.EnrolTemplate.LeftEyeTemplate) Then
               Dim L As New bioInfo
               L.idUser = device_UserInfo.UUID
