@@ -39,7 +39,7 @@ Public Class frmDeviceSync_Select
         Next
 
         If Lv_Devices.Items.Count = 0 Then
-            DialogResult = DialogResult.None
+            DialogResult = DialogResult.Cancel
             Exit Sub
         End If
         ' The handler is attached only after the rows are added already checked, so filling the
