@@ -30,10 +30,16 @@ Public Class frmDevice_AV_TZ
         nGroup.Enabled = True
 
         'retrieve data for segment 1
-        LeggiTZ_TimeSection(device.AV, CInt(nTimeSection.Value))
+        Dim bOK As Boolean = CBool(LeggiTZ_TimeSection(device.AV, CInt(nTimeSection.Value)))
 
         'retrieve data for group 2
-        LeggiTZ_Group(device.AV, CInt(nGroup.Value))
+        bOK = bOK AndAlso LeggiTZ_Group(device.AV, CInt(nGroup.Value))
+        If Not bOK Then
+            ' Message
+            MessageBox.Show("La raccolta informazioni dal dispositivo non è andata a buon fine", "Errore di lettura", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Me.Close()
+            Exit Sub
+        End If
 
         'Nasconde la maschera di comando
         frmDevice1.Visible = False
@@ -122,6 +128,7 @@ Public Class frmDevice_AV_TZ
             ' Column 0 holds the read-only day name, so only the time columns get the digit
             ' filter.
             If dgTimeSection.CurrentCell.ColumnIndex > 0 Then
+                RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf SegmentColumn_KeyPress
                 AddHandler CType(e.Control, TextBox).KeyPress, AddressOf SegmentColumn_KeyPress
             End If
         End If
@@ -142,6 +149,7 @@ Public Class frmDevice_AV_TZ
     Private Sub dgGroup_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgGroup.EditingControlShowing
         If dgGroup.Enabled Then
             If dgGroup.CurrentCell.ColumnIndex > 0 Then
+                RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf GroupColumn_KeyPress
                 AddHandler CType(e.Control, TextBox).KeyPress, AddressOf GroupColumn_KeyPress
             End If
         End If
