@@ -60,12 +60,14 @@ Public Class frmDevice_AV_bell
     Private Sub dgSirena_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgSirena.EditingControlShowing
         If dgSirena.Enabled Then
             If dgSirena.CurrentCell.ColumnIndex > 0 And dgSirena.CurrentCell.ColumnIndex < 3 Then
-                ' The grid reuses one TextBox editing control across cells, so the other column's
-                ' filter is detached first.
+                ' The grid reuses one TextBox editing control across cells, so both filters are
+                ' detached first and each edit attaches one.
                 RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf Column01_KeyPress
+                RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf Column_KeyPress
                 AddHandler CType(e.Control, TextBox).KeyPress, AddressOf Column_KeyPress
             ElseIf dgSirena.CurrentCell.ColumnIndex = 3 Then
                 RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf Column_KeyPress
+                RemoveHandler CType(e.Control, TextBox).KeyPress, AddressOf Column01_KeyPress
                 AddHandler CType(e.Control, TextBox).KeyPress, AddressOf Column01_KeyPress
             End If
         End If
@@ -74,7 +76,7 @@ Public Class frmDevice_AV_bell
 
     Private Sub Column_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
         If dgSirena.Enabled Then
-            If Char.IsDigit(CChar(CStr(e.KeyChar))) = False Then e.Handled = True : Exit Sub
+            If Char.IsDigit(CChar(CStr(e.KeyChar))) = False AndAlso e.KeyChar <> ControlChars.Back Then e.Handled = True : Exit Sub
             Salva.Enabled = True
         End If
     End Sub
@@ -83,7 +85,7 @@ Public Class frmDevice_AV_bell
         If dgSirena.Enabled Then
             Dim c As Char = CChar(CStr(e.KeyChar))
             Select Case c
-                Case CChar("0"), CChar("1")
+                Case CChar("0"), CChar("1"), ControlChars.Back
                     Salva.Enabled = True
                 Case Else
                     e.Handled = True
