@@ -331,9 +331,8 @@ Public Class frmDevice_AV_settings
 
     Private Sub GetDoorState_Click(sender As Object, e As EventArgs) Handles GetDoorState.Click
         Dim _state As Integer
-        ' The first argument here is 0, not device.Serial as in the other calls. A state of 0 is
-        ' normal and any other value is an alarm.
-        If device.AV.CKT_GetDoorState(0, _state) = 1 Then
+        ' A state of 0 is normal and any other value is an alarm.
+        If device.AV.CKT_GetDoorState(device.Serial, _state) = 1 Then
             MessageBox.Show(If(_state = 0, "Sensore in stato NORMALE", "Sensore in ALLARME"), "", MessageBoxButtons.OK, If(_state = 0, MessageBoxIcon.Information, MessageBoxIcon.Warning))
         Else
             MessageBox.Show("Lettura stato sensore fallita", "Fallito", MessageBoxButtons.OK, MessageBoxIcon.Error)
