@@ -271,7 +271,7 @@ Partial Public Class frmDevice_CMI_Settings
     Private Function TestIP(ByRef Tb As TextBox) As Boolean
 
         Dim RealIp As System.Net.IPAddress = Nothing
-        If System.Net.IPAddress.TryParse(Tb.Text, RealIp) Then
+        If System.Net.IPAddress.TryParse(Tb.Text, RealIp) AndAlso (RealIp.AddressFamily <> System.Net.Sockets.AddressFamily.InterNetwork OrElse Tb.Text.Split("."c).Length = 4) Then
             Return True
         Else
             Tb.Focus()
