@@ -84,7 +84,7 @@ Partial Public Class frmDevice_CMI_Settings
         If NewKey.Trim.Length = 0 Then Exit Sub
         ' The length is measured after trimming, so a 16-character key typed with surrounding
         ' spaces is still accepted.
-        If NewKey.Length <> 16 Then
+        If NewKey.Length <> 16 OrElse NewKey.Contains(" ") Then
             MessageBox.Show("La chiave deve essere lunga esattamente 16 caratteri, senza spazi", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
