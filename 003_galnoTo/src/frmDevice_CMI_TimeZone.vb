@@ -141,8 +141,10 @@ Public Class frmDevice_CMI_TimeZone
     Private Sub Tsb_Scheduale_Click(sender As Object, e As EventArgs) Handles Tsb_1Scheduale.Click, Tsb_2Scheduale.Click, Tsb_3Scheduale.Click, Tsb_4Scheduale.Click, Tsb_5Scheduale.Click, Tsb_6Scheduale.Click, Tsb_7Scheduale.Click, Tsb_8Scheduale.Click, Tsb_9Scheduale.Click, Tsb_10Scheduale.Click
         For Each tsb As ToolStripButton In Ts_Selection.Items
             If tsb Is sender AndAlso IsNumeric(tsb.Text) AndAlso CInt(tsb.Text) > 0 Then
+                RemoveHandlers()
                 TzMan.SetSchedule(CInt(tsb.Text) - 1)
                 ShowData()
+                AssignHandlers()
                 tsb.BackColor = Color.CornflowerBlue
             Else
                 tsb.BackColor = ColorDefualt
