@@ -50,6 +50,9 @@ Partial Public Class frmDevice_CV_TZ
                     Case 6  'yes - prima di procedere salva
                         If Salvataggio() = False Then
                             returnVal = 2
+                            saltacontrolli = True
+                            numericTZ.Value = newTZ
+                            Exit Sub
                         End If
                     Case 7  'no - prosegui le modifiche vengono annullate, e poi imposta l'enabled della Salva a false. La variabile TimeZone non cambia, quindi alla prossima selezione della stessa TimeZone verranno letti i valori dal file!
                         Salva.Enabled = False
