@@ -89,32 +89,40 @@ Public Class frmDevice_CV_relay
         End If
 
         Cursor = Cursors.WaitCursor
+        Dim anyFailed As Boolean = False
 
         ' Codes 0 and 9 take the same values, as do 1 and 10. Only 0 and 1 are read back on load,
         ' so keep each pair in step.
         devices_shared.CV.CVSetOutputPointDelay(0, 0, lockOk.Value, alarmOk.Value, Nothing,
                                                 Nothing, buzzerOk.Value, Nothing, Nothing, Nothing, returnVal)
+        If returnVal <> 0 Then anyFailed = True
         devices_shared.CV.CVSetOutputPointDelay(0, 9, lockOk.Value, alarmOk.Value, Nothing,
                                                 Nothing, buzzerOk.Value, Nothing, Nothing, Nothing, returnVal)
+        If returnVal <> 0 Then anyFailed = True
         devices_shared.CV.CVSetOutputPointDelay(0, 1, lockError.Value, alarmError.Value, Nothing,
                                                 Nothing, buzzerError.Value, Nothing, Nothing, Nothing, returnVal)
+        If returnVal <> 0 Then anyFailed = True
         devices_shared.CV.CVSetOutputPointDelay(0, 10, lockError.Value, alarmError.Value, Nothing,
                                                 Nothing, buzzerError.Value, Nothing, Nothing, Nothing, returnVal)
+        If returnVal <> 0 Then anyFailed = True
         devices_shared.CV.CVSetOutputPointDelay(0, 11, lockTz.Value, alarmTz.Value, Nothing,
                                                 Nothing, buzzerTz.Value, Nothing, Nothing, Nothing, returnVal)
+        If returnVal <> 0 Then anyFailed = True
         devices_shared.CV.CVSetOutputPointDelay(0, 6, lockTamper.Value, alarmTamper.Value, Nothing,
                                                 Nothing, buzzerTamper.Value, Nothing, Nothing, Nothing, returnVal)
+        If returnVal <> 0 Then anyFailed = True
         devices_shared.CV.CVSetOutputPointDelay(0, 5, lockButton.Value, alarmButton.Value, Nothing,
                                                 Nothing, buzzerButton.Value, Nothing, Nothing, Nothing, returnVal)
+        If returnVal <> 0 Then anyFailed = True
 
         Cursor = Cursors.Default
 
-        If returnVal <> 0 Then
+        If anyFailed Then
             MessageBox.Show("Impossibile applicare i valori selezionati. Controllare i valori inseriti.",
                             "Attenzione!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
-        ' The button is disabled again only when the last write reports status 0, so it waits for
+        ' The button is disabled again only when every write reports status 0, so it waits for
         ' the next edit.
         setRelay.Enabled = False
     End Sub
