@@ -240,7 +240,7 @@ Public Class frmDevice_ZK_Bell
 
         Dim releadRefresh As Boolean = False
         Select Case resp
-            ' Values -3 to -1 are the refusals SetBellInfo returns before writing, and each has
+            ' Values -3 to -1 are the refusals and write failures SetBellInfo returns, and each has
             ' already shown its own message.
             Case -3 To -1
                 If tscore.mdlComune.APP.Debug Then MessageBox.Show($"Programmazione num. {id.ToString} fallita restituendo il seguente codice errore: {resp}", "[Debug] Oops!", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -339,6 +339,7 @@ Public Class frmDevice_ZK_Bell
             Else
                 MessageBox.Show("Comunicazione con il dispositivo fallita")
             End If
+            result = -1
         End If
         CModule.Devices.devices_shared.ZK.EnableDevice(1, True)
 
