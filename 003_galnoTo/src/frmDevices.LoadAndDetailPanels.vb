@@ -262,6 +262,7 @@ Partial Public Class frmDevices
                 Dim newDevnum As Integer = 1
 
                 ' A connection is opened here when the caller passed none.
+                Dim ownCN As Boolean = cn Is Nothing
                 If cn Is Nothing Then cn = mysql.NewCN()
 
                 ' The proposed number is one more than the highest devNum in use. For rows 1, 2
@@ -271,6 +272,7 @@ Partial Public Class frmDevices
                     If a(0) >= newDevnum Then newDevnum = a(0) + 1
                 Next
                 DT.Dispose()
+                If ownCN Then cn.Dispose()
 
                 ' Above 999 the proposal starts again at 1.
                 If newDevnum > 999 Then newDevnum = 1
