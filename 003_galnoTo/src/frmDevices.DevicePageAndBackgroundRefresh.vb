@@ -29,6 +29,7 @@ Partial Public Class frmDevices
 		Next
 		cDevice_modello.SelectedIndex = 0
 
+		cDevice_metodo.Items.Clear()
 		AddComboItem(cDevice_metodo, "Select mode", 0)
 		AddComboItem(cDevice_metodo, "LAN Ethernet/Wifi", CInt(ts_connection_mode.LAN_Ethernet_Wifi))
 		AddComboItem(cDevice_metodo, "USB Cable", CInt(ts_connection_mode.USB_Cable))
@@ -39,6 +40,7 @@ Partial Public Class frmDevices
 		cDevice_metodo.SelectedIndex = 0
 
 		' Combo porte COM
+		cDevPortacom.Items.Clear()
 		AddComboItem(cDevPortacom, "Select port", 0)
 		For c = 1 To 20
 			AddComboItem(cDevPortacom, String.Format("COM {0}", c), c)
@@ -177,7 +179,7 @@ Partial Public Class frmDevices
 					' masterPC is a literal and takes no value. The variable enabled holds the
 					' direction choice and goes only into Workmode, while the enabled column gets
 					' the checkbox.
-					Dim parms As Object() = {nTerm, idArea, nomeTerm, idTipoTerm, pwdTerm, idConnType, addrTerm, portTerm, portCom, baudCom, serial, ckDeviceEnabled.Checked}
+					Dim parms As New List(Of Object) From {nTerm, idArea, nomeTerm, idTipoTerm, pwdTerm, idConnType, addrTerm, portTerm, portCom, baudCom, serial, ckDeviceEnabled.Checked}
 					If Cb_Direction.Enabled Then
 						sql.Append(", Workmode")
 						parms.Add((RestOfWorkCode.ToString + enabled.ToString).Trim)
@@ -243,6 +245,7 @@ Partial Public Class frmDevices
 				' opened.
 				If device Is Nothing Then LoadAreasTreeView(cn, Nothing) : Return
 			Catch ex As Exception
+				MessageBox.Show(ex.Message, "Attenzione!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				Return
 			End Try
 			If Not device.Enabled Then
