@@ -145,7 +145,7 @@ Partial Public Class frmDevices
                         ' The terminal was deleted since the tree was loaded, so the tree is
                         ' rebuilt instead of acting on a stale node.
                         If device Is Nothing Then
-                            LoadAreasTreeView(cn)
+                            Invoke(Sub() LoadAreasTreeView(cn))
                             Exit Sub
                         End If
                     End Using
@@ -162,13 +162,19 @@ Partial Public Class frmDevices
                         ' When CheckQueue returns False nothing is sent and no message is shown.
                         ' DeleteQueue runs only after the queue was obtained.
                         If device.CheckQueue(True, "OpenDoor") Then
-                            If device.Connect(APP.Advanced.ClockSync, True, 750) Then
-                                device.OpenDoor()
-                                device.Disconnect()
-                            Else
-                                InvokeMsgbox("Dispositivo non raggiungibile", device.devName, , MessageBoxIcon.Warning)
-                            End If
-                            device.DeleteQueue()
+                            Try
+                                If device.Connect(APP.Advanced.ClockSync, True, 750) Then
+                                    Try
+                                        device.OpenDoor()
+                                    Finally
+                                        device.Disconnect()
+                                    End Try
+                                Else
+                                    InvokeMsgbox("Dispositivo non raggiungibile", device.devName, , MessageBoxIcon.Warning)
+                                End If
+                            Finally
+                                device.DeleteQueue()
+                            End Try
                         End If
                     Catch ex As Exception
                         InvokeMsgbox(String.Format("Comando di apertura fallito restituendo il seguente errore: {0}{1}{2}", common.NL, common.NL, ex.Message), device.devName, , MessageBoxIcon.Warning)
@@ -198,6 +204,7 @@ Partial Public Class frmDevices
                 If ModeCamera = Enums.CameraMode.LiveStreaming Then
                     MessageBox.Show("Device Already in use")
                     CMIClient.Disconnect()
+                    Exit Sub
                 Else
                     ' The camera mode is reset to NONE before data is read.
                     If ModeCamera <> Enums.CameraMode.NONE Then CMIClient.SetCameraMode(Enums.CameraMode.NONE)
@@ -221,9 +228,9 @@ Partial Public Class frmDevices
 
             If ok Then
                 CMIClient.SetCameraMode(Enums.CameraMode.LiveStreaming)
+                CMIClient.SetCameraMode(Enums.CameraMode.NONE)
+                CMIClient.Disconnect()
             End If
-            CMIClient.SetCameraMode(Enums.CameraMode.NONE)
-            CMIClient.Disconnect()
         End If
     End Sub
 
