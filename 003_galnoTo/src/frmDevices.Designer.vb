@@ -189,7 +189,7 @@ Partial Class frmDevices
         Me.FLP_Terminali_Bottoni.Controls.Add(Me.Panel1)
         Me.FLP_Terminali_Bottoni.Controls.Add(Me.dbg_smartsync_start_forced)
         Me.FLP_Terminali_Bottoni.Dock = System.Windows.Forms.DockStyle.Top
-        Me.FLP_Terminali_Bottoni.FlowDirection = System.Windows.Forms.FlowDirection.TopDown
+        Me.FLP_Terminali_Bottoni.FlowDirection = System.Windows.Forms.FlowDirection.LeftToRight
         Me.FLP_Terminali_Bottoni.Location = New System.Drawing.Point(0, 0)
         Me.FLP_Terminali_Bottoni.Name = "FLP_Terminali_Bottoni"
         Me.FLP_Terminali_Bottoni.Size = New System.Drawing.Size(922, 53)
