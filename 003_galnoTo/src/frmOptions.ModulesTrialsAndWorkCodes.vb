@@ -105,9 +105,10 @@ startagain:
                     mb.ExportToFile(dump_temp_path)
                     Console.WriteLine("DB dump completed '" & dump_temp_path & "'")
                     Dim compression_err As String = ""
-                    ' A compression failure is written to the log and does not raise an exception.
+                    ' A compression failure is written to the log and reported as a failed backup.
                     If Not CompressFileToZip(dump_temp_path, crea_backup.FileName, compression_err, "", False) Then
                         CModule.tsglobal.WriteLog(compression_err, False)
+                        Throw New IOException(compression_err)
                     End If
                     Console.WriteLine("Dump compression completed '" & crea_backup.FileName & "'")
                     ' The temp dump is removed only on this path. If an exception is thrown
@@ -555,6 +556,7 @@ startagain:
                      MessageBoxButtons.YesNo,
                      MessageBoxIcon.Question) Then
                     ProjectManager.SaveWorkcodes()
+                    APP.Services.SmartAccess.force_update_workcodes = True
                 Else
                     ' The revert runs only for the event of the item that holds the modified code.
                     If e.Item.Tag Is SelWorkCode Then
@@ -602,6 +604,11 @@ startagain:
             End If
             LastResize = DateTime.UtcNow
         End If
+    End Sub
+
+    Private Sub frmOptions_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
+        LastResize = DateTime.MinValue
+        Flp_WorkCodeFunctions_Resize(Flp_WorkCodeFunctions, EventArgs.Empty)
     End Sub
 
 #End Region
