@@ -93,6 +93,7 @@ Partial Public Class frmOptions
                 MessageBoxIcon.Question) Then
 
                 ProjectManager.SaveWorkcodes()
+                APP.Services.SmartAccess.force_update_workcodes = True
             End If
             ProjectManager.RefreshFromDB(Nothing)
         End If
@@ -296,7 +297,7 @@ Jmp:
         WorkCodeFunctionSelectorPanel.Visible = False
 
         AddHandler Bu_WorkCode_AddFunc.Click, Sub(sender, e)
-                                                  If Not IsNothing(SelWorkCode) Then
+                                                  If Not IsNothing(SelWorkCode) AndAlso Not IsNothing(Cb_WorkcodeSelection.SelectedValue) Then
                                                       ' The function is added under the selected
                                                       ' DelegateID, with the combo text as its title. A
                                                       ' Nothing result leaves the panel as it is.
@@ -438,14 +439,18 @@ Jmp:
 
                     ' Up-down controls are sized to their text plus 20 px to leave room for the
                     ' spin buttons. Other controls get 10 px.
-                    NewCtrSize = ctr.CreateGraphics.MeasureString(ctr.Text, ctr.Font)
+                    Using g As Graphics = ctr.CreateGraphics
+                        NewCtrSize = g.MeasureString(ctr.Text, ctr.Font)
+                    End Using
                     ctr.Height = NewCtrSize.Height
                     ctr.Width = NewCtrSize.Width + 20
 
                 Else
                     Dim NewCtrSize As SizeF
 
-                    NewCtrSize = ctr.CreateGraphics.MeasureString(ctr.Text, ctr.Font)
+                    Using g As Graphics = ctr.CreateGraphics
+                        NewCtrSize = g.MeasureString(ctr.Text, ctr.Font)
+                    End Using
                     ctr.Height = NewCtrSize.Height
                     ctr.Width = NewCtrSize.Width + 10
                 End If
