@@ -170,20 +170,23 @@ Partial Public Class frmOptions
     End Sub
 
     Private Sub Tb_ProjectName_TextChanged(sender As Object, e As EventArgs) Handles Tb_ProjectName.TextChanged
+        If SelectedProject Is Nothing Then Exit Sub
         SelectedProject.Name = Tb_ProjectName.Text
         Lb_ProjectName.Text = $"Progetto Selezionato: {SelectedProject.Name}"
     End Sub
 
     Private Sub Tb_ProjectShortName_TextChanged(sender As Object, e As EventArgs) Handles Tb_ProjectShortName.TextChanged
+        If SelectedProject Is Nothing Then Exit Sub
         SelectedProject.ShortName = Tb_ProjectShortName.Text
     End Sub
 
     Private Sub Tb_ProjectDesc_TextChanged(sender As Object, e As EventArgs) Handles Tb_ProjectDesc.TextChanged
+        If SelectedProject Is Nothing Then Exit Sub
         SelectedProject.Description = Tb_ProjectDesc.Text
     End Sub
 
     Private Sub TC_ProjectWorkcodes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TC_ProjectWorkcodes.SelectedIndexChanged
-        RefreshProjects()
+        If SelectedProject Is Nothing OrElse Not SelectedProject.RequiresSave Then RefreshProjects()
     End Sub
 
     Private Sub Bu_RefreshProjects_Click(sender As Object, e As EventArgs) Handles Bu_RefreshProjects.Click
@@ -206,6 +209,7 @@ Partial Public Class frmOptions
 
         LoadProjectTreeView()
         If SelectedProject IsNot Nothing Then LoadWorkCodesforProjects(SelectedProject)
+        If SelectedProject IsNot Nothing Then RemoveHandler SelectedProject.OnPropertiesModified, AddressOf SelectedProject_OnPropertiesModified
         If SelectedProject IsNot Nothing Then AddHandler SelectedProject.OnPropertiesModified, AddressOf SelectedProject_OnPropertiesModified
 
     End Sub
