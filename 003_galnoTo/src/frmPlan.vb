@@ -171,17 +171,17 @@ Public Class frmPlan
     ''' timetable, and anything else returns Nothing.
     ''' </summary>
     Public Function StartTimeTableWizard() As TS_TimeTable
-        Dim frm As New frmTimeTable_Wizard
-        frm.ShowDialog()
-        Select Case frm.DialogResult
-            Case DialogResult.No
-                Return New TS_TimeTable With {.Name = "Nuovo Orario"}
-            Case DialogResult.Yes
-                Return frm.tt
-            Case Else
-                frm.Dispose()
-                Return Nothing
-        End Select
+        Using frm As New frmTimeTable_Wizard
+            frm.ShowDialog()
+            Select Case frm.DialogResult
+                Case DialogResult.No
+                    Return New TS_TimeTable With {.Name = "Nuovo Orario"}
+                Case DialogResult.Yes
+                    Return frm.tt
+                Case Else
+                    Return Nothing
+            End Select
+        End Using
     End Function
 
     Private Sub Bu_ModifiyTT_Click(sender As Object, e As EventArgs) Handles Bu_ModifiyTT.Click
