@@ -5,11 +5,16 @@ Public Class frmProfiliRemoti
     Dim thLista, thRequest, thCounters As Thread
     Dim tmp_profilo As tscore.mdlCloud.ts_web_profile
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
+
     Private Sub frmProfiliRemoti_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ApplyMouseDrag(paTutto, la_titolo, la_max_profili)
 
-        Dim ic As Icon = Icon.FromHandle(My.Resources.user_export.GetHicon)
+        Dim hIcon As IntPtr = My.Resources.user_export.GetHicon
+        Dim ic As Icon = CType(Icon.FromHandle(hIcon).Clone(), Icon)
+        ' user32 exists only on Windows; elsewhere the call would throw.
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
         Me.Icon = ic
 
         la_max_profili.Text = ""
@@ -289,7 +294,7 @@ Public Class frmProfiliRemoti
 
         Me.Cursor = Cursors.WaitCursor
 
-        Dim response As String = ToolKit.common.SendJson(web_call, $"{APP.Services.SmartAccess.http_command}?go=1&debug=1", APP.ProxyConf.Proxy)
+        Dim response As String = ToolKit.common.SendJson(web_call, $"{APP.Services.SmartAccess.http_command}&go=1&debug=1", APP.ProxyConf.Proxy)
 
         Console.WriteLine("Cancellazione profilo remoto, risposta dal server: " & response)
 
