@@ -142,7 +142,7 @@ Partial Class frmProxy
         'nud_port
         '
         Me.nud_port.Location = New System.Drawing.Point(317, 52)
-        Me.nud_port.Maximum = New Decimal(New Integer() {65353, 0, 0, 0})
+        Me.nud_port.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
         Me.nud_port.Name = "nud_port"
         Me.nud_port.Size = New System.Drawing.Size(71, 25)
         Me.nud_port.TabIndex = 2
