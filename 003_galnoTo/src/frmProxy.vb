@@ -33,6 +33,7 @@ Public Class frmProxy
     Private Sub frmProxy_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Icon = APP.Icon
         p = ts_proxy.from_ini("")
+        populate()
         ' Save starts disabled until a test passes.
         Me.Bu_Save.Enabled = False
     End Sub
@@ -186,7 +187,7 @@ Public Class frmProxy
         Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
 
-    Private Sub tb_proxy_url_TextChanged(sender As Object, e As EventArgs) Handles tb_proxy_url.TextChanged
+    Private Sub tb_proxy_url_TextChanged(sender As Object, e As EventArgs) Handles tb_proxy_url.TextChanged, tb_proxy_user.TextChanged, tb_proxy_psw.TextChanged, cb_proxy_bypass_local.CheckedChanged
         handle_buttons()
     End Sub
 
