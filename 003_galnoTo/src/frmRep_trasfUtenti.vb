@@ -32,6 +32,7 @@ Public Class frmRep_trasfUtenti
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Oops!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
