@@ -23,6 +23,7 @@ Public Class frmSmartSync_Options
 
 
         ckSmartSync_Clear.Checked = ss.Clear
+        pa_clear.Enabled = ss.Clear
 
         ckSmartSync_Download.Checked = ss.BackgroundActions.HasFlag(ESyncAction.ClockData)
         ' Upload stays unchecked while the Pro module is not activable, even if the UserData flag
