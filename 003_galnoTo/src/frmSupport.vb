@@ -80,8 +80,8 @@ Public Class frmSupport
     Private Function ControlsMeetingValidate() As Boolean
         Dim res As Boolean = True
         Dim Mess As String = ""
-        Tb_MeetingAP.Text = Tb_AssistanceEmail.Text.Trim()
-        Tb_MeetingEmail.Text = Tb_AssistanceDescription.Text.Trim()
+        Tb_MeetingAP.Text = Tb_MeetingAP.Text.Trim()
+        Tb_MeetingEmail.Text = Tb_MeetingEmail.Text.Trim()
         If EmailAddressCheck(Tb_MeetingEmail.Text, False) = False Then
             res = False
             Mess &= "Indirizzo Email non è valido!" & NL
@@ -110,6 +110,7 @@ Public Class frmSupport
     End Sub
 
     Private Sub Bu_MeetingSend_Click(sender As Object, e As EventArgs) Handles Bu_MeetingSend.Click
+        If ControlsMeetingValidate() = False Then Return
         Dim Meeting As Integer
         ' TeamViewer sends 1 and telephone sends 0. With neither checked, Meeting stays 0.
         If Rb_MeetingTeamViewer.Checked = True Then Meeting = 1
