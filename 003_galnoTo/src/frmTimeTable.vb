@@ -266,6 +266,10 @@ Public Class frmTimeTable
     End Sub
 
     Private Sub Bu_NewTimeTable_Click(sender As Object, e As EventArgs) Handles Bu_NewTimeTable.Click
+        If IsModified Then
+            If MessageBox.Show("L'orario è stato modificato, salvare le modifiche prima di cambiara la selezione?", "Modifiche in corso", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then selected_TT.Save()
+            IsModified = False
+        End If
         selected_TT = New TS_TimeTable
         ' A timetable with an id below 1 makes the combo hold only that timetable, and disables
         ' selection and creation until it is saved or reverted.
@@ -420,7 +424,7 @@ Public Class frmTimeTable
         Cb_FlexType.DataBindings.Clear()
         ' Segment controls are disposed before the collection is cleared, because Clear alone only
         ' detaches them.
-        For Each ctrl As Control In FLP_Segmenti.Controls
+        For Each ctrl As Control In FLP_Segmenti.Controls.Cast(Of Control).ToList()
             ctrl.Dispose()
         Next
         FLP_Segmenti.Controls.Clear()
@@ -518,7 +522,7 @@ Public Class frmTimeTable
                 Dim rD As DataTable = FillDT(cn, strSQL, selected_TT.id)
 
                 For Each dr As DataRow In rD.Rows
-                    InfoAdd &= dr("deptName").ToString
+                    InfoAdd &= NL & dr("deptName").ToString
                     If Subject IsNot Nothing AndAlso
                         Subject.type = UserDeptType.Department AndAlso
                         Subject.id = CInt(dr("idDept").ToString) Then InfoAdd &= " (Attuale)"
@@ -758,7 +762,12 @@ Public Class frmTimeTable
     End Sub
 
     Private Sub Cb_showHidden_CheckedChanged(sender As Object, e As EventArgs) Handles ChB_showHidden.CheckedChanged
-        ' The reload goes through SelectedTimeTableChanged and may ask to save pending edits.
+        ' The reload replaces selected_TT with a fresh copy, so pending edits are offered for
+        ' saving first.
+        If IsModified Then
+            If MessageBox.Show("L'orario è stato modificato, salvare le modifiche prima di cambiara la selezione?", "Modifiche in corso", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then selected_TT.Save()
+            IsModified = False
+        End If
         LoadTimeTableCombo()
         UpdateUI()
     End Sub
