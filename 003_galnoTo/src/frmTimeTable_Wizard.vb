@@ -80,8 +80,8 @@ Public Class frmTimeTable_Wizard
                 ' All days share one value, so day 0 stands for the week.
                 TSB_Valore_Giorno.Value = New TimeSpan(0, ts.Days(0).ServiceChunk.Duration.TotalMinutes, 0)
 
-                For i = 0 To 6
-                    lw_week_days.Items(i).Checked = ts.Days(i).Length > 0
+                For Each lvi As ListViewItem In lw_week_days.Items
+                    lvi.Checked = ts.Days(CInt(lvi.Tag)).Length > 0
                 Next
 
             Case tp Is tp_precision
