@@ -30,13 +30,17 @@ Public Class frmUdisk_AV
                 End If
                 Dim ftype As String = Path.GetExtension(dPath)
 
-                If ftype = ".KQ" Then
+                If String.Equals(ftype, ".KQ", StringComparison.OrdinalIgnoreCase) Then
                     ' The first three bytes hold the record count, most significant byte first;
                     ' bytes 00 01 2C give 300.
                     Dim rc As Integer = BitConverter.ToInt32({data(2), data(1), data(0), &H0}, 0)                ' numero dei record
-                    ConvertKQ(data, rc)
-                    tabRegistrazioni.Text = "DOWNLOAD REGISTRAZIONI"
-                    textLogs.AppendText(String.Format("Lettura registrazioni su file...completata! ({0}){1}", rc.ToString, NL))
+                    If (data.Length - 3 - (rc * 14)) = 0 Then
+                        ConvertKQ(data, rc)
+                        tabRegistrazioni.Text = "DOWNLOAD REGISTRAZIONI"
+                        textLogs.AppendText(String.Format("Lettura registrazioni su file...completata! ({0}){1}", rc.ToString, NL))
+                    Else
+                        MessageBox.Show("File non valido!", "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    End If
                 Else
                     MessageBox.Show("File non valido!", "Avviso", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
