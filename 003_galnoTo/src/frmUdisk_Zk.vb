@@ -513,6 +513,7 @@ Public Class frmUdisk_Zk
             ' any remainder rejects the whole file before the list is touched.
             If Not filesize Mod 72 = 0 Then
                 MsgBox("Data Error!Please check whether you have chosen the right file!", MsgBoxStyle.Exclamation, "Error")
+                fs.Close()
                 Exit Sub
             End If
             Dim User_Count As Integer = filesize \ 72
