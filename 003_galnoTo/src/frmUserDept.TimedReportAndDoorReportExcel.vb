@@ -225,7 +225,7 @@ Partial Public Class frmUserDept
                         If tsglobal.STOP_ALL Then Return
 
                         'Utente
-                        Dim datarows() = tbl.Select($"[IdUser] = {idUser}", "RowOrder ASC")
+                        Dim datarows() = tbl.Select($"[IdUser] = {idUser} AND [idDept] = {idReparto}", "RowOrder ASC")
 
                         ' Each matching data row becomes its own sheet row, so one user can fill
                         ' several rows in RowOrder.
@@ -253,7 +253,7 @@ Partial Public Class frmUserDept
                                 ' file is written.
                                 ws.Cells(i_row, i_day + 3).Value = If(Not IsDBNull(dr("Day_" & i_day)), dr("Day_" & i_day), "")
                                 ws.ApplyBorders(i_row, i_day + 3, i_row, i_day + 3, ExcelBorderStyle.Thin)
-                                height = MeasureTextHeight(If(Not IsDBNull(ws.Cells(i_row, i_day + 3).Value), ws.Cells(i_row, i_day + 3).Value, ""), ws.Cells(i_row, day + 3).Style.Font, ws.Column(day + 3).Width)
+                                height = MeasureTextHeight(If(Not IsDBNull(ws.Cells(i_row, i_day + 3).Value), ws.Cells(i_row, i_day + 3).Value, ""), ws.Cells(i_row, i_day + 3).Style.Font, ws.Column(i_day + 3).Width)
                                 i_day += 1
                                 If height > maxHeight Then
                                     maxHeight = height
