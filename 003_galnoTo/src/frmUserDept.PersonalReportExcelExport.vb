@@ -251,8 +251,8 @@ Partial Public Class frmUserDept
                                 ws.Cells(ForeRows, 10).Value = zx.FormatIntegerForReport(record.Field(Of Integer?)("Strordinario_Night"), False)
                             Else
                                 '7 8 9 10
-                                ws.Cells(ForeRows, 7).Value = zx.FormatIntegerForReport(record.Field(Of Integer?)("Ordinario_Day") + record.Field(Of Integer?)("Ordinario_Night"), False)
-                                ws.Cells(ForeRows, 9).Value = zx.FormatIntegerForReport(record.Field(Of Integer?)("Strordinario_Day") + record.Field(Of Integer?)("Strordinario_Night"), False)
+                                ws.Cells(ForeRows, 7).Value = zx.FormatIntegerForReport(AddHours(record.Field(Of Integer?)("Ordinario_Day"), record.Field(Of Integer?)("Ordinario_Night")), False)
+                                ws.Cells(ForeRows, 9).Value = zx.FormatIntegerForReport(AddHours(record.Field(Of Integer?)("Strordinario_Day"), record.Field(Of Integer?)("Strordinario_Night")), False)
                                 ws.Cells(ForeRows, 7, ForeRows, 8).Merge = True
                                 ws.Cells(ForeRows, 9, ForeRows, 10).Merge = True
                             End If
@@ -385,11 +385,11 @@ Partial Public Class frmUserDept
                         Else
                             '7 8 7-8
                             '9 10 9-10
-                            ws.Cells(ForeRows, 7).Value = zx.FormatIntegerForReport(week.Sum(Function(x) x.Field(Of Integer?)("Ordinario_Day") + x.Field(Of Integer?)("Ordinario_Night")), False)
+                            ws.Cells(ForeRows, 7).Value = zx.FormatIntegerForReport(week.Sum(Function(x) AddHours(x.Field(Of Integer?)("Ordinario_Day"), x.Field(Of Integer?)("Ordinario_Night"))), False)
                             ws.Cells(ForeRows, 7, ForeRows, 8).Merge = True
                             ws.Cells(ForeRows, 7, ForeRows, 8).Style.Numberformat.Format = minDateMerge
 
-                            ws.Cells(ForeRows, 9).Value = zx.FormatIntegerForReport(week.Sum(Function(x) x.Field(Of Integer?)("Strordinario_Day") + x.Field(Of Integer?)("Strordinario_Night")), False)
+                            ws.Cells(ForeRows, 9).Value = zx.FormatIntegerForReport(week.Sum(Function(x) AddHours(x.Field(Of Integer?)("Strordinario_Day"), x.Field(Of Integer?)("Strordinario_Night"))), False)
                             ws.Cells(ForeRows, 9, ForeRows, 10).Merge = True
                             ws.Cells(ForeRows, 9, ForeRows, 10).Style.Numberformat.Format = minDateMerge
 
@@ -461,10 +461,10 @@ Partial Public Class frmUserDept
                     Else
                         '7 8 7-8
                         '9 10 9-10
-                        ws.Cells(ForeRows, 7).Value = zx.FormatIntegerForReport(recordsIduser2.Sum(Function(x) x.Field(Of Integer?)("Ordinario_Day") + x.Field(Of Integer?)("Ordinario_Night")), False)
+                        ws.Cells(ForeRows, 7).Value = zx.FormatIntegerForReport(recordsIduser2.Sum(Function(x) AddHours(x.Field(Of Integer?)("Ordinario_Day"), x.Field(Of Integer?)("Ordinario_Night"))), False)
                         ws.Cells(ForeRows, 7, ForeRows, 8).Merge = True
                         ws.Cells(ForeRows, 7, ForeRows, 8).Style.Numberformat.Format = minDateMerge
-                        ws.Cells(ForeRows, 9).Value = zx.FormatIntegerForReport(recordsIduser2.Sum(Function(x) x.Field(Of Integer?)("Strordinario_Day") + x.Field(Of Integer?)("Strordinario_Night")), False)
+                        ws.Cells(ForeRows, 9).Value = zx.FormatIntegerForReport(recordsIduser2.Sum(Function(x) AddHours(x.Field(Of Integer?)("Strordinario_Day"), x.Field(Of Integer?)("Strordinario_Night"))), False)
                         ws.Cells(ForeRows, 9, ForeRows, 10).Merge = True
                         ws.Cells(ForeRows, 9, ForeRows, 10).Style.Numberformat.Format = minDateMerge
                     End If
@@ -528,6 +528,11 @@ Partial Public Class frmUserDept
             End Using
 
         End Sub
+
+        Private Shared Function AddHours(a As Integer?, b As Integer?) As Integer?
+            If a Is Nothing AndAlso b Is Nothing Then Return Nothing
+            Return a.GetValueOrDefault() + b.GetValueOrDefault()
+        End Function
 
     End Class
 
