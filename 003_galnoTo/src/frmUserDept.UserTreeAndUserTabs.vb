@@ -228,6 +228,7 @@ Partial Public Class frmUserDept
                 End If
             Catch ex As Exception
                 CanProceed = False
+                msgErr = ex.Message
             End Try
 
             If msgErr.Length > 0 Then
@@ -326,7 +327,7 @@ Partial Public Class frmUserDept
                 Dim myStream As New MemoryStream
                 If (Not IsNothing(pictFoto.Image)) Then
                     pictFoto.Image.Save(myStream, pictFoto.Image.RawFormat)
-                    Dim Immagine As Byte() = myStream.GetBuffer()
+                    Dim Immagine As Byte() = myStream.ToArray()
                     fieldFoto = "?"
                     newUser.Pict = Immagine
                 End If
@@ -675,6 +676,7 @@ Partial Public Class frmUserDept
                                 LogoStream.WriteByte(myb)
                             Next
 
+                            LogoStream.Position = 0
                             pictFoto.Image = Image.FromStream(LogoStream)
                         Catch ex As Exception
                             pictFoto.Image = Nothing
