@@ -363,7 +363,7 @@ Partial Public Class frmUserDept
         Dim s1 = txUser_Card.Text
         Dim s2 = GetNumbers(s1)
         If s1 <> s2 Then
-            txUser_Pwd.Text = s2
+            txUser_Card.Text = s2
         End If
 
     End Sub
