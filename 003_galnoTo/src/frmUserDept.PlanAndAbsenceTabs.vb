@@ -38,7 +38,7 @@ Partial Public Class frmUserDept
 
 
         ' The timestamp suffix keeps repeated exports of the same selection from sharing a name.
-        Dim s As String = $"{System.Text.RegularExpressions.Regex.Replace(SEL.FullName, "/\s+|[\\.,\/]/g", "").Trim}_{Now.ToString("yyyy-MM-dd_HHmmss")}"
+        Dim s As String = $"{System.Text.RegularExpressions.Regex.Replace(SEL.FullName, "\s+|[\\.,\/]", "").Trim}_{Now.ToString("yyyy-MM-dd_HHmmss")}"
 
 
         Call tscore.mdlComune.ExportDataFromDataTable(ToolKit.mysql.FillDT(q), s)
@@ -121,13 +121,15 @@ Partial Public Class frmUserDept
         ' other subjects never open the editor.
         If ((s_t.selected_UserDept.id <> s_t.UserDept.id) Or (s_t.selected_UserDept.type <> s_t.UserDept.type)) Then Exit Sub
         ' The cell's back colour is passed on so the editor shows the schedule's colour.
-        If New frmPlan With {.ISel = s_t.UserDept, .SelectedName = Me.SEL.FullName, .idPlan = s_t.idSchedule, .SelectedColor = hit_info.SubItem.BackColor}.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim ReloadYear As Integer = 0
-            If pPlan.Visible Then
-                If IsNumeric(lTurnoAnno.Text) Then ReloadYear = CInt(lTurnoAnno.Text)
+        Using fPlan As New frmPlan With {.ISel = s_t.UserDept, .SelectedName = Me.SEL.FullName, .idPlan = s_t.idSchedule, .SelectedColor = hit_info.SubItem.BackColor}
+            If fPlan.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Dim ReloadYear As Integer = 0
+                If pPlan.Visible Then
+                    If IsNumeric(lTurnoAnno.Text) Then ReloadYear = CInt(lTurnoAnno.Text)
+                End If
+                prepara_pPlan(ReloadYear)
             End If
-            prepara_pPlan(ReloadYear)
-        End If
+        End Using
     End Sub
 
     Private Sub LoadLPlanContextMenu()
