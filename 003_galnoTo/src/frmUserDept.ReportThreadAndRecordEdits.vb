@@ -254,12 +254,14 @@ Partial Public Class frmUserDept
 
             End Select
 
-            crv.Show()
+            Me.Invoke(Sub()
+                          crv.Show()
 
-            labPresenze_Wait.Visible = False
-            panPresenze.ResumeDrawing()
+                          labPresenze_Wait.Visible = False
+                          panPresenze.ResumeDrawing()
 
-            System.Windows.Forms.Cursor.Current = Cursors.Default
+                          System.Windows.Forms.Cursor.Current = Cursors.Default
+                      End Sub)
             If InvokeRequired Then
                 ' Posts completion to the UI thread without waiting. It only runs when called
                 ' from another thread.
@@ -500,13 +502,12 @@ Partial Public Class frmUserDept
                 ' Column order is Numero 0, Cognome 1, Nome 2, Reparto 3, then the added
                 ' columns 4 to 6. SetField below relies on these positions.
                 Dim id As Integer = r(0)
-                ' Takes only the newest valid record, matched against the MySQL server's
-                ' current date.
+                ' Takes only the newest valid record, matched against the requested date.
                 Dim DT_rec As DataTable =
                     mysql.FillDT($"Select r.logAction, r.LogTime, r.LogMode, r.deviceNum, d.devName " &
                            $"FROM ts_records r LEFT JOIN ts_devices d On r.deviceNum = d.devNum " &
-                           $"WHERE Date(logTime) = CURDATE() And valid = True And IdUser = @id {where} " &
-                           $"ORDER BY LogTime DESC LIMIT 1", id)
+                           $"WHERE Date(logTime) = @day And valid = True And IdUser = @id {where} " &
+                           $"ORDER BY LogTime DESC LIMIT 1", D1.Date, id)
 
                 For Each row In DT_rec.Rows
                     r.SetField(4, If(String.IsNullOrEmpty(row.Item(0).ToString), "", row.Item(0).ToString))
