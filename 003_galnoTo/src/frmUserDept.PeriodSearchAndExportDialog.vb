@@ -511,17 +511,17 @@ Partial Public Class frmUserDept
         End If
 
         'create a graphics object to measure the text's width and height
-        Dim Bmp As New Bitmap(1, 1)
-        Dim g = Graphics.FromImage(Bmp)
+        Dim stringSize As SizeF
+        Using Bmp As New Bitmap(1, 1), g = Graphics.FromImage(Bmp), f As New Font(font.Name, font.Size)
 
 
-        'instruct the graphics object to calculate the size
-        'the first paramater is the string
-        'second parameter is the font
-        'third parameter is the maximum width
-        Dim stringSize As SizeF = g.MeasureString(text, New Font(font.Name, font.Size), width * 7.5)
-        'free up the resources used by the graphics object
-        g.Dispose()
+            'instruct the graphics object to calculate the size
+            'the first paramater is the string
+            'second parameter is the font
+            'third parameter is the maximum width
+            stringSize = g.MeasureString(text, f, width * 7.5)
+            'free up the resources used by the graphics object
+        End Using
 
         'we only need the height, so only return that
         Const c_rowHeightMax As Integer = 409
