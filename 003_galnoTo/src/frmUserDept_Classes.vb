@@ -226,7 +226,7 @@ Partial Public Class frmUserDept
                                     ws.Cells(rowIndex, dayCol + 3).Value = ""
                                 End If
                                 tscore.mdlExtensions.ApplyBorders(ws, rowIndex, dayCol + 3, rowIndex, dayCol + 3, ExcelBorderStyle.Thin)
-                                height = Owner.MeasureTextHeight(ws.Cells(rowIndex, dayCol + 3).Value.ToString(), ws.Cells(rowIndex, dayIndex + 3).Style.Font, CInt(ws.Column(dayIndex + 3).Width))
+                                height = Owner.MeasureTextHeight(ws.Cells(rowIndex, dayCol + 3).Value.ToString(), ws.Cells(rowIndex, dayCol + 3).Style.Font, CInt(ws.Column(dayCol + 3).Width))
                                 dayCol += 1
                                 If height > maxHeight Then
                                     maxHeight = height
