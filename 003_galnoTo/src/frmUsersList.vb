@@ -109,7 +109,7 @@ Public Class frmUsersList
             ReDim Preserve deptFilter(q - 1)
             Array.Sort(deptFilter)
             For Each dept As Short In deptFilter
-                If dept > deptFilter(0) Then
+                If dept <> idDept Then
                     query &= " OR ts_users.idDept = " & dept
                 End If
             Next
@@ -270,8 +270,8 @@ Public Class frmUsersList
                            & "Si desidera caricare anche le informazioni sui volti?" & NL & NL _
                            & "Annulla: interrompe l'operazione",
                            "Esportazione utenti",
-                           MessageBoxButtons.YesNo,
-                           MessageBoxIcon.Question) = DialogResult.No Then Exit Sub
+                           MessageBoxButtons.YesNoCancel,
+                           MessageBoxIcon.Question) = DialogResult.Cancel Then Exit Sub
 
         Dim aux As New List(Of TS_User)
 
