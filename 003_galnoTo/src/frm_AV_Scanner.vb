@@ -70,7 +70,7 @@ Public Class frm_AV_Scanner
                                                          bu_scan.Enabled = True
                                                      End Sub)
                                           Else
-                                              Me.Close()
+                                              Invoke(Sub() Me.Close())
                                           End If
                                       End Sub)
         thScan.Start()
