@@ -63,14 +63,14 @@ Module mdlSupport
         ' p is the current date as MMyyyydd (eight digits), passed through cryptNum and
         ' URL-encoded, so its value changes every day.
         Dim tasks = InviaWeb(ts_WebServices, $"?p={System.Web.HttpUtility.UrlEncode(ToolKit.common.cryptNum(Now.ToString("MMyyyydd")))}" & "&o=get_task_list", False)
-        Dim result = ts_WebServices & $"?p={System.Web.HttpUtility.UrlEncode(ToolKit.common.cryptNum(Now.ToString("MMyyyydd")))}" &
+        Dim result = InviaWeb(ts_WebServices, $"?p={System.Web.HttpUtility.UrlEncode(ToolKit.common.cryptNum(Now.ToString("MMyyyydd")))}" &
                               "&o=insert_task" &
                               $"&ea={System.Web.HttpUtility.UrlEncode(APP.Account.email)}" &
                               $"&es={System.Web.HttpUtility.UrlEncode(Emailsender)}" &
-                              $"&t={System.Web.HttpUtility.UrlEncode(type)}"
+                              $"&t={System.Web.HttpUtility.UrlEncode(type)}", False)
 
-        ' The result is True only when the task-list reply is exactly "1".
-        If tasks = "1" Then
+        ' The result is True only when the insert-task reply is exactly "1".
+        If result = "1" Then
             Return True
         Else
             Return False
@@ -82,9 +82,9 @@ Module mdlSupport
         Dim request As HttpWebRequest = WebRequest.Create(DestinationUrl)
         request.SetProxy(APP.ProxyConf.Proxy)
 
-        Dim bytes As Byte() = System.Text.Encoding.ASCII.GetBytes(RequestXml)
+        Dim bytes As Byte() = System.Text.Encoding.UTF8.GetBytes(RequestXml)
         request.ContentType = "text/xml; encoding='utf-8'"
-        ' ContentLength is the ASCII byte count of RequestXml, which must match what is written to
+        ' ContentLength is the UTF-8 byte count of RequestXml, which must match what is written to
         ' the stream.
         request.ContentLength = bytes.Length
         request.Method = "POST"
@@ -95,14 +95,16 @@ Module mdlSupport
 
         ' GetResponse raises a WebException for error statuses. Any other status that is not OK
         ' returns Nothing.
-        Dim responseStream As HttpWebResponse = request.GetResponse
-        If responseStream.StatusCode = HttpStatusCode.OK Then
-            Dim responseReader As StreamReader =
-                New StreamReader(responseStream.GetResponseStream)
-            Dim responseData As String = responseReader.ReadToEnd
+        Using responseStream As HttpWebResponse = request.GetResponse
+            If responseStream.StatusCode = HttpStatusCode.OK Then
+                Using responseReader As StreamReader =
+                    New StreamReader(responseStream.GetResponseStream)
+                    Dim responseData As String = responseReader.ReadToEnd
 
-            Return responseData
-        End If
+                    Return responseData
+                End Using
+            End If
+        End Using
         Return Nothing
     End Function
 End Module
