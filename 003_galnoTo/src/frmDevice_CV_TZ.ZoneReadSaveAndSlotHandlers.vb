@@ -204,7 +204,7 @@ Partial Public Class frmDevice_CV_TZ
             If orari(i).Substring(16, 8) = "00000000" Then orari(i) = orari(i).Substring(0, 16) + "00010000" + orari(i).Substring(24, orari(i).Length - 24)
             If orari(i).Substring(24, 8) = "00000000" Then orari(i) = orari(i).Substring(0, 24) + "00010000" + orari(i).Substring(32, orari(i).Length - 32)
             If orari(i).Substring(32, 8) = "00000000" Then orari(i) = orari(i).Substring(0, 32) + "00010000"
-            devices_shared.CV.CVSetTimeSegment(0, orari(i), numericTZ.Value, CSByte(i), returnVal)
+            devices_shared.CV.CVSetTimeSegment(0, orari(i), newTZ, CSByte(i), returnVal)
             ' Days are written one at a time from slot 0. On the first failure, the earlier days
             ' are already on the terminal and the rest are not sent. The function returns False,
             ' so Salva stays enabled and OkEsci keeps the dialog open.
