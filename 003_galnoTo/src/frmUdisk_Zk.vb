@@ -493,10 +493,10 @@ Public Class frmUdisk_Zk
         Dim filesize As Integer
         Dim idUser As Integer
         Dim privilegio As Integer
-        Dim card As String = ""
-        Dim group As Integer
+        Dim timeZones As String = ""
+        Dim card As Integer
         Dim pwd As String = ""
-        Dim face As Integer
+        Dim group As Integer
         Dim username As String = ""
         Dim terminalID As String = ""
 
@@ -526,22 +526,22 @@ Public Class frmUdisk_Zk
                     ' Record k starts at byte k * 72, so record 2 covers bytes 144 to 215.
                     buffer(x) = data(k * 72 + x)
                 Next
-                ssruser.GetSSRUserInfoFromDat(buffer, idUser, privilegio, pwd, username, group, face, card, terminalID)
+                ssruser.GetSSRUserInfoFromDat(buffer, idUser, privilegio, pwd, username, card, group, timeZones, terminalID)
                 terminalID = Trim(terminalID)
                 'Aggiungi l'elemento nell'elenco da cui effettuare il carico
                 LL = lUpUtenti.Items.Add(terminalID)
                 LL.Name = terminalID
                 LL.Tag = idUser.ToString
                 LL.SubItems.Add(username)
-                LL.SubItems.Add(group.ToString)
+                LL.SubItems.Add(card.ToString)
                 LL.SubItems.Add(pwd)
-                LL.SubItems.Add(face.ToString)
+                LL.SubItems.Add(group.ToString)
                 If privilegio = 0 Then
                     LL.SubItems.Add("Utente")
                 Else
                     LL.SubItems.Add("Admin")
                 End If
-                LL.SubItems(1).Tag = card.ToString
+                LL.SubItems(1).Tag = timeZones
                 buffer = Nothing
             Next
             fs.Close()
@@ -627,11 +627,11 @@ Public Class frmUdisk_Zk
                 If LL.SubItems(5).Text = "Admin" Then privilege = 14
                 ' SubItems(1).Tag must not be Nothing. Both the file loader and Upload_AddToList
                 ' set it.
-                Dim terminalID As String = LL.SubItems(1).Tag.ToString.Trim 'ID terminale
+                Dim timeZones As String = LL.SubItems(1).Tag.ToString.Trim 'Fasce orarie
                 ' Tag holds the sequential index assigned above. It must parse as an integer.
                 Dim idUser As Integer = Convert.ToInt32(LL.Tag.ToString.Trim) 'Indice sequenziale
                 Dim SingleUser(71) As Byte
-                ssruser.SetSSRUserInfoToDat(SingleUser, idUser, privilege, pwd, username, card, group, terminalID, userNum)
+                ssruser.SetSSRUserInfoToDat(SingleUser, idUser, privilege, pwd, username, card, group, timeZones, userNum)
                 Array.Copy(SingleUser, 0, cr, kk, 72)
                 SingleUser = Nothing
                 kk += 72
