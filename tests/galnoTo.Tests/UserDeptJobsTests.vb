@@ -275,6 +275,10 @@ Public Class UserDeptJobsTests
         msg &= Answering(DialogResult.OK, Sub() Click("Utenti_salva"))
         Assert.Equal($"verdi.example.com{vbCrLf}{vbCrLf}Indirizzo eMail non valido|Num.Utente già in uso! (Rossi{Tag} Mario)|", msg.Replace(vbLf, vbCrLf).Replace(vbCr & vbCrLf, vbCrLf))
         num.Value = Rossi.idUser + 2
+        ' Non-digits typed in the badge are dropped from it and leave the PIN alone.
+        Ctl(Of TextBox)("txUser_Pwd").Text = "55"
+        Ctl(Of TextBox)("txUser_Card").Text = "12a"
+        Assert.Equal({"12", "55"}, {Ctl(Of TextBox)("txUser_Card").Text, Ctl(Of TextBox)("txUser_Pwd").Text})
         Answering(DialogResult.OK, Sub() Click("Utenti_salva"))
         Assert.Equal($"{Prod} verdi@example.com", Scalar("SELECT CONCAT(idDept, ' ', email) FROM ts_users WHERE idUser = @n AND Name_Last = @c", Rossi.idUser + 2, "Verdi" & Tag))
     End Sub
@@ -466,8 +470,8 @@ Public Class UserDeptJobsTests
         AppFixture.Raise(lv, mouse, New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0))
     End Sub
 
-    Private Shared Sub Pick(d As Form, idTime As Integer)
-        Dim cb = AppFixture.Find(Of ComboBox)(d, "CB_TimeTables")
+    Private Shared Sub Pick(d As Form, idTime As Integer, Optional combo As String = "CB_TimeTables")
+        Dim cb = AppFixture.Find(Of ComboBox)(d, combo)
         cb.SelectedItem = cb.Items.Cast(Of TS_TimeTable).Single(Function(t) t.id = idTime)
         GetType(ComboBox).GetMethod("OnSelectionChangeCommitted", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(cb, {EventArgs.Empty})
     End Sub
@@ -570,6 +574,20 @@ Public Class UserDeptJobsTests
             End Function))
         Dim y = Today.Year
         Assert.Equal($"Le modifiche influenzeranno anche le pianificazioni dei seguenti reparti e utenti:{ToolKit.common.NL}{ToolKit.common.NL}Bianchi{Tag} Anna - dal 01/01/{y} al 31/12/{y}{ToolKit.common.NL}{ToolKit.common.NL}Continuare?|", warning)
+    End Sub
+
+    <Fact>
+    Public Sub the_timetable_managers_New_saves_the_pending_edits_when_asked()
+        Dim tt = ToolKit.mysql.Execute_ReturnInsert("INSERT INTO ts_timetables (timeName) VALUES (@n)", "Base" & Tag)
+        f.SEL = Rossi
+        AppFixture.OnDialog(Of galnoTo.frmTimeTable)(Ctl(Of Button)("Bu_ManageTimeTables"),
+            Function(t)
+                Pick(t, tt, "Cb_SelectedTimetable")
+                AppFixture.Find(Of TextBox)(t, "Tb_TimeTableName").Text = "Rinominato" & Tag
+                Return Answering(DialogResult.Yes, Sub() AppFixture.Find(Of Button)(t, "Bu_NewTimeTable").PerformClick())
+            End Function)
+        ' Yes to the save question saves the renamed timetable, not the blank new one.
+        Assert.Equal({"Rinominato" & Tag, "0"}, {Scalar("SELECT timeName FROM ts_timetables WHERE idTime = @i", tt), Scalar("SELECT COUNT(*) FROM ts_timetables WHERE timeName = ''")})
     End Sub
 
     <Fact>
