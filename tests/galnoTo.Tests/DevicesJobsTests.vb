@@ -56,8 +56,10 @@ Public Class DevicesJobsTests
             ' No keeps them, Yes clears them
             Boxes(Sub() Click(f, "TermCancRec"), DialogResult.No)
             Assert.Equal("2", AppFixture.Find(Of Label)(f, "labRec").Text)
-            Boxes(Sub() Click(f, "TermCancRec"))
+            Dim asked = Boxes(Sub() Click(f, "TermCancRec"))
             Assert.Equal("0", AppFixture.Find(Of Label)(f, "labRec").Text)
+            ' one confirmation, one question with the count, nothing after the clearing
+            Assert.Equal({"L'operazione cancellerà tutte le registrazioni presenti sul marcatempo", "Record in memoria: 2"}, asked.Select(Function(s) s.Split({vbCr, vbLf}, StringSplitOptions.None)(0)))
             Close(f)
         Next
     End Sub

@@ -321,6 +321,13 @@ Public Class OptionsJobsTests
             Next
             Assert.Equal($"Cantiere A {Tag};Cantiere B {Tag}", names())
             Dim Nodes As Func(Of TreeNodeCollection, IEnumerable(Of TreeNode)) = Function(c) c.Cast(Of TreeNode).SelectMany(Function(x) {x}.Concat(Nodes(x.Nodes)))
+            ' a saved project's unsaved new name outlasts a visit to the work codes page
+            tree.SelectedNode = Nodes(tree.Nodes).First(Function(x) x.Text.StartsWith("Cantiere B"))
+            AppFixture.Find(Of TextBox)(f, "Tb_ProjectName").Text = "Cantiere C"
+            AppFixture.Find(Of TabControl)(f, "TC_ProjectWorkcodes").SelectedIndex = 1
+            AppFixture.Find(Of TabControl)(f, "TC_ProjectWorkcodes").SelectedIndex = 0
+            Assert.Equal("Cantiere C", AppFixture.Find(Of TextBox)(f, "Tb_ProjectName").Text)
+            Assert.True(AppFixture.Find(Of Button)(f, "Bu_ProjectSaveChanges").Enabled)
             tree.SelectedNode = Nodes(tree.Nodes).First(Function(x) x.Text.StartsWith("Cantiere A"))
             ' No keeps it, Yes removes it
             Assert.Equal({"Rimozione Progetto"}, Answering(Sub() Click(f, "Bu_DeleteProject"), DialogResult.No))

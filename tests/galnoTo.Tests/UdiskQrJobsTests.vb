@@ -31,8 +31,8 @@ Public Class UdiskQrJobsTests
         Return TS_Device.FromID(id)
     End Function
 
-    ''' <summary>Runs act: message boxes are answered Yes/OK, file dialogs given file; returns the boxes' texts.</summary>
-    Private Shared Function Boxes(act As Action, Optional file As String = Nothing) As List(Of String)
+    ''' <summary>Runs act: message boxes are answered Yes/OK (or the button named answer), file dialogs given file; returns the boxes' texts.</summary>
+    Private Shared Function Boxes(act As Action, Optional file As String = Nothing, Optional answer As String = Nothing) As List(Of String)
         Dim seen As New List(Of String)
         Using tm As New Timer With {.Interval = 100}
             AddHandler tm.Tick, Sub()
@@ -40,7 +40,9 @@ Public Class UdiskQrJobsTests
                                         If box.GetType().Name = "MessageBoxForm" Then
                                             seen.Add(MessageText(box))
                                             ' Mono's box buttons carry no DialogResult: Yes/OK come first
-                                            box.Controls.OfType(Of Button)().OrderBy(Function(x) x.Left).First().PerformClick()
+                                            Dim bs = box.Controls.OfType(Of Button)().OrderBy(Function(x) x.Left)
+                                            Dim b = If(bs.FirstOrDefault(Function(x) x.Text.Replace("&", "") = answer), bs.First())
+                                            b.PerformClick()
                                         ElseIf box.GetType().Name = "DialogForm" Then
                                             AnswerFileDialog(box, file)
                                         End If
@@ -186,6 +188,19 @@ Public Class UdiskQrJobsTests
             list.Items(1).Selected = True
             Click(f, "UpElimina")
             Assert.StartsWith("Salvataggio file completato!", Boxes(Sub() Click(f, "UpSalva"), file:=saved).Single())
+            ' No to also loading faces still adds the picked user, and the users list closes
+            ToolKit.mysql.Execute("INSERT INTO ts_users (idUser, Username, Name_Last) VALUES (7404, 'Viola', 'Viola')")
+            Dim closed As Object = Nothing
+            Boxes(Sub() closed = AppFixture.OnDialog(Of galnoTo.frmUsersList)(AppFixture.Find(Of Button)(f, "UpCarica"),
+                    Function(u)
+                        Dim closing = False
+                        AddHandler u.FormClosing, Sub() closing = True
+                        AppFixture.Find(Of ListView)(u, "listUtentiDB").Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "7404").Selected = True
+                        Click(u, "Abbina")
+                        Return closing
+                    End Function), answer:="No")
+            Assert.Equal("7404", String.Join(",", list.Items.Cast(Of ListViewItem).Select(Function(i) i.Text)))
+            Assert.True(CBool(closed))
         End Using
         ' Blu keeps his index 1, Gialli takes the free 2, as an administrator (14) with his card and group
         Dim b = IO.File.ReadAllBytes(saved)
