@@ -253,7 +253,10 @@ Public Class OptionsJobsTests
             AppFixture.SetField(f, "ID_UserDept", -1)
             f.Show()
             Dim Press = Sub(text As String) AppFixture.Raise(All(f).OfType(Of Button).First(Function(b) b.Text = text), "OnClick", EventArgs.Empty)
+            Dim shown = AppFixture.Member(f, "SmartExport")
             AppFixture.Find(Of TabControl)(f, "Tc_Main").SelectedTab = AppFixture.Find(Of TabPage)(f, "Tp_Schema")
+            ' entering the schema tab reads the selected schema again a moment later: the new one is built after that
+            WaitFor(Function() AppFixture.Member(f, "SmartExport") IsNot shown)
             Press(mdlComune.LoopTypeToString(LoopType.Users))
             ' the objects go into the users' loop, selected in the schema tree
             Dim ov = AppFixture.Find(Of TreeView)(f, "Tv_SEObjectView")
