@@ -284,10 +284,24 @@ Public Class DeviceSettingsJobsTests
                 Boxes(Sub() C(Of NumericUpDown)(z, "numericTZ").Value = 3, DialogResult.No)
                 Assert.Equal(2D, C(Of NumericUpDown)(z, "numericTZ").Value)
                 Assert.Equal("19:00", C(Of DateTimePicker)(z, "lun3in").Text)
+                ' Yes when that save fails (slot 3 starts after its end) also keeps the zone and its edits
+                Dim failed = Boxes(Sub() C(Of NumericUpDown)(z, "numericTZ").Value = 3)
+                Assert.StartsWith("Sono presenti degli errori", failed.Last())
+                Assert.Equal(2D, C(Of NumericUpDown)(z, "numericTZ").Value)
+                Assert.Equal("19:00", C(Of DateTimePicker)(z, "lun3in").Text)
             End Sub)
         Assert.Matches("^Sono presenti degli errori:\s+Lunedì - Segmento 2:[^\n]+$", said.Single())
         Dialog(Of galnoTo.frmDevice_CV_TZ)(cv, "CV_SetTZ",
             Sub(z) Assert.Equal({"08:00", "12:00", "14:00", "18:00", "00:00"}, {"lun1in", "lun1out", "lun2in", "lun2out", "lun3in"}.Select(Function(x) C(Of DateTimePicker)(z, x).Text)))
+        ' Yes when switching zone saves the edits to the zone being edited, not to the new one
+        Dialog(Of galnoTo.frmDevice_CV_TZ)(cv, "CV_SetTZ",
+            Sub(z)
+                C(Of DateTimePicker)(z, "lun3out").Value = At(20)
+                Assert.Equal({"Salvare le modifiche a TimeZone n. 2"}, Boxes(Sub() C(Of NumericUpDown)(z, "numericTZ").Value = 3))
+                Assert.Equal("00:00", C(Of DateTimePicker)(z, "lun3out").Text)
+                C(Of NumericUpDown)(z, "numericTZ").Value = 2
+                Assert.Equal("20:00", C(Of DateTimePicker)(z, "lun3out").Text)
+            End Sub)
         Close(cv)
 
         ' the iris terminal's dialog, behind the button the designer hides
@@ -370,6 +384,9 @@ Public Class DeviceSettingsJobsTests
         Assert.Equal({"12a non è un numero card valido!", "Nuova Admin Card: 0000123456"}, said)
         Dim cvDev = Field(devices_shared.CV, "dev")
         Assert.Equal("0001E240", Field(cvDev, "MasterCard"))
+        ' a 10-digit card above 2147483647 is set too
+        Assert.Equal({"Nuova Admin Card: 4000000000"}, Boxes(Sub() Click(f, "CV_SetAdmin"), typed:={"4000000000"}))
+        Assert.Equal("EE6B2800", Field(cvDev, "MasterCard"))
 
         C(Of CheckBox)(f, "CV_ckAPB").Checked = True
         C(Of ComboBox)(f, "CV_cSecondario").SelectedIndex = 1
