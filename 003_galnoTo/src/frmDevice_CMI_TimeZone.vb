@@ -76,12 +76,14 @@ Public Class frmDevice_CMI_TimeZone
     End Sub
 
     ''' <summary>
-    ''' Mono's bindings do not follow PropertyChanged of a nested member: the pickers and the day
-    ''' name take the shown day's values again.
+    ''' Mono's bindings keep the day they were made on and do not follow PropertyChanged of a nested
+    ''' member: the pickers and the day name are bound again, to the day shown now.
     ''' </summary>
     Private Sub ShowData()
         For Each c As Control In {Dtp1_Start, Dtp1_End, Dtp2_Start, Dtp2_End, Dtp3_Start, Dtp3_End, Dtp4_Start, Dtp4_End, Dtp5_Start, Dtp5_End, Lb_DayName}
-            c.DataBindings(0).ReadValue()
+            Dim b As Binding = c.DataBindings(0)
+            c.DataBindings.Remove(b)
+            c.DataBindings.Add(New Binding(b.PropertyName, TzMan.Data.SelectedSched.SelectedDay, b.BindingMemberInfo.BindingField))
         Next
     End Sub
 
