@@ -313,7 +313,14 @@ Public Class DeviceSettingsJobsTests
                 p.DataBindings(0).WriteValue() ' as the picker's focus leaving does
                 Click(z, "Bu_Save")
             End Sub)
-        Dialog(Of galnoTo.frmDevice_CMI_TimeZone)(iris, "CMI_TZ", Sub(z) Assert.Equal("07:30", C(Of DateTimePicker)(z, "Dtp2_End").Text))
+        Dialog(Of galnoTo.frmDevice_CMI_TimeZone)(iris, "CMI_TZ",
+            Sub(z)
+                Assert.Equal("07:30", C(Of DateTimePicker)(z, "Dtp2_End").Text)
+                ' another schedule shows its own times and leaves nothing to save
+                C(Of ToolStrip)(z, "Ts_Selection").Items("Tsb_2Scheduale").PerformClick()
+                Assert.Equal("00:00", C(Of DateTimePicker)(z, "Dtp2_End").Text)
+                Assert.False(C(Of Button)(z, "Bu_Save").Enabled OrElse C(Of Button)(z, "Bu_Undo").Enabled)
+            End Sub)
         Close(iris)
     End Sub
 
