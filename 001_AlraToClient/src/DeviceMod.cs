@@ -8,8 +8,8 @@ namespace AlraTo.Client
     /// </summary>
     public class DeviceMod
     {
-        public const String UMXC_ENROL_MODE = "Slave";
+        public const String UMXC_ENROL_MODE = "Enrol";
         public const String UMXC_RECOG_MODE = "Recog";
-        public const String UMXC_USE_MODE = "Enrol";
+        public const String UMXC_USE_MODE = "Slave";
     }
 }
