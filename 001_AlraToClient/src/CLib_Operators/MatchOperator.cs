@@ -108,9 +108,9 @@ namespace AlraTo.Client.CLib_Operators
 
             // The template is always built from the enrollment fields, whether or not any eye
             // image was present.
-            matchDataEventArgs.IrisTemplate = new IrisTemplate(
-                matchData.leftEyeEnrollIrisTemplate,
-                matchData.rightEyeEnrollIrisTemplate);
+            matchDataEventArgs.IrisTemplate = CreateIrisTemplate(
+                UMXUtil.GetString(matchData.leftEyeEnrollIrisTemplate),
+                UMXUtil.GetString(matchData.rightEyeEnrollIrisTemplate));
 
             String irisOffFaceString = UMXUtil.GetString(matchData.irisOffFace);
             if (!String.IsNullOrEmpty(irisOffFaceString))
@@ -135,7 +135,7 @@ namespace AlraTo.Client.CLib_Operators
                     matchData.farOffFaceRoll,
                     matchData.farOffFaceScore,
                     matchData.farOffFaceLEDState);
-                matchDataEventArgs.FarOffFaceFeature = new FaceFeature(matchData.farOffFaceFeature);
+                matchDataEventArgs.FarOffFaceFeature = CreateFaceFeature(UMXUtil.GetString(matchData.farOffFaceFeature));
             }
 
             String farOnFaceString = UMXUtil.GetString(matchData.farOnFace);
@@ -152,7 +152,7 @@ namespace AlraTo.Client.CLib_Operators
                     matchData.farOnFaceRoll,
                     matchData.farOnFaceScore,
                     matchData.farOnFaceLEDState);
-                matchDataEventArgs.FarOnFaceFeature = new FaceFeature(matchData.farOnFaceFeature);
+                matchDataEventArgs.FarOnFaceFeature = CreateFaceFeature(UMXUtil.GetString(matchData.farOnFaceFeature));
             }
 
             String nearOffFaceString = UMXUtil.GetString(matchData.nearOffFace);
@@ -169,7 +169,7 @@ namespace AlraTo.Client.CLib_Operators
                     matchData.nearOffFaceRoll,
                     matchData.nearOffFaceScore,
                     matchData.nearOffFaceLEDState);
-                matchDataEventArgs.NearOffFaceFeature = new FaceFeature(matchData.nearOffFaceFeature);
+                matchDataEventArgs.NearOffFaceFeature = CreateFaceFeature(UMXUtil.GetString(matchData.nearOffFaceFeature));
             }
 
             String nearOnFaceString = UMXUtil.GetString(matchData.nearOnFace);
@@ -186,7 +186,7 @@ namespace AlraTo.Client.CLib_Operators
                     matchData.nearOnFaceRoll,
                     matchData.nearOnFaceScore,
                     matchData.nearOnFaceLEDState);
-                matchDataEventArgs.NearOnFaceFeature = new FaceFeature(matchData.nearOnFaceFeature);
+                matchDataEventArgs.NearOnFaceFeature = CreateFaceFeature(UMXUtil.GetString(matchData.nearOnFaceFeature));
             }
 
             onMatchDataHandler(matchDataEventArgs);
