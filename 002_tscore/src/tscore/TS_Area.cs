@@ -39,9 +39,9 @@ namespace tscore
             parent_id = 0;
             name = "new area";
         }
-        public TS_Area(int parent_id) : this() {
+        public TS_Area(int id) : this() {
             using (MySqlConnection cn = ToolKit.mysql.NewCN())
-                populate(parent_id, cn);
+                populate(id, cn);
         }
         public TS_Area(int id, MySqlConnection cn) : this() { populate(id, cn); }
         public TS_Area(DataRow dr) : this() { populate(dr); }
