@@ -278,9 +278,13 @@ Partial Public Class frmUserDept
     Friend Function Ubio_FindDevice() As Boolean
 
         ' Waits at most 2500 ms for the shared mutex, and searches only while STOP_ALL is not set.
-        If CBool((mut.WaitOne(2500) And Not STOP_ALL)) Then
+        Dim owned As Boolean = mut.WaitOne(2500)
+        If CBool((owned And Not STOP_ALL)) Then
             ' No search while another device operation has marked the devices as busy.
-            If devices_shared.occupato_AV Or devices_shared.occupato_AV_old Then Return False
+            If devices_shared.occupato_AV Or devices_shared.occupato_AV_old Then
+                mut.ReleaseMutex()
+                Return False
+            End If
 
             Ubio_FindDevice = find_ubio()
             If Ubio_FindDevice Then
@@ -292,7 +296,8 @@ Partial Public Class frmUserDept
 
             End If
         End If
-        mut.ReleaseMutex()
+        ' Only a wait that took the mutex releases it.
+        If owned Then mut.ReleaseMutex()
     End Function
 
     Friend Sub Ubio_CheckPlugged()
