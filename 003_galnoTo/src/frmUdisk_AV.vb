@@ -135,9 +135,10 @@ Public Class frmUdisk_AV
                     ' The import assumes the grid is bound to kqFileRecord, as only ConvertKQ is
                     ' reached from ApriReg.
                     Dim item As kqFileRecord = row.DataBoundItem
+                    ' An ID above Integer.MaxValue fits no user, so its clocking is left out.
+                    If item.ID_Utente > Integer.MaxValue Then Continue For
                     Dim rest As New TS_Record
                     rest.deviceNum = device.devNum
-                    ' CInt throws OverflowException for IDs above Integer.MaxValue.
                     rest.idUser = CInt(item.ID_Utente)
                     rest.logAction = item.RecordType
                     rest.logCode = item.Codice_Lavoro
@@ -153,6 +154,7 @@ Public Class frmUdisk_AV
 
                 For Each row As DataGridViewRow In DGV_DownReg.Rows
                     Dim item As kqFileRecord = row.DataBoundItem
+                    If item.ID_Utente > Integer.MaxValue Then Continue For
                     Dim rest As New TS_Record
                     rest.deviceNum = device.devNum
                     rest.idUser = CInt(item.ID_Utente)

@@ -112,10 +112,11 @@ Public Class UdiskQrJobsTests
                      Next
                      Return b.ToArray()
                  End Function
-        Dim recs = {(7201L, #2026-03-03 08:00:00#, CByte(&H80), 0), (7202L, #2026-03-03 17:00:00#, CByte(1), 70000)}
+        ' a user ID past Integer.MaxValue is left out, and the others are imported
+        Dim recs = {(7201L, #2026-03-03 08:00:00#, CByte(&H80), 0), (7202L, #2026-03-03 17:00:00#, CByte(1), 70000), (5000000000L, #2026-03-03 18:00:00#, CByte(1), 0)}
         Dim good = Path.Combine(Dir, "good.KQ"), bad = Path.Combine(Dir, "bad.KQ")
-        IO.File.WriteAllBytes(good, kq(2, recs))
-        IO.File.WriteAllBytes(bad, kq(3, recs))
+        IO.File.WriteAllBytes(good, kq(3, recs))
+        IO.File.WriteAllBytes(bad, kq(4, recs))
         Using f As New galnoTo.frmUdisk_AV
             AppFixture.SetField(f, "device", d)
             f.Show()
@@ -124,9 +125,10 @@ Public Class UdiskQrJobsTests
             Boxes(Sub() Click(f, "ApriReg"), file:=bad)
             Assert.Equal(0, grid.Rows.Count)
             Boxes(Sub() Click(f, "ApriReg"), file:=good)
-            Assert.Equal(2, grid.SelectedRows.Count)
+            Assert.Equal(3, grid.SelectedRows.Count)
             Assert.Equal("Uscita", grid.Rows(1).Cells("AzioneCol").Value)
             Boxes(Sub() Click(f, "ImportaReg"))
+            Assert.True(AppFixture.Find(Of Button)(f, "ImportaReg").Enabled)
         End Using
         Assert.Equal("7201,2026-03-03 08:00:00,0,0;7202,2026-03-03 17:00:00,1,70000",
                      Rows("SELECT idUser, DATE_FORMAT(logTime, '%Y-%m-%d %H:%i:%s'), logAction, logCode FROM ts_records WHERE deviceNum = @d ORDER BY idUser", d.devNum))
