@@ -51,9 +51,9 @@ Partial Public Class frmDevices
 	End Sub
 	Private Sub cDevice_metodo_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cDevice_metodo.SelectedIndexChanged
 		If sc_terminali.Enabled = False Then Return
-		' RS-485 and the other modes show neither panel. Only RS-232 shows the COM settings.
+		' The serial modes, RS-232 and RS-485, show the COM settings; the other modes show neither panel.
 		pDevice_connLAN.Visible = cDevice_metodo.SelectedItem.value = ts_connection_mode.LAN_Ethernet_Wifi
-		pDevice_connCOM.Visible = cDevice_metodo.SelectedItem.value = ts_connection_mode.Serial_Rs232
+		pDevice_connCOM.Visible = cDevice_metodo.SelectedItem.value = ts_connection_mode.Serial_Rs232 OrElse cDevice_metodo.SelectedItem.value = ts_connection_mode.Serial_Rs485
 		SomethingChanged()
 	End Sub
 	Private Sub cDevice_modello_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cDevice_modello.SelectedIndexChanged

@@ -204,6 +204,11 @@ Public Class DevicesPageJobsTests
             Click(f, "Bu_DeleteDevice")
             Assert.Equal("0,0,0", Row("SELECT (SELECT COUNT(*) FROM ts_devices WHERE idDevice = @d), (SELECT COUNT(*) FROM ts_areadev_associations WHERE ada_areadev_id = @d), (SELECT COUNT(*) FROM ts_devices_users WHERE idDevice = @d)", id))
             Assert.DoesNotContain(Nodes(f), Function(n) n.Text = "Ingresso nord")
+
+            ' RS-485 is serial too: its COM port is shown to be chosen
+            Click(f, "deviceNuovo")
+            Pick(f, "cDevice_metodo", CInt(ts_connection_mode.Serial_Rs485))
+            Assert.True(Ctl(Of Panel)(f, "pDevice_connCOM").Visible)
         Finally
             f.Dispose()
         End Try
