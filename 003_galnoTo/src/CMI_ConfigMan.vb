@@ -955,15 +955,15 @@ Public Class CMI_ConfigMan
     End Sub
     ''' <summary>
     ''' Writes one setting to the device under the key mapped to PropertyName. Every exception is
-    ''' caught and dropped, including a PropertyName missing from ConfigDict, so the caller gets no
-    ''' sign when nothing was written.
+    ''' caught, including a PropertyName missing from ConfigDict: its message is shown and False
+    ''' is returned, as nothing was written.
     ''' </summary>
-    Public Sub SaveSingleConfig(ByRef Prop As Object, ByVal PropertyName As String)
+    Public Function SaveSingleConfig(ByRef Prop As Object, ByVal PropertyName As String) As Boolean
         Try
             ' When the caller passes this object itself, the value is read by reflection from the
             ' property named PropertyName. Because Prop is ByRef, the caller's variable holds that
             ' value, not this object, once the method returns. A Nothing Prop throws on Equals,
-            ' and the Catch below swallows it, so nothing is written.
+            ' and the Catch below reports it, so nothing is written.
             If Prop.Equals(Me) Then
                 Prop = Me.GetType.GetProperty(PropertyName).GetValue(Prop, Nothing)
             End If
@@ -987,10 +987,12 @@ Public Class CMI_ConfigMan
                 ' Integer range throws OverflowException, which is caught.
                 CModule.Devices.devices_shared.CMI_Client.SetConfigInt(ConfigDict.Item(PropertyName), CType(Prop, Integer))
             End If
+            Return True
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+            Return False
         End Try
-    End Sub
+    End Function
     ''' <summary>
     ''' Reads one setting from the device, choosing GetConfigString or GetConfigInt by the declared
     ''' type of the property. The value is only returned, so the property keeps its old value and no

@@ -95,7 +95,7 @@ Partial Public Class frmDevice_CMI_Settings
         End If
         ' This runs after the method change above, so the new key is sent with method 3 already
         ' set.
-        ConfigMan.SaveSingleConfig(NewKey, "ServerEncryptKey")
+        If Not ConfigMan.SaveSingleConfig(NewKey, "ServerEncryptKey") Then Exit Sub
         MessageBox.Show("Nuova chiave inviata con successo al dispositivo", "Successo", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
     End Sub

@@ -15,7 +15,8 @@ Partial Public Class frmDevice_CMI_Settings
     ''' <summary>
     ''' "Salva" of a group: writes to the device every setting bound to a control of the group. A
     ''' check of the group that failed (CancelSave, set by its own handler just before) writes
-    ''' nothing; the next save starts clean.
+    ''' nothing; the next save starts clean. A setting the device did not take stops the save and
+    ''' leaves the group's buttons on.
     ''' </summary>
     Private Sub SaveCMISettings(sender As Object, e As EventArgs)
         Dim Bu As Button = sender
@@ -25,7 +26,7 @@ Partial Public Class frmDevice_CMI_Settings
         End If
         For Each PN As String In GroupBoundFields(Bu.Parent)
             Dim Value As Object = ConfigMan.GetType.GetProperty(PN).GetValue(ConfigMan, Nothing)
-            ConfigMan.SaveSingleConfig(Value, PN)
+            If Not ConfigMan.SaveSingleConfig(Value, PN) Then Return
         Next
         GroupButtonsEnabled(Bu.Parent, False)
     End Sub

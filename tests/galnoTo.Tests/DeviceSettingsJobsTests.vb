@@ -233,15 +233,22 @@ Public Class DeviceSettingsJobsTests
         Dim f = Connected(d)
         FactorySettings()
         devices_shared.CMI_Client.SetConfigString("launcher.network.server.syncuri", "/iris-api/sync/")
-        Dim shown As String = Nothing
+        Dim shown As String = Nothing, said As List(Of String) = Nothing, saveOn As Boolean
         Dialog(Of galnoTo.frmDevice_CMI_Settings)(f, "CMI_Settings",
             Sub(s)
                 C(Of TextBox)(s, "Tb_ServerSyncUri").Text = "/zzz/"
                 Click(s, "Bu_Server_Revert")
                 shown = C(Of TextBox)(s, "Tb_ServerSyncUri").Text
+                ' a terminal that no longer answers: the save says so and stays to be done
+                C(Of TextBox)(s, "Tb_ServerIP").Text = "127.0.0.9"
+                devices_shared.CMI_Client.Disconnect()
+                said = Boxes(Sub() Click(s, "Bu_Server_Save"))
+                saveOn = C(Of Button)(s, "Bu_Server_Save").Enabled
             End Sub)
         Close(f)
         Assert.Equal("/iris-api/sync/", shown)
+        Assert.Single(said)
+        Assert.True(saveOn)
     End Sub
 
     <Fact>
