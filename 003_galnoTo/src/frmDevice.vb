@@ -87,6 +87,7 @@ Public Class frmDevice
   ''' Closing is deferred. The first close is cancelled, and a helper thread polls every 50 ms until
   ''' bgConnect stops being busy. It then sets DialogResult to OK on the form's thread, which closes
   ''' the form again. This time the handler lets it through because DialogResult is already OK.
+  ''' The thread of a second close, asked meanwhile, sets nothing once the form's window is gone.
   ''' </summary>
   Private Sub frmDevice_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
     If Not Me.DialogResult = DialogResult.OK Then
@@ -98,7 +99,7 @@ Public Class frmDevice
                                         Thread.Sleep(50)
                                       End While
 
-                                      Me.Invoke(Sub() Me.DialogResult = DialogResult.OK)
+                                      If Me.IsHandleCreated Then Me.Invoke(Sub() Me.DialogResult = DialogResult.OK)
                                       Exit Sub
                                     End Sub)
       bgCloseForm.Start()
