@@ -13,8 +13,6 @@ Public Class dlgProfiloCreato
     ' cloud site url
     Dim cloud_site As String = "https://www.cloudservices.example/index.php?company=" & HttpUtility.UrlEncode(APP.Account.cod)
 
-    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
-
 
     ''' <summary>
     ''' Runs once per instance, so the profile parameter is added to cloud_site only once. The
@@ -23,11 +21,7 @@ Public Class dlgProfiloCreato
     Private Sub dlgProfiloCreato_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' imposta l'icona dell'applicazione
-        Dim iconHandle As IntPtr = My.Resources.user_export.GetHicon()
-        Dim iconFromRes As Icon = Icon.FromHandle(iconHandle)
-        Me.Icon = CType(iconFromRes.Clone(), Icon)
-        ' user32 exists only on Windows; under Mono the call would throw and stop the load.
-        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(iconHandle)
+        Me.Icon = IconFromBitmap(My.Resources.user_export)
 
         ' azienda
         la_codice_azienda.Text = APP.Account.cod

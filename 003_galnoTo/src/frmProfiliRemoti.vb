@@ -5,17 +5,11 @@ Public Class frmProfiliRemoti
     Dim thLista, thRequest, thCounters As Thread
     Dim tmp_profilo As tscore.mdlCloud.ts_web_profile
 
-    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
-
     Private Sub frmProfiliRemoti_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ApplyMouseDrag(paTutto, la_titolo, la_max_profili)
 
-        Dim hIcon As IntPtr = My.Resources.user_export.GetHicon
-        Dim ic As Icon = CType(Icon.FromHandle(hIcon).Clone(), Icon)
-        ' user32 exists only on Windows; elsewhere the call would throw.
-        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
-        Me.Icon = ic
+        Me.Icon = IconFromBitmap(My.Resources.user_export)
 
         la_max_profili.Text = ""
 

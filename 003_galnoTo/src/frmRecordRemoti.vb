@@ -16,16 +16,10 @@ Public Class frmRecordRemoti
     ''' </summary>
     Dim selectedTotals(2) As Integer
 
-    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
-
     Private Sub frmRecordRemoti_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Icona
-        ' The icon is copied so the handle made by GetHicon can be freed (user32 exists only on
-        ' Windows).
-        Dim hIcon As IntPtr = My.Resources.record_download.GetHicon()
-        Me.Icon = CType(System.Drawing.Icon.FromHandle(hIcon).Clone(), System.Drawing.Icon)
-        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
+        Me.Icon = IconFromBitmap(My.Resources.record_download)
 
         ' Imagelist li_record
         Dim imgl As New ImageList()

@@ -23,6 +23,19 @@ Module mdlCommon
     Friend frmSupport1 As frmSupport
     Friend frmInfo1 As frmInfo
 
+    Private Declare Function DestroyIcon Lib "user32.dll" (hIcon As IntPtr) As Boolean
+
+    ''' <summary>
+    ''' A copy of the bitmap as an icon; the handle that GetHicon makes for it is freed (user32
+    ''' exists only on Windows, elsewhere the call would throw).
+    ''' </summary>
+    Friend Function IconFromBitmap(bmp As Bitmap) As Icon
+        Dim hIcon As IntPtr = bmp.GetHicon()
+        Dim ic As Icon = CType(Icon.FromHandle(hIcon).Clone(), Icon)
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
+        Return ic
+    End Function
+
     Sub QuickGoToModules()
         frmMain.PaintMainFlow(frmMain.lOptions.Tag)
         frmMain.FiP(frmOptions1)
