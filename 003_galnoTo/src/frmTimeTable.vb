@@ -169,9 +169,7 @@ Public Class frmTimeTable
     Private Sub SelectedTimeTableChanged(ByRef cn As MySqlConnection)
         ' Pending edits belong to the outgoing timetable, so they are offered for saving before
         ' selected_TT is replaced.
-        If IsModified Then
-            If MessageBox.Show("L'orario è stato modificato, salvare le modifiche prima di cambiara la selezione?", "Modifiche in corso", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then selected_TT.Save()
-        End If
+        OfferPendingEditsForSaving()
         If Cb_SelectedTimetable.SelectedIndex < 0 Then
             selected_TT = Nothing
         Else
@@ -184,6 +182,14 @@ Public Class frmTimeTable
         ' Cleared after binding, since binding sets the overtime flags and those setters mark the
         ' form as modified.
         IsModified = False
+    End Sub
+
+    ''' <summary>Asks whether pending edits of selected_TT are saved; none are pending after it.</summary>
+    Private Sub OfferPendingEditsForSaving()
+        If IsModified Then
+            If MessageBox.Show("L'orario è stato modificato, salvare le modifiche prima di cambiara la selezione?", "Modifiche in corso", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then selected_TT.Save()
+            IsModified = False
+        End If
     End Sub
 
     Private Sub SelectedTimeTableChanged()
@@ -266,10 +272,7 @@ Public Class frmTimeTable
     End Sub
 
     Private Sub Bu_NewTimeTable_Click(sender As Object, e As EventArgs) Handles Bu_NewTimeTable.Click
-        If IsModified Then
-            If MessageBox.Show("L'orario è stato modificato, salvare le modifiche prima di cambiara la selezione?", "Modifiche in corso", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then selected_TT.Save()
-            IsModified = False
-        End If
+        OfferPendingEditsForSaving()
         selected_TT = New TS_TimeTable
         ' A timetable with an id below 1 makes the combo hold only that timetable, and disables
         ' selection and creation until it is saved or reverted.
@@ -764,10 +767,7 @@ Public Class frmTimeTable
     Private Sub Cb_showHidden_CheckedChanged(sender As Object, e As EventArgs) Handles ChB_showHidden.CheckedChanged
         ' The reload replaces selected_TT with a fresh copy, so pending edits are offered for
         ' saving first.
-        If IsModified Then
-            If MessageBox.Show("L'orario è stato modificato, salvare le modifiche prima di cambiara la selezione?", "Modifiche in corso", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) = DialogResult.Yes Then selected_TT.Save()
-            IsModified = False
-        End If
+        OfferPendingEditsForSaving()
         LoadTimeTableCombo()
         UpdateUI()
     End Sub
