@@ -862,15 +862,15 @@ Public Class frmMain
                 If bgCheckAndFix.IsBusy Then chiusura = False
 
                 If IsNothing(bgDownload_AV) = False AndAlso bgDownload_AV.IsBusy Then chiusura = False
-                If IsNothing(bgDownload_AV_old) = False AndAlso bgDownload_AV.IsBusy Then chiusura = False
+                If IsNothing(bgDownload_AV_old) = False AndAlso bgDownload_AV_old.IsBusy Then chiusura = False
 
-                If IsNothing(bgDownload_AVCom) = False AndAlso bgDownload_CV.IsBusy Then chiusura = False
+                If IsNothing(bgDownload_AVCom) = False AndAlso bgDownload_AVCom.IsBusy Then chiusura = False
 
                 If IsNothing(bgDownload_ZK) = False AndAlso bgDownload_ZK.IsBusy Then chiusura = False
 
                 If IsNothing(bgDownload_CV) = False AndAlso bgDownload_CV.IsBusy Then chiusura = False
 
-                If IsNothing(bgDownload_CMI) = False AndAlso bgDownload_CV.IsBusy Then chiusura = False
+                If IsNothing(bgDownload_CMI) = False AndAlso bgDownload_CMI.IsBusy Then chiusura = False
 
                 If IsNothing(bgDownload_WriteRecords) = False Then
                     If bgDownload_WriteRecords.Status.Equals(TaskStatus.Running) Then

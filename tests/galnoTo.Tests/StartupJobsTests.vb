@@ -170,8 +170,22 @@ Public Class StartupJobsTests
             Assert.Equal("Ditta di prova", q("SELECT deptName FROM ts_depts WHERE idDept = 1"))
             Assert.False(File.Exists(Path.Combine(root, "Tmp", "restore.sql")))
             Assert.Equal(CInt(mdlComune.APP.GetVersion(True)), CInt(q("SELECT MAX(Ver) FROM ts_updates WHERE Extra = 0")))
-            ' the user closes the program: the orderly shutdown removes this PC's heartbeat
+            ' downloads still running on the old AV, AVCom and CMI workers, none on the AV or CV ones:
+            ' the user closes the program, and the close waits for them
+            tsglobal.bgDownload_AV = Nothing
+            tsglobal.bgDownload_CV = Nothing
+            Dim finished = 0, downloads = {New ComponentModel.BackgroundWorker, New ComponentModel.BackgroundWorker, New ComponentModel.BackgroundWorker}
+            For Each w In downloads
+                AddHandler w.DoWork, Sub()
+                                         Threading.Thread.Sleep(1500)
+                                         Threading.Interlocked.Increment(finished)
+                                     End Sub
+                w.RunWorkerAsync()
+            Next
+            tsglobal.bgDownload_AV_old = downloads(0) : tsglobal.bgDownload_AVCom = downloads(1) : tsglobal.bgDownload_CMI = downloads(2)
+            ' the orderly shutdown also removes this PC's heartbeat
             CloseProgram()
+            Assert.Equal(3, finished)
             Assert.Equal(0, CInt(q("SELECT COUNT(*) FROM ts_loginstatus")))
         Finally
             TS_Folders.BasePath = Nothing
