@@ -420,7 +420,7 @@ namespace ToolKit
                 request.SetProxy(Proxy);
 
                 String test = responseStr;
-                var data = Encoding.ASCII.GetBytes(test);
+                var data = Encoding.UTF8.GetBytes(test);
                 var respStream = request.GetRequestStream();
                 respStream.Write(data, 0, data.Length);
                 respStream.Close();

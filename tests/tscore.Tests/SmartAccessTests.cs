@@ -131,7 +131,7 @@ namespace tscore.Tests
         {
             StartCloud();
             var sa = ActiveService();
-            var p = new mdlCloud.ts_web_profile { pro_acc_id = 77, pro_usernumber = 5, pro_username = "mario", pro_password = "pw1", pro_allow_geoloc = true, pro_allow_history = true };
+            var p = new mdlCloud.ts_web_profile { pro_acc_id = 77, pro_usernumber = 5, pro_username = "niccolò", pro_password = "pw1", pro_allow_geoloc = true, pro_allow_history = true };
             Assert.Equal(5, p.WriteOptionsToInt());
             Func<string, string> send = cmd => common.SendJson(new mdlCloud.TS_WebCall { ts_command = cmd, ts_profile = p }, sa.http_command + "&debug=1");
             Assert.Equal("1", send("set_profile"));
@@ -139,7 +139,7 @@ namespace tscore.Tests
             var read = common.FromJson<mdlCloud.ts_web_profile[]>(send("get_all_profiles"));
             Assert.Single(read);
             read[0].ReadOptions();
-            Assert.True(read[0].pro_id > 0 && read[0].pro_state == 1 && read[0].pro_username == "mario" && read[0].pro_password == "");
+            Assert.True(read[0].pro_id > 0 && read[0].pro_state == 1 && read[0].pro_username == "niccolò" && read[0].pro_password == "");
             Assert.True(read[0].pro_allow_geoloc && !read[0].pro_allow_record && read[0].pro_allow_history);
         }
 
