@@ -278,6 +278,8 @@ Partial Public Class frmUserDept
             End If
             Console.WriteLine(errMsg)
             Console.WriteLine(ex.Message)
+            ' A report that failed is told to the user; a run stopped by a newer one (CheckForAbort) is not.
+            If Not TypeOf ex Is ThreadAbortException Then Me.Invoke(Sub() MessageBox.Show(errMsg))
         End Try
         ' Runs after both a completed run and a caught failure.
         If APP.Debug_talk() Then
