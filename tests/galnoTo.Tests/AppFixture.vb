@@ -49,14 +49,15 @@ Public Class AppFixture
 
     ''' <summary>
     ''' Clicks a button that opens a modal dialog of type T; once it shows, look reads it and it is
-    ''' closed. Returns what look returned (Nothing when no such dialog opened).
+    ''' closed, not while its wait cursor shows (its Shown work lets events run before it has read
+    ''' its data). Returns what look returned (Nothing when no such dialog opened).
     ''' </summary>
     Public Shared Function OnDialog(Of T As Form)(button As Control, look As Func(Of T, Object)) As Object
         Dim seen As Object = Nothing, shown As T = Nothing
         Using tm As New Timer With {.Interval = 100}
             AddHandler tm.Tick, Sub()
                                     Dim dlg = Application.OpenForms.OfType(Of T).FirstOrDefault()
-                                    If dlg Is Nothing OrElse Not dlg.Visible Then Return
+                                    If dlg Is Nothing OrElse Not dlg.Visible OrElse dlg.Cursor Is Cursors.WaitCursor Then Return
                                     tm.Stop()
                                     shown = dlg
                                     seen = look(dlg)

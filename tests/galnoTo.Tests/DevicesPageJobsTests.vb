@@ -329,6 +329,7 @@ Public Class DevicesPageJobsTests
             ' by double click, on a device not reached: Riprova tries again, then the dialog is closed
             Dialogs(Sub() DoubleClick(f, usb.devName),
                     Sub(d)
+                        If TypeOf d Is galnoTo.frmConnQueue Then Return ' the queue, let through at once, can show for a tick
                         Dim retry = AppFixture.Find(Of Button)(d, "Conn_Riprova")
                         If Not retry.Visible Then Return
                         seen.Add(AppFixture.Find(Of Label)(d, "labConnectDeviceStatus").Text)
