@@ -331,7 +331,8 @@ Public Class DevicesPageJobsTests
                     Sub(d)
                         If TypeOf d Is galnoTo.frmConnQueue Then Return ' the queue, let through at once, can show for a tick
                         Dim retry = AppFixture.Find(Of Button)(d, "Conn_Riprova")
-                        If Not retry.Visible Then Return
+                        ' shown by the failed attempt's report, before that attempt has ended (a retry then is dropped)
+                        If Not retry.Visible OrElse mdlDeviceConnections.bgConnect.IsBusy Then Return
                         seen.Add(AppFixture.Find(Of Label)(d, "labConnectDeviceStatus").Text)
                         If seen.Count = 2 Then AppFixture.Raise(retry, "OnClick", EventArgs.Empty) Else d.Close()
                     End Sub)
